@@ -1,0 +1,10 @@
+Partial Public Class frmSingleProp
+    Inherits System.Windows.Forms.Form
+
+
+#Region " Windows Form Designer generated code "
+
+#End Region
+
+
+End Class

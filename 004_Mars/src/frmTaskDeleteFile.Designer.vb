@@ -1,0 +1,161 @@
+Partial Public Class frmTaskDeleteFile
+    Inherits frmTaskMaster
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Friend WithEvents imgFiles As System.Windows.Forms.ImageList
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents lsvFiles As System.Windows.Forms.ListView
+    Friend WithEvents cmdAddFiles As System.Windows.Forms.Button
+    Friend WithEvents cmdRemove As System.Windows.Forms.Button
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ep As System.Windows.Forms.ErrorProvider
+    Friend WithEvents txtName As System.Windows.Forms.TextBox
+    Friend WithEvents cmdCancel As System.Windows.Forms.Button
+    Friend WithEvents ofd As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents cmdOK As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmTaskDeleteFile))
+        Me.imgFiles = New System.Windows.Forms.ImageList(Me.components)
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.lsvFiles = New System.Windows.Forms.ListView()
+        Me.ColumnHeader1 = New System.Windows.Forms.ColumnHeader()
+        Me.cmdAddFiles = New System.Windows.Forms.Button()
+        Me.cmdRemove = New System.Windows.Forms.Button()
+        Me.ep = New System.Windows.Forms.ErrorProvider()
+        Me.txtName = New System.Windows.Forms.TextBox()
+        Me.cmdCancel = New System.Windows.Forms.Button()
+        Me.ofd = New System.Windows.Forms.OpenFileDialog()
+        Me.cmdOK = New System.Windows.Forms.Button()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.GroupBox1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'imgFiles
+        '
+        Me.imgFiles.ColorDepth = System.Windows.Forms.ColorDepth.Depth32Bit
+        Me.imgFiles.ImageSize = New System.Drawing.Size(16, 16)
+        Me.imgFiles.ImageStream = CType(resources.GetObject("imgFiles.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.imgFiles.TransparentColor = System.Drawing.Color.Transparent
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.lsvFiles)
+        Me.GroupBox1.Controls.Add(Me.cmdAddFiles)
+        Me.GroupBox1.Controls.Add(Me.cmdRemove)
+        Me.GroupBox1.Location = New System.Drawing.Point(8, 48)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(464, 160)
+        Me.GroupBox1.TabIndex = 17
+        Me.GroupBox1.TabStop = False
+        '
+        'lsvFiles
+        '
+        Me.lsvFiles.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader1})
+        Me.lsvFiles.ForeColor = System.Drawing.Color.Blue
+        Me.lsvFiles.Location = New System.Drawing.Point(8, 16)
+        Me.lsvFiles.Name = "lsvFiles"
+        Me.lsvFiles.Size = New System.Drawing.Size(392, 136)
+        Me.lsvFiles.TabIndex = 6
+        Me.lsvFiles.View = System.Windows.Forms.View.Details
+        '
+        'ColumnHeader1
+        '
+        Me.ColumnHeader1.Text = "Files"
+        Me.ColumnHeader1.Width = 380
+        '
+        'cmdAddFiles
+        '
+        Me.cmdAddFiles.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdAddFiles.Image = CType(resources.GetObject("cmdAddFiles.Image"), System.Drawing.Image)
+        Me.cmdAddFiles.Location = New System.Drawing.Point(416, 16)
+        Me.cmdAddFiles.Name = "cmdAddFiles"
+        Me.cmdAddFiles.Size = New System.Drawing.Size(40, 23)
+        Me.cmdAddFiles.TabIndex = 4
+        '
+        'cmdRemove
+        '
+        Me.cmdRemove.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdRemove.Image = CType(resources.GetObject("cmdRemove.Image"), System.Drawing.Image)
+        Me.cmdRemove.Location = New System.Drawing.Point(416, 48)
+        Me.cmdRemove.Name = "cmdRemove"
+        Me.cmdRemove.Size = New System.Drawing.Size(40, 23)
+        Me.cmdRemove.TabIndex = 5
+        '
+        'ep
+        '
+        Me.ep.ContainerControl = Me
+        '
+        'txtName
+        '
+        Me.txtName.ForeColor = System.Drawing.Color.Blue
+        Me.txtName.Location = New System.Drawing.Point(8, 24)
+        Me.txtName.Name = "txtName"
+        Me.txtName.Size = New System.Drawing.Size(456, 21)
+        Me.txtName.TabIndex = 14
+        Me.txtName.Text = ""
+        '
+        'cmdCancel
+        '
+        Me.cmdCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.cmdCancel.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdCancel.Image = CType(resources.GetObject("cmdCancel.Image"), System.Drawing.Image)
+        Me.cmdCancel.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.cmdCancel.Location = New System.Drawing.Point(397, 216)
+        Me.cmdCancel.Name = "cmdCancel"
+        Me.cmdCancel.TabIndex = 16
+        Me.cmdCancel.Text = "&Cancel"
+        '
+        'ofd
+        '
+        Me.ofd.Filter = "All Files|*.*"
+        Me.ofd.Multiselect = True
+        '
+        'cmdOK
+        '
+        Me.cmdOK.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.cmdOK.Image = CType(resources.GetObject("cmdOK.Image"), System.Drawing.Image)
+        Me.cmdOK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.cmdOK.Location = New System.Drawing.Point(312, 216)
+        Me.cmdOK.Name = "cmdOK"
+        Me.cmdOK.TabIndex = 15
+        Me.cmdOK.Text = "&OK"
+        '
+        'Label1
+        '
+        Me.Label1.Location = New System.Drawing.Point(8, 8)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(100, 16)
+        Me.Label1.TabIndex = 12
+        Me.Label1.Text = "Task Name"
+        '
+        'frmTaskDeleteFile
+        '
+        Me.AcceptButton = Me.cmdOK
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 14)
+        Me.CancelButton = Me.cmdCancel
+        Me.ClientSize = New System.Drawing.Size(482, 248)
+        Me.Controls.Add(Me.cmdOK)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.txtName)
+        Me.Controls.Add(Me.cmdCancel)
+        Me.Controls.Add(Me.Label1)
+        Me.Name = "frmTaskDeleteFile"
+        Me.Text = "Delete Files"
+        Me.GroupBox1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

@@ -1,0 +1,357 @@
+Partial Class ucScheduleUpdate
+    Inherits System.Windows.Forms.UserControl
+
+    'UserControl overrides dispose to clean up the component list.
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.GroupBox3 = New System.Windows.Forms.GroupBox
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.NextRunTime = New System.Windows.Forms.DateTimePicker
+        Me.chkNoEnd = New System.Windows.Forms.CheckBox
+        Me.pnlRepeat = New System.Windows.Forms.Panel
+        Me.cmbRpt = New System.Windows.Forms.NumericUpDown
+        Me.Label13 = New System.Windows.Forms.Label
+        Me.RepeatUntil = New System.Windows.Forms.DateTimePicker
+        Me.chkRepeat = New System.Windows.Forms.CheckBox
+        Me.NextRun = New System.Windows.Forms.DateTimePicker
+        Me.EndDate = New System.Windows.Forms.DateTimePicker
+        Me.Label10 = New System.Windows.Forms.Label
+        Me.Label11 = New System.Windows.Forms.Label
+        Me.RunAt = New System.Windows.Forms.DateTimePicker
+        Me.Label12 = New System.Windows.Forms.Label
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox
+        Me.cmdMonthly = New System.Windows.Forms.Button
+        Me.cmbCustom = New System.Windows.Forms.ComboBox
+        Me.optDaily = New System.Windows.Forms.RadioButton
+        Me.optWeekDaily = New System.Windows.Forms.RadioButton
+        Me.optWeekly = New System.Windows.Forms.RadioButton
+        Me.optMonthly = New System.Windows.Forms.RadioButton
+        Me.optYearly = New System.Windows.Forms.RadioButton
+        Me.optNone = New System.Windows.Forms.RadioButton
+        Me.optCustom = New System.Windows.Forms.RadioButton
+        Me.cmdDaily = New System.Windows.Forms.Button
+        Me.cmdWeekly = New System.Windows.Forms.Button
+        Me.chkStatus = New System.Windows.Forms.CheckBox
+        Me.GroupBox3.SuspendLayout()
+        Me.pnlRepeat.SuspendLayout()
+        CType(Me.cmbRpt, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GroupBox2.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'GroupBox3
+        '
+        Me.GroupBox3.Controls.Add(Me.Label7)
+        Me.GroupBox3.Controls.Add(Me.NextRunTime)
+        Me.GroupBox3.Controls.Add(Me.chkNoEnd)
+        Me.GroupBox3.Controls.Add(Me.pnlRepeat)
+        Me.GroupBox3.Controls.Add(Me.chkRepeat)
+        Me.GroupBox3.Controls.Add(Me.NextRun)
+        Me.GroupBox3.Controls.Add(Me.EndDate)
+        Me.GroupBox3.Controls.Add(Me.Label10)
+        Me.GroupBox3.Controls.Add(Me.Label11)
+        Me.GroupBox3.Controls.Add(Me.RunAt)
+        Me.GroupBox3.Controls.Add(Me.Label12)
+        Me.GroupBox3.Location = New System.Drawing.Point(0, 152)
+        Me.GroupBox3.Name = "GroupBox3"
+        Me.GroupBox3.Size = New System.Drawing.Size(376, 152)
+        Me.GroupBox3.TabIndex = 13
+        Me.GroupBox3.TabStop = False
+        '
+        'Label7
+        '
+        Me.Label7.Location = New System.Drawing.Point(152, 64)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(112, 16)
+        Me.Label7.TabIndex = 11
+        Me.Label7.Text = "Next To Run @"
+        '
+        'NextRunTime
+        '
+        Me.NextRunTime.Enabled = False
+        Me.NextRunTime.Format = System.Windows.Forms.DateTimePickerFormat.Time
+        Me.NextRunTime.Location = New System.Drawing.Point(152, 80)
+        Me.NextRunTime.Name = "NextRunTime"
+        Me.NextRunTime.ShowUpDown = True
+        Me.NextRunTime.Size = New System.Drawing.Size(88, 21)
+        Me.NextRunTime.TabIndex = 10
+        '
+        'chkNoEnd
+        '
+        Me.chkNoEnd.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.chkNoEnd.Location = New System.Drawing.Point(248, 32)
+        Me.chkNoEnd.Name = "chkNoEnd"
+        Me.chkNoEnd.TabIndex = 9
+        Me.chkNoEnd.Text = "No End Date"
+        '
+        'pnlRepeat
+        '
+        Me.pnlRepeat.Controls.Add(Me.cmbRpt)
+        Me.pnlRepeat.Controls.Add(Me.Label13)
+        Me.pnlRepeat.Controls.Add(Me.RepeatUntil)
+        Me.pnlRepeat.Enabled = False
+        Me.pnlRepeat.Location = New System.Drawing.Point(152, 96)
+        Me.pnlRepeat.Name = "pnlRepeat"
+        Me.pnlRepeat.Size = New System.Drawing.Size(216, 48)
+        Me.pnlRepeat.TabIndex = 8
+        '
+        'cmbRpt
+        '
+        Me.cmbRpt.DecimalPlaces = 2
+        Me.cmbRpt.Increment = New Decimal(New Integer() {25, 0, 0, 131072})
+        Me.cmbRpt.Location = New System.Drawing.Point(0, 16)
+        Me.cmbRpt.Maximum = New Decimal(New Integer() {24, 0, 0, 0})
+        Me.cmbRpt.Minimum = New Decimal(New Integer() {25, 0, 0, 131072})
+        Me.cmbRpt.Name = "cmbRpt"
+        Me.cmbRpt.Size = New System.Drawing.Size(56, 21)
+        Me.cmbRpt.TabIndex = 7
+        Me.cmbRpt.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.cmbRpt.Value = New Decimal(New Integer() {25, 0, 0, 131072})
+        '
+        'Label13
+        '
+        Me.Label13.Enabled = False
+        Me.Label13.Location = New System.Drawing.Point(58, 19)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(62, 16)
+        Me.Label13.TabIndex = 6
+        Me.Label13.Text = "hours until"
+        '
+        'RepeatUntil
+        '
+        Me.RepeatUntil.Format = System.Windows.Forms.DateTimePickerFormat.Time
+        Me.RepeatUntil.Location = New System.Drawing.Point(122, 16)
+        Me.RepeatUntil.Name = "RepeatUntil"
+        Me.RepeatUntil.ShowUpDown = True
+        Me.RepeatUntil.Size = New System.Drawing.Size(72, 21)
+        Me.RepeatUntil.TabIndex = 0
+        '
+        'chkRepeat
+        '
+        Me.chkRepeat.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.chkRepeat.Location = New System.Drawing.Point(8, 112)
+        Me.chkRepeat.Name = "chkRepeat"
+        Me.chkRepeat.Size = New System.Drawing.Size(96, 24)
+        Me.chkRepeat.TabIndex = 7
+        Me.chkRepeat.Text = "Repeat every"
+        '
+        'NextRun
+        '
+        Me.NextRun.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.NextRun.Location = New System.Drawing.Point(8, 32)
+        Me.NextRun.Name = "NextRun"
+        Me.NextRun.Size = New System.Drawing.Size(88, 21)
+        Me.NextRun.TabIndex = 0
+        '
+        'EndDate
+        '
+        Me.EndDate.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.EndDate.Location = New System.Drawing.Point(152, 32)
+        Me.EndDate.Name = "EndDate"
+        Me.EndDate.Size = New System.Drawing.Size(88, 21)
+        Me.EndDate.TabIndex = 0
+        '
+        'Label10
+        '
+        Me.Label10.Location = New System.Drawing.Point(8, 16)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(80, 16)
+        Me.Label10.TabIndex = 6
+        Me.Label10.Text = "Next Run"
+        '
+        'Label11
+        '
+        Me.Label11.Location = New System.Drawing.Point(152, 16)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(112, 16)
+        Me.Label11.TabIndex = 6
+        Me.Label11.Text = "End Date"
+        '
+        'RunAt
+        '
+        Me.RunAt.Format = System.Windows.Forms.DateTimePickerFormat.Time
+        Me.RunAt.Location = New System.Drawing.Point(8, 80)
+        Me.RunAt.Name = "RunAt"
+        Me.RunAt.ShowUpDown = True
+        Me.RunAt.Size = New System.Drawing.Size(88, 21)
+        Me.RunAt.TabIndex = 0
+        '
+        'Label12
+        '
+        Me.Label12.Location = New System.Drawing.Point(8, 64)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(112, 16)
+        Me.Label12.TabIndex = 6
+        Me.Label12.Text = "Schedule Time"
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Controls.Add(Me.cmdMonthly)
+        Me.GroupBox2.Controls.Add(Me.cmbCustom)
+        Me.GroupBox2.Controls.Add(Me.optDaily)
+        Me.GroupBox2.Controls.Add(Me.optWeekDaily)
+        Me.GroupBox2.Controls.Add(Me.optWeekly)
+        Me.GroupBox2.Controls.Add(Me.optMonthly)
+        Me.GroupBox2.Controls.Add(Me.optYearly)
+        Me.GroupBox2.Controls.Add(Me.optNone)
+        Me.GroupBox2.Controls.Add(Me.optCustom)
+        Me.GroupBox2.Controls.Add(Me.cmdDaily)
+        Me.GroupBox2.Controls.Add(Me.cmdWeekly)
+        Me.GroupBox2.Location = New System.Drawing.Point(0, 0)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(376, 152)
+        Me.GroupBox2.TabIndex = 14
+        Me.GroupBox2.TabStop = False
+        '
+        'cmdMonthly
+        '
+        Me.cmdMonthly.Enabled = False
+        Me.cmdMonthly.Location = New System.Drawing.Point(312, 20)
+        Me.cmdMonthly.Name = "cmdMonthly"
+        Me.cmdMonthly.Size = New System.Drawing.Size(40, 16)
+        Me.cmdMonthly.TabIndex = 2
+        Me.cmdMonthly.Text = "..."
+        '
+        'cmbCustom
+        '
+        Me.cmbCustom.Enabled = False
+        Me.cmbCustom.Location = New System.Drawing.Point(120, 112)
+        Me.cmbCustom.Name = "cmbCustom"
+        Me.cmbCustom.Size = New System.Drawing.Size(192, 21)
+        Me.cmbCustom.TabIndex = 1
+        '
+        'optDaily
+        '
+        Me.optDaily.Checked = True
+        Me.optDaily.Location = New System.Drawing.Point(8, 16)
+        Me.optDaily.Name = "optDaily"
+        Me.optDaily.TabIndex = 0
+        Me.optDaily.TabStop = True
+        Me.optDaily.Text = "Every Day"
+        '
+        'optWeekDaily
+        '
+        Me.optWeekDaily.Location = New System.Drawing.Point(8, 48)
+        Me.optWeekDaily.Name = "optWeekDaily"
+        Me.optWeekDaily.Size = New System.Drawing.Size(112, 24)
+        Me.optWeekDaily.TabIndex = 0
+        Me.optWeekDaily.Text = "Every Week Day"
+        '
+        'optWeekly
+        '
+        Me.optWeekly.Location = New System.Drawing.Point(8, 80)
+        Me.optWeekly.Name = "optWeekly"
+        Me.optWeekly.TabIndex = 0
+        Me.optWeekly.Text = "Every Week"
+        '
+        'optMonthly
+        '
+        Me.optMonthly.Location = New System.Drawing.Point(208, 16)
+        Me.optMonthly.Name = "optMonthly"
+        Me.optMonthly.TabIndex = 0
+        Me.optMonthly.Text = "Every Month"
+        '
+        'optYearly
+        '
+        Me.optYearly.Location = New System.Drawing.Point(208, 48)
+        Me.optYearly.Name = "optYearly"
+        Me.optYearly.TabIndex = 0
+        Me.optYearly.Text = "Every Year"
+        '
+        'optNone
+        '
+        Me.optNone.Location = New System.Drawing.Point(208, 80)
+        Me.optNone.Name = "optNone"
+        Me.optNone.TabIndex = 0
+        Me.optNone.Text = "None"
+        '
+        'optCustom
+        '
+        Me.optCustom.Location = New System.Drawing.Point(8, 112)
+        Me.optCustom.Name = "optCustom"
+        Me.optCustom.Size = New System.Drawing.Size(112, 24)
+        Me.optCustom.TabIndex = 0
+        Me.optCustom.Text = "Custom Calendar"
+        '
+        'cmdDaily
+        '
+        Me.cmdDaily.Location = New System.Drawing.Point(120, 20)
+        Me.cmdDaily.Name = "cmdDaily"
+        Me.cmdDaily.Size = New System.Drawing.Size(40, 16)
+        Me.cmdDaily.TabIndex = 2
+        Me.cmdDaily.Text = "..."
+        '
+        'cmdWeekly
+        '
+        Me.cmdWeekly.Enabled = False
+        Me.cmdWeekly.Location = New System.Drawing.Point(120, 84)
+        Me.cmdWeekly.Name = "cmdWeekly"
+        Me.cmdWeekly.Size = New System.Drawing.Size(40, 16)
+        Me.cmdWeekly.TabIndex = 2
+        Me.cmdWeekly.Text = "..."
+        '
+        'chkStatus
+        '
+        Me.chkStatus.Location = New System.Drawing.Point(8, 304)
+        Me.chkStatus.Name = "chkStatus"
+        Me.chkStatus.TabIndex = 15
+        Me.chkStatus.Text = "Enabled"
+        '
+        'ucScheduleUpdate
+        '
+        Me.Controls.Add(Me.GroupBox2)
+        Me.Controls.Add(Me.GroupBox3)
+        Me.Controls.Add(Me.chkStatus)
+        Me.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Name = "ucScheduleUpdate"
+        Me.Size = New System.Drawing.Size(376, 328)
+        Me.GroupBox3.ResumeLayout(False)
+        Me.pnlRepeat.ResumeLayout(False)
+        CType(Me.cmbRpt, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GroupBox2.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents NextRunTime As System.Windows.Forms.DateTimePicker
+    Friend WithEvents chkNoEnd As System.Windows.Forms.CheckBox
+    Friend WithEvents pnlRepeat As System.Windows.Forms.Panel
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents RepeatUntil As System.Windows.Forms.DateTimePicker
+    Friend WithEvents chkRepeat As System.Windows.Forms.CheckBox
+    Friend WithEvents NextRun As System.Windows.Forms.DateTimePicker
+    Friend WithEvents EndDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents RunAt As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmdMonthly As System.Windows.Forms.Button
+    Friend WithEvents cmbCustom As System.Windows.Forms.ComboBox
+    Friend WithEvents optDaily As System.Windows.Forms.RadioButton
+    Friend WithEvents optWeekDaily As System.Windows.Forms.RadioButton
+    Friend WithEvents optWeekly As System.Windows.Forms.RadioButton
+    Friend WithEvents optMonthly As System.Windows.Forms.RadioButton
+    Friend WithEvents optYearly As System.Windows.Forms.RadioButton
+    Friend WithEvents optNone As System.Windows.Forms.RadioButton
+    Friend WithEvents optCustom As System.Windows.Forms.RadioButton
+    Friend WithEvents cmdDaily As System.Windows.Forms.Button
+    Friend WithEvents cmdWeekly As System.Windows.Forms.Button
+    Friend WithEvents cmbRpt As System.Windows.Forms.NumericUpDown
+    Friend WithEvents chkStatus As System.Windows.Forms.CheckBox
+End Class
