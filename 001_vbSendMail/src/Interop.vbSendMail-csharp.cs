@@ -535,19 +535,19 @@ namespace vbSendMail
     /// The helper can then pass its arguments straight through, and write-backs survive. ComVisible
     /// false keeps the delegates themselves out of COM.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeLibType((short)16)]
+    //[global::System.Runtime.InteropServices.TypeLibType((short)16)]
     [global::System.Runtime.InteropServices.ComVisible(false)]
     public delegate void __clsSendMail_ProgressEventHandler([global::System.Runtime.InteropServices.In][global::System.Runtime.InteropServices.Out] ref int PercentComplete);
 
-    [global::System.Runtime.InteropServices.TypeLibType((short)16)]
+    //[global::System.Runtime.InteropServices.TypeLibType((short)16)]
     [global::System.Runtime.InteropServices.ComVisible(false)]
     public delegate void __clsSendMail_SendFailedEventHandler([global::System.Runtime.InteropServices.In][global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.BStr)][global::System.Runtime.InteropServices.Out] ref string Explanation);
 
-    [global::System.Runtime.InteropServices.TypeLibType((short)16)]
+    //[global::System.Runtime.InteropServices.TypeLibType((short)16)]
     [global::System.Runtime.InteropServices.ComVisible(false)]
     public delegate void __clsSendMail_SendSuccesfulEventHandler();
 
-    [global::System.Runtime.InteropServices.TypeLibType((short)16)]
+    //[global::System.Runtime.InteropServices.TypeLibType((short)16)]
     [global::System.Runtime.InteropServices.ComVisible(false)]
     public delegate void __clsSendMail_StatusEventHandler([global::System.Runtime.InteropServices.In][global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.BStr)][global::System.Runtime.InteropServices.Out] ref string Status);
 
@@ -695,7 +695,7 @@ namespace vbSendMail
     [global::System.Runtime.InteropServices.TypeLibType((short)2)]
     [global::System.Runtime.InteropServices.ComSourceInterfaces("vbSendMail.__clsSendMail\0\0")]
     [global::System.Runtime.InteropServices.ClassInterface((short)0)]
-    public class clsSendMailClass : _clsSendMail, clsSendMail, __clsSendMail_Event
+    public partial class clsSendMailClass : _clsSendMail, clsSendMail, __clsSendMail_Event
     {
         /// <summary>
         /// An extern InternalCall method has no managed body, and the runtime routes each call to

@@ -330,7 +330,7 @@ namespace CalmeZa
 	[ComImport]
 	[Guid("54D7F66C-3094-40F6-ABCB-694794400AAD")]
 	[TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FDual)]
-	public interface ITuner
+	public partial interface ITuner
 	{
 		[DispId(2)]
 		[MethodImpl(MethodImplOptions.InternalCall)]
@@ -377,7 +377,7 @@ namespace CalmeZa
 	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	[Guid("EEBC6859-7D54-469F-82F9-563F7CC318F9")]
 	[ComSourceInterfaces("CalmeZa._ITunerEvents\0\0")]
-	public class TunerClass : ITuner, Tuner, _ITunerEvents_Event, IProxy_ITunerEvents
+	public partial class TunerClass : ITuner, Tuner, _ITunerEvents_Event, IProxy_ITunerEvents
 	{
 		/// <summary>
 		/// Each extern member forwards to the COM object, with DispId values mirroring those of
@@ -451,12 +451,12 @@ namespace CalmeZa
 	/// callback.
 	/// </summary>
 	[ComVisibleAttribute(false)]
-	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	//[TypeLibType(TypeLibTypeFlags.FHidden)]
 	public delegate void _ITunerEvents_OnEndPrintEventHandler(int cookie);
 	[ComVisibleAttribute(false)]
-	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	//[TypeLibType(TypeLibTypeFlags.FHidden)]
 	public delegate void _ITunerEvents_OnQuerySettingsEventHandler(int cookie);
 	[ComVisibleAttribute(false)]
-	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	//[TypeLibType(TypeLibTypeFlags.FHidden)]
 	public delegate void _ITunerEvents_OnStartPrintEventHandler(int cookie);
 }

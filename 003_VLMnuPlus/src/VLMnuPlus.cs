@@ -282,7 +282,7 @@ namespace VLMnuPlus {
     [System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None)]
     [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(32)))]
     [System.Runtime.InteropServices.ComSourceInterfacesAttribute("VLMnuPlus.__VLMenuPlus\0\0")]
-    public class VLMenuPlusClass : _VLMenuPlus, VLMenuPlus, __VLMenuPlus_Event, _cSubclassListener {
+    public partial class VLMenuPlusClass : _VLMenuPlus, VLMenuPlus, __VLMenuPlus_Event, _cSubclassListener {
 
         /// <summary>
         /// Every method in this class is virtual extern with InternalCall, so the body runs in the

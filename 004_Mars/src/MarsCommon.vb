@@ -106,7 +106,7 @@ ErrorHandler:
 
         For i = 1 To Len(EncText)
             ct = Mid$(EncText, i, 1)
-            Dec = Dec & Chr$(Asc(ct) Xor Key)
+            Dec = Dec & Chr(Asc(ct) Xor Key)
         Next i
 
 
@@ -146,7 +146,7 @@ ErrorHandler:
 
         For i = 1 To Len(PlainText)
             p = Mid$(PlainText, i, 1)
-            Enc = Enc & Chr$(Asc(p) Xor Key)
+            Enc = Enc & Chr(Asc(p) Xor Key)
         Next i
 
         Encrypt = Enc

@@ -80,6 +80,7 @@ Module MarsGlobal
         ENTERPRISEPRO = 6
         ENTERPRISEPROPLUS = 7
         CORPORATE = 8
+        DEMO = 0
     End Enum
 
     Public gCon As ADODB.Connection
@@ -435,16 +436,16 @@ Module MarsGlobal
                 MailType = gMailType.MARSMAIL
         End Select
 
-        ' The path is lowercased before the replacement, so C:\Tools\MARS.exe gives
-        ' c:\tools\marslive.dat. Replace matches only the lowercase file name "mars.exe".
-        Dim sDataFile As String = Application.ExecutablePath.ToLower.Replace("mars.exe", "marslive.dat")
+        ' The folder keeps its case, so C:\Tools\mars.exe gives C:\Tools\marslive.dat. Replace
+        ' matches only the lowercase file name "mars.exe".
+        Dim sDataFile As String = Application.ExecutablePath.Replace("mars.exe", "marslive.dat")
 
         sCon = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sDataFile & ";" & _
                     "Persist Security Info=False"
 
-        ' Gives c:\tools\ for the same example. Every later path is built by plain concatenation
+        ' Gives C:\Tools\ for the same example. Every later path is built by plain concatenation
         ' onto this value.
-        sAppPath = Application.ExecutablePath.ToLower.Replace("mars.exe", "")
+        sAppPath = Application.ExecutablePath.Replace("mars.exe", "")
 
         If sAppPath.Substring(sAppPath.Length - 1, 1) <> "\" Then _
         sAppPath &= "\"

@@ -63,17 +63,17 @@ Public Class clsMarsData
     End Function
 
     ''' <summary>
-    ''' Both paths are made by replacing mars.exe inside the lower-cased executable path, so the
+    ''' Both paths are made by replacing mars.exe inside the executable path, so the
     ''' template and the live database sit beside the executable. The template is copied only when
     ''' no live file exists, which keeps existing data.
     ''' </summary>
     Public Sub _CreateDB()
         'create the database if it does not exist
 
-        If IO.File.Exists(Application.ExecutablePath.ToLower.Replace("mars.exe", "marslive.dat")) = False Then
+        If IO.File.Exists(Application.ExecutablePath.Replace("mars.exe", "marslive.dat")) = False Then
 
-            IO.File.Copy(Application.ExecutablePath.ToLower.Replace("mars.exe", "mars.dat"), _
-                Application.ExecutablePath.ToLower.Replace("mars.exe", "marslive.dat"))
+            IO.File.Copy(Application.ExecutablePath.Replace("mars.exe", "mars.dat"), _
+                Application.ExecutablePath.Replace("mars.exe", "marslive.dat"))
 
         End If
 

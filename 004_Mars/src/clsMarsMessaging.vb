@@ -64,14 +64,14 @@ Partial Public Class clsMarsMessaging
         Dim sType, bMAPIPassword, sMAPIProfile, sMAPIServer As String
 
 
-        sMAPIProfile = oUI._ReadRegistry(Registry.LocalMachine, sKey, "MarsService")
-        sMAPIProfile = oUI._ReadRegistry(Registry.LocalMachine, sKey, "MAPIProfile")
+        sMAPIProfile = oUI._ReadRegistry(Registry.LocalMachine, sKey, "MarsService", "")
+        sMAPIProfile = oUI._ReadRegistry(Registry.LocalMachine, sKey, "MAPIProfile", "")
         ' All settings come from the key held in sKey; the password is kept encrypted there and
         ' decrypted before use.
-        bMAPIPassword = oSec._Decrypt(oUI._ReadRegistry(Registry.LocalMachine, sKey, "MAPIPassword"))
-        sType = oUI._ReadRegistry(Registry.LocalMachine, sKey, "MAPIType")
-        sMAPIAlias = oUI._ReadRegistry(Registry.LocalMachine, sKey, "MAPIAlias")
-        sMAPIServer = oUI._ReadRegistry(Registry.LocalMachine, sKey, "MAPIServer")
+        bMAPIPassword = oSec._Decrypt(oUI._ReadRegistry(Registry.LocalMachine, sKey, "MAPIPassword", ""))
+        sType = oUI._ReadRegistry(Registry.LocalMachine, sKey, "MAPIType", "")
+        sMAPIAlias = oUI._ReadRegistry(Registry.LocalMachine, sKey, "MAPIAlias", "")
+        sMAPIServer = oUI._ReadRegistry(Registry.LocalMachine, sKey, "MAPIServer", "")
 
 
         oSession = New MAPI.SessionClass
@@ -205,6 +205,87 @@ error1:
         End If
     End Function
 
+    ''' <summary>
+    ''' Sends one message through the vbSendMail component with the SMTP settings saved by Options.
+    ''' The arguments are those of SendMAPI, plus IncludeGraphs and MailFormat ("HTML" sends the
+    ''' body as HTML). Success writes an EmailLog row and returns True. A failure returns False,
+    ''' fills gErrorDesc and gErrorNumber and, when LogFailure is True, stores the call in SendWait.
+    ''' </summary>
+    Public Function SendSMTP(ByVal Addresses As String, _
+                        ByVal Subject As String, _
+                        ByVal Body As String, _
+                        ByVal SendType As String, _
+                        Optional ByVal Attach As String = "", _
+                        Optional ByVal Numattach As Integer = 0, _
+                        Optional ByVal Extras As String = "", _
+                        Optional ByVal SendCC As String = "", _
+                        Optional ByVal SendBCC As String = "", _
+                        Optional ByVal sName As String = "", _
+                        Optional ByVal InBody As Boolean = False, _
+                        Optional ByVal sFormat As String = "", _
+                        Optional ByVal LogFailure As Boolean = True, _
+                        Optional ByVal IncludeGraphs As Boolean = True, _
+                        Optional ByVal MailFormat As String = "TEXT") As Boolean
+        Dim sFiles As String = ""
+        Dim sUserID As String = oUI._ReadRegistry(Registry.LocalMachine, sKey, "SMTPUserID", "")
+
+        Try
+            sSMTPErr = ""
+            oSMTP = CreateObject("vbSendMail.clsSendMail")
+
+            ' Same attachments as SendMAPI: the one report for "Single", every report file for
+            ' "Package", then the extra paths.
+            If SendType = "Single" And Attach <> "" Then
+                sFiles = Attach & ";"
+            ElseIf SendType = "Package" And Not rptFileNames Is Nothing Then
+                For Each s As String In rptFileNames
+                    If s.Length > 0 Then sFiles &= s & ";"
+                Next
+            End If
+
+            If Extras <> "" Then sFiles &= Extras
+
+            With oSMTP
+                .set_SMTPHost(CStr(oUI._ReadRegistry(Registry.LocalMachine, sKey, "SMTPServer", "")))
+                .from = oUI._ReadRegistry(Registry.LocalMachine, sKey, "SMTPSenderAddress", "")
+                .FromDisplayName = oUI._ReadRegistry(Registry.LocalMachine, sKey, "SMTPSenderName", "")
+                .ConnectTimeout = oUI._ReadRegistry(Registry.LocalMachine, sKey, "SMTPTimeout", 30)
+                .Delimiter = ";"
+                .Recipient = Addresses
+                .CcRecipient = SendCC
+                .BccRecipient = SendBCC
+                .Subject = Subject
+                .Message = Body
+                .AsHTML = (MailFormat.ToUpper = "HTML")
+                .Attachment = sFiles
+
+                If sUserID.Length > 0 Then
+                    .UseAuthentication = True
+                    .Username = sUserID
+                    .Password = oSec._Decrypt(oUI._ReadRegistry(Registry.LocalMachine, sKey, "SMTPPassword", ""))
+                End If
+
+                .Send()
+            End With
+
+            If sSMTPErr.Length > 0 Then Throw New Exception(sSMTPErr)
+
+            SendSMTP = True
+
+            EmailLog(Addresses, Subject, sName)
+        Catch ex As Exception
+            SendSMTP = False
+
+            If LogFailure = True Then
+                AddToMailQueue(Addresses, Subject, Body, SendType, Attach, Numattach, Extras, SendCC, SendBCC, sName, InBody, sFormat, ex.Message)
+            End If
+
+            gErrorDesc = "Report(s) were " & _
+            "produced successfully but email failed with the following error: " & ex.Message
+            gErrorNumber = Err.Number
+        End Try
+    End Function
+
     Public Function FTPReport(ByVal sServerName As String, ByVal sUserID As String, ByVal sPassword As String, ByVal sFilename As String, ByVal sPath As String, ByVal sTitle As String) As Boolean
         Dim oFTP As New NIBLACK.ASPFTP
 
@@ -250,7 +331,7 @@ error1:
     ''' <summary>
     ''' Raised by oSMTP; the explanation is kept in sSMTPErr for later reading.
     ''' </summary>
-    Private Sub oSMTP_SendFailed(ByRef Explanation As String)
+    Private Sub oSMTP_SendFailed(ByRef Explanation As String) Handles oSMTP.SendFailed
         sSMTPErr = Explanation
     End Sub
 
@@ -280,8 +361,8 @@ error1:
         Const MAPI_E_NETWORK_FAILURE = &H80040116
         Const INSUFFICIENT_RESOURCES = &H8007000E
 
-        sProfile = oUI._ReadRegistry(Registry.LocalMachine, "Software\SelreTor\" & Application.ProductName, "MAPIProfile")
-        sPassword = oSec._Decrypt(oUI._ReadRegistry(Registry.LocalMachine, "Software\SelreTor\" & Application.ProductName, "MAPIPassword"))
+        sProfile = oUI._ReadRegistry(Registry.LocalMachine, "Software\SelreTor\" & Application.ProductName, "MAPIProfile", "")
+        sPassword = oSec._Decrypt(oUI._ReadRegistry(Registry.LocalMachine, "Software\SelreTor\" & Application.ProductName, "MAPIPassword", ""))
 
         'logon to a new mapi session
         oSession = CreateObject("MAPI.Session")

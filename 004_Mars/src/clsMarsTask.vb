@@ -231,9 +231,9 @@ Public Class clsMarsTask
                     ' MailType is a shared setting. A mail type other than MAPI, SMTP or MARSMAIL
                     ' sends nothing.
                     If MailType = gMailType.MAPI Then
-                        oMsg.SendMAPI(sSendTo, sSubject, sMsg, , , , oRs("filelist").Value, sCC, sBCC, , , , True)
+                        oMsg.SendMAPI(sSendTo, sSubject, sMsg, "", , , oRs("filelist").Value, sCC, sBCC, , , , True)
                     ElseIf MailType = gMailType.SMTP Or MailType = gMailType.MARSMAIL Then
-                        oMsg.SendSMTP(sSendTo, sSubject, sMsg, , , , oRs("filelist").Value, sCC, sBCC, , , , True, True, sFrom)
+                        oMsg.SendSMTP(sSendTo, sSubject, sMsg, "", , , oRs("filelist").Value, sCC, sBCC, , , , True, True, sFrom)
                     End If
 
                 Case "createfolder"

@@ -358,7 +358,7 @@ Public Class frmAddressBook
                 Dim sVals As String
 
                 '//check for duplicates
-                If oContactData._IsDuplicate("ContactAttr", "ContactName", Name) = True Then
+                If oContactData._IsDuplicate("ContactAttr", "ContactName", Name, False) = True Then
                     ' Repeats until the name is settled. Yes deletes the existing ContactAttr row
                     ' of that name and keeps the name. No asks for a new name and asks again if
                     ' that name is also taken. Cancel or an empty new name skips to the next row.
@@ -374,7 +374,7 @@ Public Class frmAddressBook
 
                                 If Name.Length = 0 Then Continue For
 
-                                If oContactData._IsDuplicate("ContactAttr", "ContactName", Name) = True Then
+                                If oContactData._IsDuplicate("ContactAttr", "ContactName", Name, False) = True Then
                                     Continue Do
                                 End If
                             Case Windows.Forms.DialogResult.Cancel

@@ -35,13 +35,13 @@ Public Class frmTaskSetKey
                 sCurKey = sCurKey.Replace("hkey_local_machine\", String.Empty)
 
                 txtValue.Text = oUI._ReadRegistry(Microsoft.Win32.Registry.LocalMachine, _
-                    sCurKey, cmbKey.Text)
+                    sCurKey, cmbKey.Text, "")
             Case "hkey_current_user"
                 sCurKey = ucReg.lblPath.Text.ToLower
                 sCurKey = sCurKey.Replace("hkey_current_user\", String.Empty)
 
                 txtValue.Text = oUI._ReadRegistry(Microsoft.Win32.Registry.CurrentUser, _
-                    sCurKey, cmbKey.Text)
+                    sCurKey, cmbKey.Text, "")
         End Select
 
         ' Clears the mark cmdOK_Click puts on cmbKey when no value name was given.

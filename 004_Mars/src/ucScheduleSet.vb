@@ -16,6 +16,10 @@ Public Class ucScheduleSet
     ''' before those buttons are used.
     ''' </summary>
     Public ScheduleID As Integer = 99999
+    ''' <summary>
+    ''' Set by the wizard once its schedule has been saved.
+    ''' </summary>
+    Public IsValidWizard As Boolean = False
 
 #Region " Windows Form Designer generated code "
 
