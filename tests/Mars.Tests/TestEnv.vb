@@ -1,0 +1,69 @@
+Imports System.IO
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Sets the program up as Main leaves it after the edition check, on a fresh copy of the
+''' repository template, and answers the dialogs a job opens.
+''' </summary>
+Friend Module TestEnv
+    Public ReadOnly Property Template As String
+        Get
+            Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "mars.dat")
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' A new folder holding marslive.dat, opened as the repository; returns the folder.
+    ''' </summary>
+    Public Function NewRepository(Optional ByVal sRole As String = "Administrator") As String
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), "mars-test-" & Guid.NewGuid.ToString("N"))
+        Dim oData As New clsMarsData
+
+        Directory.CreateDirectory(sDir)
+        File.Copy(Template, Path.Combine(sDir, "marslive.dat"))
+        sAppPath = sDir & "/"
+        sCon = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sDir & "/marslive.dat;Persist Security Info=False"
+        gnEdition = gEdition.CORPORATE
+        gsEdition = "Corporate"
+        gUser = "tester"
+        gRole = sRole
+        gVisible = False
+        oData._CloseMainDataConnection()
+        oData._OpenMainDataConnection()
+        Return sDir
+    End Function
+
+    ''' <summary>
+    ''' The first column of the first row a query on the repository returns, or Nothing.
+    ''' </summary>
+    Public Function Scalar(ByVal sSQL As String) As Object
+        Dim oRs As ADODB.Recordset = New clsMarsData()._GetData(sSQL)
+
+        If oRs Is Nothing OrElse oRs.EOF Then Return Nothing
+        Scalar = oRs(0).Value
+        oRs.Close()
+    End Function
+
+    ''' <summary>
+    ''' Runs a job that opens modal dialogs, closing each one as it appears with the given answer.
+    ''' </summary>
+    Public Sub Answering(ByVal job As Action, Optional ByVal answer As DialogResult = DialogResult.OK)
+        Dim oTimer As New Timer With {.Interval = 300}
+
+        AddHandler oTimer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                        If f.Modal Then
+                                            f.DialogResult = answer
+                                            f.Close()
+                                        End If
+                                    Next
+                                End Sub
+        oTimer.Start()
+        Try
+            job()
+        Finally
+            oTimer.Stop()
+        End Try
+    End Sub
+End Module
