@@ -1,20 +1,10 @@
 Imports System.IO
-Imports System.Reflection
 
 ''' <summary>
 ''' The repository jobs (S1-S4) and the Jet rules the scheduler and the desktop rest on.
 ''' </summary>
 Public Class DataTests
     Private ReadOnly oData As New clsMarsData
-
-    ''' <summary>
-    ''' Sends a menu command to frmMain as its bar does, by the item's text.
-    ''' </summary>
-    Friend Shared Sub MainCommand(ByVal oMain As frmMain, ByVal sText As String)
-        Dim oItem As New DevComponents.DotNetBar.ButtonItem With {.Text = sText}
-
-        GetType(frmMain).GetMethod("DotNetBarManager1_ItemClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(oMain, New Object() {oItem, EventArgs.Empty})
-    End Sub
 
     <Fact>
     Public Sub TemplateHoldsEveryTableAndTheBuiltInUser()

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -44,6 +45,15 @@ Friend Module TestEnv
         Scalar = oRs(0).Value
         oRs.Close()
     End Function
+
+    ''' <summary>
+    ''' Sends a menu command to frmMain as its bar does, by the item's text.
+    ''' </summary>
+    Public Sub MainCommand(ByVal oMain As frmMain, ByVal sText As String)
+        Dim oItem As New DevComponents.DotNetBar.ButtonItem With {.Text = sText}
+
+        GetType(frmMain).GetMethod("DotNetBarManager1_ItemClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(oMain, New Object() {oItem, EventArgs.Empty})
+    End Sub
 
     ''' <summary>
     ''' Runs a job that opens modal dialogs, closing each one as it appears with the given answer.
