@@ -9,7 +9,7 @@ Public Class AlertCustom
     End Sub
 
     Private Sub linkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        System.Diagnostics.Process.Start("http://www.devcomponents.com")
+        System.Diagnostics.Process.Start("xdg-open", "http://www.devcomponents.com")
     End Sub
 
 End Class

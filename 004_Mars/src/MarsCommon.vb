@@ -313,7 +313,7 @@ ErrorHandler:
 
 
         If ans = Windows.Forms.DialogResult.Yes Then
-            Process.Start("http://www.vendor.example/purchase_mars.htm")
+            Process.Start("xdg-open", "http://www.vendor.example/purchase_mars.htm")
         End If
     End Sub
 

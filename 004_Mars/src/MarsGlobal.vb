@@ -358,10 +358,6 @@ Module MarsGlobal
 
             End If
 
-            ' Runs after frmMain is constructed but before its message loop starts, so first-run
-            ' work can show busy progress before the main window appears.
-            _FirstRun()
-
             Application.Run(oMain)
 
             ' Application.Run returns only when the main form closes, so the connection is closed

@@ -636,7 +636,7 @@ L0:
             Do While oRs.EOF = False
 
                 oItem = olist.Items.Add(oRs.Fields("ReportTitle").Value, 1)
-                oItem.Tag = "PackedReport:" & oRs.Fields("ReportID").Value
+                oItem.Tag = "Packed Report:" & oRs.Fields("ReportID").Value
 
                 oRs.MoveNext()
             Loop

@@ -112,7 +112,7 @@ Public Class frmAbout
 
     Private Sub lblDaysLeft_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         'show the purchase online instruction page
-        Process.Start("http://www.selretor.com/purchase_mars.htm")
+        Process.Start("xdg-open", "http://www.selretor.com/purchase_mars.htm")
     End Sub
 
     Private Sub cmdApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdApply.Click

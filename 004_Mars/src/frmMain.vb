@@ -154,6 +154,10 @@ Partial Class frmMain
             o.ShowDialog()
 
         End If
+
+        ' The first-run installation comes after the check above (it clears FirstRun), and shows
+        ' its busy progress in this window's status bar.
+        _FirstRun()
     End Sub
 
     ''' <summary>
@@ -326,7 +330,7 @@ Partial Class frmMain
 
         Select Case item.Text.ToLower.Replace("&", "")
             Case "register mars"
-                Process.Start("http://www.selretor.example/mars/purchase/preregister.htm")
+                Process.Start("xdg-open", "http://www.selretor.example/mars/purchase/preregister.htm")
             ' Gets the parent ID from the selected tree node when that node is a folder, new
             ' folder or the desktop. Otherwise the user picks a parent through frmFolders.
             Case "folder"
@@ -590,12 +594,12 @@ Partial Class frmMain
             Case "mars help"
                 Try
                     ' Opens the help file through its file association. Any failure is ignored.
-                    Process.Start(sAppPath & "mars.chm")
+                    Process.Start("xdg-open", sAppPath & "mars.chm")
                 Catch
 
                 End Try
             Case "mars on the web"
-                Process.Start("http://www.selretor.example/products.htm")
+                Process.Start("xdg-open", "http://www.selretor.example/products.htm")
             Case "technical support"
                 ' RequestHelp opens the support form in Internet Explorer and fills in
                 ' registration details.
@@ -662,7 +666,7 @@ Partial Class frmMain
                 Try
                     Dim lic As New Process
                     ' Opens the license file through its file association. Errors are ignored.
-                    lic.Start(sAppPath & "license.rtf")
+                    lic.Start("xdg-open", sAppPath & "license.rtf")
                 Catch : End Try
         End Select
 

@@ -83,7 +83,7 @@ Public Class frmSplash
         (gnEdition = gEdition.DEMO Or gnEdition = gEdition.EVALUATION) Then
             If MessageBox.Show("You have not yet registered your evaluation edition.  Register now and get Free technical and pre-sales support", Application.ProductName, _
             MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = Windows.Forms.DialogResult.OK Then
-                System.Diagnostics.Process.Start("http://www.selretor.example/mars/purchase/preregister.htm")
+                System.Diagnostics.Process.Start("xdg-open", "http://www.selretor.example/mars/purchase/preregister.htm")
             End If
         End If
 
@@ -166,6 +166,6 @@ Public Class frmSplash
     End Sub
 
     Private Sub lblEval_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblEval.LinkClicked
-        Process.Start("http://www.selretor.example/purchase_mars.htm")
+        Process.Start("xdg-open", "http://www.selretor.example/purchase_mars.htm")
     End Sub
 End Class

@@ -19,7 +19,7 @@ Namespace Global.SHDocVw
         Public ReadOnly Property Document As Object = Nothing
 
         Public Sub Navigate(URL As String)
-            If Visible Then Process.Start(URL)
+            If Visible Then Process.Start("xdg-open", URL)
             Dim address As Object = URL
             RaiseEvent NavigateComplete2(Me, address)
         End Sub

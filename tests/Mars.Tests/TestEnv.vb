@@ -59,13 +59,21 @@ Friend Module TestEnv
     ''' Runs a job that opens modal dialogs, closing each one as it appears with the given answer.
     ''' </summary>
     Public Sub Answering(ByVal job As Action, Optional ByVal answer As DialogResult = DialogResult.OK)
+        Answering(job, Sub(f As Form) f.DialogResult = answer)
+    End Sub
+
+    ''' <summary>
+    ''' The same, letting fill() fill in each dialog (a name, a choice) before it closes with OK,
+    ''' unless fill() closed it already.
+    ''' </summary>
+    Public Sub Answering(ByVal job As Action, ByVal fill As Action(Of Form))
         Dim oTimer As New Timer With {.Interval = 300}
 
         AddHandler oTimer.Tick, Sub()
                                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                        If f.Modal Then
-                                            f.DialogResult = answer
-                                            f.Close()
+                                        If f.Modal And f.Visible Then
+                                            fill(f)
+                                            If f.Visible And f.DialogResult = DialogResult.None Then f.DialogResult = DialogResult.OK
                                         End If
                                     Next
                                 End Sub
