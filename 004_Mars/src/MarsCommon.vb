@@ -284,7 +284,7 @@ ErrorHandler:
         Dim oRs As ADODB.Recordset
         Dim nCount As Integer
 
-        SQL = "SELECT COUNT(*) FROM ReportAttr WHERE Status =1"
+        SQL = "SELECT COUNT(*) FROM ScheduleAttr WHERE Status =1"
 
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 

@@ -89,7 +89,7 @@ Public Class clsMarsSecurity
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
         If Not oRs Is Nothing AndAlso oRs.EOF = False Then
-            oPass = Decrypt(RemoveNull(oRs(0).Value), "<password-key>")
+            oPass = Decrypt(RemoveNull(oRs(0).Value), "<ENCRYPTION_KEY>")
 
             If oPass = sPassword Then
                 _ValidatePassword = True

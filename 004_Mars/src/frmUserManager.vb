@@ -47,7 +47,7 @@ Public Class frmUserManager
                         Me.txtFirstName.Text = oRs("firstname").Value
                         Me.txtLastName.Text = oRs("lastname").Value
                         Me.txtUserID.Text = oRs("userid").Value
-                        Me.txtPassword.Text = Decrypt(RemoveNull(oRs("password").Value), "DECRYPTION_KEY_PLACEHOLDER")
+                        Me.txtPassword.Text = Decrypt(RemoveNull(oRs("password").Value), "<ENCRYPTION_KEY>")
                         Me.cmbRole.Text = oRs("userrole").Value
                         Me.lblLastMod.Text = CType(oRs("lastmodby").Value & " " & Convert.ToString(oRs("lastmoddate").Value), String)
                     End If
@@ -107,7 +107,7 @@ Public Class frmUserManager
                 txt.Text = String.Empty
                 txt.ReadOnly = False
                 Me.cmbRole.Enabled = True
-                Me.cmbRole.Text = "Users"
+                Me.cmbRole.Text = "User"
             End If
         Next
 

@@ -81,7 +81,7 @@ CREATE TABLE ReportAttr (                         -- single reports (PackID = 0)
     SelectionFormula TEXT COLLATE NOCASE,         -- memo (SQL text)
     Owner           TEXT COLLATE NOCASE,
     Dynamic         INTEGER DEFAULT 0             -- 1 = data-driven report
-    -- NB: no Status column here (MarsCommon._CheckScheduleCount queries ReportAttr.Status;
+    -- NB: no Status column here (the Status of a schedule is in ScheduleAttr;
     --     adding it would make the unqualified Status in the smart-folder joins ambiguous)
 );
 
@@ -388,9 +388,8 @@ CREATE TABLE EmailLog (
 --  * No options rows: application options live in the registry (HKLM\Software\SelreTor\<product>).
 -- The only row the code clearly expects in the template is the built-in, hidden
 -- account 'MarsAdmin' (excluded by _CheckAdminExists, _ListUsers and frmUserManager).
--- Its password is unknown (the template is missing). An empty/NULL Password lets
--- 'MarsAdmin' log in with an empty password whatever key is chosen for
--- Encrypt/Decrypt (Decrypt("") = Nothing = ""). Replace '' by the XOR-encoded
--- password once the project fixes the key (see schema.md "MarsUsers").
+-- Its password is unknown (the template is missing). The empty Password lets
+-- 'MarsAdmin' log in with an empty password (Decrypt("") = Nothing = ""); the
+-- program offers no way to change it (the user manager hides the account).
 INSERT INTO MarsUsers (UserID, Password, FirstName, LastName, UserRole, LastModBy, LastModDate)
 VALUES ('MarsAdmin', '', 'MARS', 'Administrator', 'Administrator', 'MarsAdmin', '2000-01-01 00:00:00');
