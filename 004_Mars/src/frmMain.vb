@@ -399,7 +399,7 @@ Partial Class frmMain
                     ' Starts a new Mars.exe from sAppPath before this instance exits, so the
                     ' application comes back up as a separate process.
                     Dim oProcess As New Process
-                    oProcess.StartInfo.FileName = sAppPath & "Mars.exe"
+                    oProcess.StartInfo.FileName = sAppPath & "mars.exe"
                     oProcess.Start()
                     Try
                         oWindow(nWindowCurrent).SaveColumnData()

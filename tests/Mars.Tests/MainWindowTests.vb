@@ -282,6 +282,36 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub BusyProgressDrivesTheStatusBar()
+        OpenMain()
+        gVisible = True
+        Dim oUI As New clsMarsUI
+
+        oUI._BusyProgress(40, "Exporting...")
+        Assert.Equal("Exporting...", oMain.DotNetBarManager1.GetItem("label105").Text)
+        Assert.Equal(40, CType(oMain.DotNetBarManager1.GetItem("item_116"), DevComponents.DotNetBar.ProgressBarItem).Value)
+        Assert.True(oMain.DotNetBarManager1.GetItem("item_264").Enabled)
+
+        oUI._BusyProgress(100, "Ready", True)
+        Assert.Equal("Status Ready", oMain.DotNetBarManager1.GetItem("label105").Text)
+        Assert.False(oMain.DotNetBarManager1.GetItem("item_264").Enabled)
+        gVisible = False
+    End Sub
+
+    <Fact>
+    Public Sub LogoutStartsTheProgramAgainAndExitKeepsTheColumns()
+        sAppPath = AppDomain.CurrentDomain.BaseDirectory & "/"
+        Registry.LocalMachine.CreateSubKey(sKey).SetValue("WindowViewStyle", "Details")
+        Dim oWin As frmWindow = OpenMain()
+        oWin.lsvWindow.Columns(0).Width = 77
+
+        Answering(Sub() MainCommand(oMain, "&Logout"), DialogResult.Yes)
+
+        Assert.Equal("77,", CStr(Registry.LocalMachine.OpenSubKey(sKey).GetValue("ColumnWidths")).Split(","c)(0) & ",")
+        Assert.True(Process.Start("pkill", "-f mars.exe").WaitForExit(5000))
+    End Sub
+
+    <Fact>
     Public Sub SortsColumnsAndKeepsTheirWidths()
         AddItems()
         Registry.LocalMachine.CreateSubKey(sKey).SetValue("WindowViewStyle", "Details")
