@@ -4,9 +4,9 @@
 ''' enables the host's cmdApply button if the host has assigned one, so the panel also works with no
 ''' apply button. The database path runs through cmdBuild, which passes the DSN, user, password and
 ''' query out and back as a pipe-joined string, and through cmdParse, which runs the query once and
-''' records the outcome in SQLValid. Process and window lists are refilled from the running
-''' processes each time their drop-downs open, and cmdTest only logs in to the POP3 server and
-''' disconnects.
+''' records the outcome in SQLValid. The process and window lists are refilled from the running
+''' processes and the X display's windows each time their drop-downs open, and cmdTest only logs
+''' in to the POP3 server and disconnects.
 ''' </summary>
 Public Class ucEvents
 
@@ -129,11 +129,10 @@ Public Class ucEvents
 
         Me.cmbWindowName.Items.Clear()
 
-        ' Only processes with a non-empty main window title are listed, and they are listed by
-        ' title rather than by process name.
-        For Each prx As Process In Process.GetProcesses
-            If prx.MainWindowTitle.Length > 0 Then
-                Me.cmbWindowName.Items.Add(prx.MainWindowTitle)
+        ' Only windows with a non-empty title are listed.
+        For Each sTitle As String In clsMarsEvent.WindowTitles()
+            If sTitle.Length > 0 Then
+                Me.cmbWindowName.Items.Add(sTitle)
             End If
         Next
 

@@ -148,9 +148,8 @@ Public Class clsMarsEvent
                         If (Date.Compare(fileMod, dateMod) <> 0) = fireWhen Then
                             fire = True
                         End If
-                    ' Search1 holds server|user|password and Search2 holds the query. The
-                    ' event fires when EOF equals FireWhen, so with FireWhen True it fires
-                    ' when the query returns no rows.
+                    ' Search1 holds server|user|password and Search2 holds the query. With
+                    ' FireWhen True the event fires when the query returns rows.
                     Case "database record exists"
                         Dim server, userID, password As String
                         Dim oCon As ADODB.Connection
@@ -170,21 +169,21 @@ Public Class clsMarsEvent
                         oRs1.Open(search2, oCon, ADODB.CursorTypeEnum.adOpenForwardOnly, _
                         ADODB.LockTypeEnum.adLockReadOnly)
 
-                        If oRs1.EOF = fireWhen Then
+                        If oRs1.EOF <> fireWhen Then
                             fire = True
                         End If
 
                         oRs1.Close()
-                    ' The case-insensitive title match stops at the first process that gives
-                    ' the wanted result. With FireWhen False, any titled window lacking
-                    ' Search1 fires the event.
+                    ' The case-insensitive title match stops at the first window holding
+                    ' Search1. With FireWhen False the event fires when no window holds it.
                     Case "window is present"
                         search1 = oRs.Fields("search1").Value
+                        fire = Not fireWhen
 
-                        For Each prc As Process In Process.GetProcesses
-                            If prc.MainWindowTitle.Length > 0 Then
-                                If (prc.MainWindowTitle.ToLower.IndexOf(search1.ToLower) > -1) = fireWhen Then
-                                    fire = True
+                        For Each sTitle As String In WindowTitles()
+                            If sTitle.Length > 0 Then
+                                If sTitle.ToLower.IndexOf(search1.ToLower) > -1 Then
+                                    fire = fireWhen
 
                                     Exit For
                                 End If
@@ -195,11 +194,12 @@ Public Class clsMarsEvent
                     Case "process exists"
 
                         search1 = oRs.Fields("search1").Value
+                        fire = Not fireWhen
 
                         For Each prc As Process In Process.GetProcesses
                             If prc.ProcessName.Length > 0 Then
-                                If (prc.ProcessName.ToLower.IndexOf(search1.ToLower) > -1) = fireWhen Then
-                                    fire = True
+                                If prc.ProcessName.ToLower.IndexOf(search1.ToLower) > -1 Then
+                                    fire = fireWhen
 
                                     Exit For
                                 End If
@@ -243,7 +243,7 @@ Public Class clsMarsEvent
                     ' Only file-modified events write the checked write time back to
                     ' ModDateTime, and they do so whatever the schedule result. The same
                     ' change therefore compares equal on the next pass.
-                    If eventType = "file has been modified" Then
+                    If eventType.ToLower = "file has been modified" Then
 
                         blah = ExecuteSchedule(eventID)
 
@@ -305,9 +305,7 @@ Public Class clsMarsEvent
                 Select Case ScheduleType.ToLower
                     Case "report"
                         Success = oRep._RunSingleSchedule(ScheduleID, False)
-                    ' The type string "packge" is matched exactly as written here; no other
-                    ' spelling reaches the package runner.
-                    Case "packge"
+                    Case "package"
                         Success = oRep._RunPackageSchedule(ScheduleID, False)
                     Case "automation"
                         ' Automation schedules are counted as successful before they run;
@@ -453,5 +451,49 @@ Public Class clsMarsEvent
             ' With no event types, Nodes(0) throws, and the empty Catch leaves the tree empty.
             oTree.Nodes(0).Expand()
         Catch : End Try
+    End Sub
+
+    Private Declare Function XOpenDisplay Lib "libX11" (ByVal sName As IntPtr) As IntPtr
+    Private Declare Function XDefaultRootWindow Lib "libX11" (ByVal hDisplay As IntPtr) As IntPtr
+    Private Declare Function XQueryTree Lib "libX11" (ByVal hDisplay As IntPtr, ByVal hWnd As IntPtr, ByRef hRoot As IntPtr, ByRef hParent As IntPtr, ByRef pChildren As IntPtr, ByRef nChildren As Integer) As Integer
+    Private Declare Function XFetchName Lib "libX11" (ByVal hDisplay As IntPtr, ByVal hWnd As IntPtr, ByRef pName As IntPtr) As Integer
+    Private Declare Function XFree Lib "libX11" (ByVal pData As IntPtr) As Integer
+    Private Declare Function XCloseDisplay Lib "libX11" (ByVal hDisplay As IntPtr) As Integer
+
+    ''' <summary>
+    ''' The titles of the windows on the X display (Mono gives no process a main-window title);
+    ''' none when there is no display.
+    ''' </summary>
+    Public Shared Function WindowTitles() As List(Of String)
+        Dim oTitles As New List(Of String)
+        Dim hDisplay As IntPtr = XOpenDisplay(IntPtr.Zero)
+
+        If hDisplay = IntPtr.Zero Then Return oTitles
+
+        AddWindowTitles(hDisplay, XDefaultRootWindow(hDisplay), oTitles)
+        XCloseDisplay(hDisplay)
+
+        Return oTitles
+    End Function
+
+    Private Shared Sub AddWindowTitles(ByVal hDisplay As IntPtr, ByVal hWnd As IntPtr, ByVal oTitles As List(Of String))
+        Dim hRoot, hParent, pChildren, pName As IntPtr
+        Dim nChildren As Integer
+
+        If XFetchName(hDisplay, hWnd, pName) <> 0 Then
+            oTitles.Add(Runtime.InteropServices.Marshal.PtrToStringAnsi(pName))
+            XFree(pName)
+        End If
+
+        If XQueryTree(hDisplay, hWnd, hRoot, hParent, pChildren, nChildren) = 0 Or nChildren = 0 Then Return
+
+        Dim hChildren(nChildren - 1) As IntPtr
+
+        Runtime.InteropServices.Marshal.Copy(pChildren, hChildren, 0, nChildren)
+        XFree(pChildren)
+
+        For Each hChild As IntPtr In hChildren
+            AddWindowTitles(hDisplay, hChild, oTitles)
+        Next
     End Sub
 End Class
