@@ -61,7 +61,7 @@ Public Class frmEventWizard
         lblStep.Font = New Font(Me.Font, FontStyle.Bold)
         Me.Controls.Add(lblStep)
         For Each p As Panel In Steps
-            p.SetBounds(0, 32, 440, 350)
+            p.SetBounds(0, 32, 464, 350)
             Me.Controls.Add(p)
         Next
         cmdBack.Text = "< &Back"
@@ -71,11 +71,11 @@ Public Class frmEventWizard
         cmdBack.SetBounds(112, 390, 75, 23)
         cmdNext.SetBounds(192, 390, 75, 23)
         cmdFinish.SetBounds(192, 390, 75, 23)
-        cmdCancel.SetBounds(352, 390, 75, 23)
+        cmdCancel.SetBounds(376, 390, 75, 23)
         Me.Controls.AddRange(New Control() {cmdBack, cmdNext, cmdFinish, cmdCancel})
         Me.FormBorderStyle = FormBorderStyle.FixedDialog
         Me.StartPosition = FormStartPosition.CenterParent
-        Me.ClientSize = New Size(440, 422)
+        Me.ClientSize = New Size(464, 422)
         Me.Text = "Event-Based Schedule Wizard"
     End Sub
 
@@ -201,46 +201,43 @@ Public Class frmEventWizard
     Private Sub cmdFinish_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFinish.Click
         Dim nEventID As Integer = oData._CreateDataID()
         Dim sCols As String = "EventID,EventName,Parent,EventType,Status,FireWhen,Description,KeyWord,Owner"
-        Dim sVals As String
+        Dim oVals As New List(Of Object) From {nEventID, txtName.Text, CInt(txtFolder.Tag), UcEvents.cmbcondition.Text, _
+        Convert.ToInt32(chkStatus.Checked), IIf(UcEvents.cmbValue.Text = "TRUE", 1, 0), txtDesc.Text, txtKeyWord.Text, gUser}
         Dim nCount As Integer = 1
 
-        sVals = nEventID & ",'" & SQLPrepare(txtName.Text) & "'," & txtFolder.Tag & ",'" & _
-        SQLPrepare(UcEvents.cmbcondition.Text) & "'," & Convert.ToInt32(chkStatus.Checked) & "," & _
-        IIf(UcEvents.cmbValue.Text = "TRUE", 1, 0) & ",'" & SQLPrepare(txtDesc.Text) & "','" & _
-        SQLPrepare(txtKeyWord.Text) & "','" & SQLPrepare(gUser) & "'"
-
+        ' A modified-file event starts from the file's write time now, which RunEvents compares with.
         With UcEvents
             Select Case .cmbcondition.Text.ToLower
-                Case "file exists", "file has been modified"
+                Case "file exists"
                     sCols &= ",FilePath"
-                    sVals &= ",'" & SQLPrepare(IIf(.cmbcondition.Text.ToLower = "file exists", .txtPath.Text, .txtModPath.Text)) & "'"
+                    oVals.Add(.txtPath.Text)
+                Case "file has been modified"
+                    sCols &= ",FilePath,ModDateTime"
+                    oVals.AddRange({.txtModPath.Text, IO.File.GetLastWriteTime(.txtModPath.Text)})
                 Case "window is present"
                     sCols &= ",Search1"
-                    sVals &= ",'" & SQLPrepare(.cmbWindowName.Text) & "'"
+                    oVals.Add(.cmbWindowName.Text)
                 Case "process exists"
                     sCols &= ",Search1"
-                    sVals &= ",'" & SQLPrepare(.cmbProcess.Text) & "'"
+                    oVals.Add(.cmbProcess.Text)
                 Case "database record exists"
                     sCols &= ",Search1,Search2"
-                    sVals &= ",'" & SQLPrepare(.UcDSN.cmbDSN.Text & "|" & .UcDSN.txtUserID.Text & "|" & .UcDSN.txtPassword.Text & "|") & _
-                    "','" & SQLPrepare(.txtQuery.Text) & "'"
+                    oVals.AddRange({.UcDSN.cmbDSN.Text & "|" & .UcDSN.txtUserID.Text & "|" & .UcDSN.txtPassword.Text & "|", .txtQuery.Text})
                 Case "unread email is present"
                     sCols &= ",Search1,Search2,PopServer,PopUserID,PopPassword,PopRemove"
-                    sVals &= ",'" & SQLPrepare(.txtSubject.Text) & "','" & SQLPrepare(.txtMessage.Text) & "','" & _
-                    SQLPrepare(.txtServer.Text) & "','" & SQLPrepare(.txtUserID.Text) & "','" & _
-                    SQLPrepare(.txtPassword.Text) & "'," & Convert.ToInt32(.chkRemove.Checked)
+                    oVals.AddRange({.txtSubject.Text, .txtMessage.Text, .txtServer.Text, .txtUserID.Text, .txtPassword.Text, Convert.ToInt32(.chkRemove.Checked)})
             End Select
         End With
 
-        If oData._WriteData("INSERT INTO EventAttr (" & sCols & ") VALUES (" & sVals & ")") = False Then Exit Sub
+        If Execute("INSERT INTO EventAttr (" & sCols & ") VALUES (" & String.Join(",", Enumerable.Repeat("?", oVals.Count)) & ")", oVals.ToArray) = False Then Exit Sub
 
         For Each oItem As ListViewItem In lsvSchedules.Items
-            oData._WriteData("INSERT INTO EventSchedule (ID,EventID,ScheduleID,ScheduleType) VALUES (" & _
-            oData._CreateDataID + nCount & "," & nEventID & "," & oItem.Tag.Split(":")(1) & ",'" & oItem.Tag.Split(":")(0) & "')")
+            Execute("INSERT INTO EventSchedule (ID,EventID,ScheduleID,ScheduleType) VALUES (?,?,?,?)", _
+            oData._CreateDataID + nCount, nEventID, CInt(oItem.Tag.Split(":")(1)), oItem.Tag.Split(":")(0))
             nCount += 1
         Next
 
-        oData._WriteData("UPDATE Tasks SET ScheduleID = " & nEventID & " WHERE ScheduleID = 99999")
+        Execute("UPDATE Tasks SET ScheduleID = ? WHERE ScheduleID = 99999", nEventID)
 
         If gRole.ToLower <> "administrator" Then
             Dim oUser As New clsMarsUsers
@@ -252,6 +249,29 @@ Public Class frmEventWizard
         Dim oUI As New clsMarsUI
         oUI._RefreshView(oWindow(nWindowCurrent))
     End Sub
+
+    ''' <summary>
+    ''' Runs one statement with the values bound to its ? marks in order; an error is logged as
+    ''' _WriteData does and gives False.
+    ''' </summary>
+    Private Function Execute(ByVal sSQL As String, ByVal ParamArray oVals() As Object) As Boolean
+        Dim cmd As New ADODB.Command
+
+        cmd.ActiveConnection = gCon
+        cmd.CommandText = sSQL
+
+        For Each oVal As Object In oVals
+            cmd.Parameters.Append(cmd.CreateParameter(, , , , oVal))
+        Next
+
+        Try
+            cmd.Execute()
+            Return True
+        Catch ex As Exception
+            _ErrorHandle(ex.Message, Err.Number, "frmEventWizard.Execute", 0)
+            Return False
+        End Try
+    End Function
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         oData._CleanDB()
