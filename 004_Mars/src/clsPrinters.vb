@@ -1,6 +1,6 @@
 Imports System.Windows.Forms
 Imports Microsoft.Win32
-Imports System.Management
+Imports Printers
 
 Public Class clsPrinters
     ''' <summary>

@@ -1,6 +1,7 @@
 ' Stand-in for Microsoft Access automation (the Access object library): Application, Reports, Report and the Ac* enums.
 ' MS Access is a host program; this plain stand-in works on the SQLite file that stands for the .mdb
-' (its format is described at the top of stubs/DAO/Database.vb) and shows no windows.
+' (its format is described at the top of stubs/DAO/Database.vb); its only window is a report's print
+' preview, a list of the report's rows, shown when the application is visible.
 Namespace Access
 
     Public Enum AcView
@@ -34,6 +35,8 @@ Namespace Access
         Friend DatabasePath As String
         ' Reports opened in design or preview view and not closed yet; Reports(name) finds only these, as in Access.
         Friend ReadOnly OpenReports As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+        ' The print preview window, while one is open.
+        Friend Preview As Windows.Forms.Form
 
         Public Sub New()
             DoCmd = New DoCmd(Me)
@@ -42,7 +45,7 @@ Namespace Access
 
         Public ReadOnly Property DoCmd As DoCmd
         Public ReadOnly Property Reports As Reports
-        ''' <summary>Kept only: the stand-in has no window to show.</summary>
+        ''' <summary>When True, a report opened in preview view is shown.</summary>
         Public Property Visible As Boolean
 
         ''' <summary>Opens the file (it must exist); SQLite has no password, so bstrPassword is not checked.</summary>
@@ -62,6 +65,23 @@ Namespace Access
         Public Sub CloseCurrentDatabase()
             DatabasePath = Nothing
             OpenReports.Clear()
+            Preview?.Close()
+            Preview = Nothing
+        End Sub
+
+        ''' <summary>Shows the report's rows (column names first) in a window, in place of any earlier preview.</summary>
+        Friend Sub ShowPreview(reportName As String, rows As List(Of String()))
+            Preview?.Close()
+            Dim list As New Windows.Forms.ListView With {.Dock = Windows.Forms.DockStyle.Fill, .View = Windows.Forms.View.Details, .FullRowSelect = True}
+            For Each col In rows(0)
+                list.Columns.Add(col, 120)
+            Next
+            For Each row In rows.Skip(1)
+                list.Items.Add(New Windows.Forms.ListViewItem(row))
+            Next
+            Preview = New Windows.Forms.Form With {.Text = reportName & " - Print Preview", .Width = 640, .Height = 480}
+            Preview.Controls.Add(list)
+            Preview.Show()
         End Sub
 
         ''' <summary>Closes the database. Design changes are never made here, so there is nothing to save.</summary>

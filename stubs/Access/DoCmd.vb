@@ -15,11 +15,9 @@ Namespace Access
         End Sub
 
         ''' <summary>
-        ''' Design and preview views open the report (nothing is shown). Normal view prints it: the
-        ''' printers here are folders, so its rows are written as a text file into
-        ''' &lt;temp&gt;/mars-printers/&lt;default printer&gt;/. The default printer is the name before the
-        ''' first comma of HKCU\Software\Microsoft\Windows NT\CurrentVersion\Windows\Device (what
-        ''' clsPrinters.SetDefaultPrinter writes), or "Default" when that is empty.
+        ''' Design and preview views open the report; preview shows its rows in a window when the
+        ''' application is visible. Normal view prints the report, as text lines, on the default
+        ''' printer through the printer stand-in (stubs/Printers).
         ''' </summary>
         Public Sub OpenReport(ReportName As String, Optional View As AcView = AcView.acViewNormal, Optional FilterName As Object = Nothing,
                               Optional WhereCondition As Object = Nothing, Optional WindowMode As AcWindowMode = AcWindowMode.acWindowNormal,
@@ -27,31 +25,31 @@ Namespace Access
             If View <> AcView.acViewNormal Then
                 ReportData.RecordSource(_app, ReportName)
                 _app.OpenReports.Add(ReportName)
+                If View = AcView.acViewPreview AndAlso _app.Visible Then _app.ShowPreview(ReportName, ReportData.Rows(_app, ReportName))
                 Return
             End If
-            Dim device As String = Nothing
-            Using k = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows NT\CurrentVersion\Windows")
-                If k IsNot Nothing Then device = CStr(k.GetValue("Device"))
-            End Using
-            Dim printer = If(device, "").Split(","c)(0).Trim()
-            If printer = "" Then printer = "Default"
-            Dim folder = Path.Combine(Path.GetTempPath(), "mars-printers", ReportData.SafeName(printer))
-            Directory.CreateDirectory(folder)
-            Dim file = Path.Combine(folder, ReportData.SafeName(ReportName) & " " & Date.Now.ToString("yyyyMMddHHmmssfff") & ".txt")
-            ReportData.Write(_app, ReportName, "MS-DOS Text", file)
+            Printers.Spooler.Print(Printers.Spooler.DefaultPrinter(), ReportName, ReportData.Render(_app, ReportName, "MS-DOS Text", ""))
         End Sub
 
         Public Sub Close(ObjectType As AcObjectType, ObjectName As String, Save As AcCloseSave)
             _app.OpenReports.Remove(ObjectName)
         End Sub
 
-        ''' <summary>No window to maximise.</summary>
+        ''' <summary>Maximises the preview window, when one is shown.</summary>
         Public Sub Maximize()
+            If _app.Preview IsNot Nothing Then _app.Preview.WindowState = Windows.Forms.FormWindowState.Maximized
         End Sub
 
         ''' <summary>Runs the report's record source and writes its rows to OutputFile in the acFormat* format named.</summary>
         Public Sub OutputTo(ObjectType As AcOutputObjectType, ObjectName As String, OutputFormat As Object, OutputFile As String)
-            ReportData.Write(_app, ObjectName, CStr(OutputFormat).Split("("c)(0).Trim(), OutputFile)
+            Dim sFormat = CStr(OutputFormat).Split("("c)(0).Trim()
+            If sFormat = "Microsoft Excel" Then
+                File.WriteAllBytes(OutputFile, ReportData.Biff(ReportData.Rows(_app, ObjectName)))
+                Return
+            End If
+            File.WriteAllText(OutputFile, ReportData.Render(_app, ObjectName, sFormat, OutputFile))
+            ' An IDC file names its HTML extension template, written beside it.
+            If sFormat = "Microsoft IIS" Then File.WriteAllText(Path.ChangeExtension(OutputFile, ".htx"), ReportData.Render(_app, ObjectName, "HTX", OutputFile))
         End Sub
     End Class
 
@@ -80,62 +78,77 @@ Namespace Access
             End Using
         End Function
 
-        Function SafeName(name As String) As String
-            For Each c In Path.GetInvalidFileNameChars().Concat({"\"c, "/"c, ":"c})
-                name = name.Replace(c, "_"c)
-            Next
-            Return name
-        End Function
-
         ''' <summary>
-        ''' Runs the record source (a saved query, an SQL statement or a table name; a Jet PARAMETERS
-        ''' clause is dropped) and writes the rows: HTML, ASP, DAP, IIS, Snapshot and Excel as an HTML
-        ''' table (HTML with Access's First/Previous/Next/Last links, which MergeHTMLFiles cuts at),
-        ''' Rich Text Format as RTF lines, MS-DOS Text as tab-separated lines.
+        ''' The SQL the record source runs: a saved query's SQL, an SQL statement or all of a table;
+        ''' a Jet PARAMETERS clause is dropped.
         ''' </summary>
-        Sub Write(app As Application, reportName As String, format As String, file As String)
+        Function SourceSQL(app As Application, reportName As String) As String
             Dim source = RecordSource(app, reportName)
-            Dim cols As New List(Of String), rows As New List(Of String())
             Using con = Connect(app)
                 Dim sql = Scalar(con, "SELECT SQL FROM MSysQueries WHERE Name = @n COLLATE NOCASE", source)
                 If sql Is Nothing Then sql = If(Regex.IsMatch(source, "^\s*(SELECT|PARAMETERS)\b", RegexOptions.IgnoreCase), source, "SELECT * FROM [" & source & "]")
-                sql = Regex.Replace(CStr(sql), "^\s*PARAMETERS\s+(?:\[[^\]]*\]|[^;])*;", "", RegexOptions.IgnoreCase).Trim().TrimEnd(";"c)
-                Using cmd = con.CreateCommand()
-                    cmd.CommandText = sql
-                    Using r = cmd.ExecuteReader()
+                Return Regex.Replace(CStr(sql), "^\s*PARAMETERS\s+(?:\[[^\]]*\]|[^;])*;", "", RegexOptions.IgnoreCase).Trim().TrimEnd(";"c)
+            End Using
+        End Function
+
+        ''' <summary>Runs the record source: the column names first, then one array of text values a row.</summary>
+        Function Rows(app As Application, reportName As String) As List(Of String())
+            Dim sql = SourceSQL(app, reportName)
+            Dim result As New List(Of String())
+            Using con = Connect(app), cmd = con.CreateCommand()
+                cmd.CommandText = sql
+                Using r = cmd.ExecuteReader()
+                    result.Add(Enumerable.Range(0, r.FieldCount).Select(Function(i) r.GetName(i)).ToArray())
+                    While r.Read()
+                        Dim row(r.FieldCount - 1) As String
                         For i = 0 To r.FieldCount - 1
-                            cols.Add(r.GetName(i))
+                            row(i) = Convert.ToString(r.GetValue(i))
                         Next
-                        While r.Read()
-                            Dim row(r.FieldCount - 1) As String
-                            For i = 0 To r.FieldCount - 1
-                                row(i) = Convert.ToString(r.GetValue(i))
-                            Next
-                            rows.Add(row)
-                        End While
-                    End Using
+                        result.Add(row)
+                    End While
                 End Using
             End Using
+            Return result
+        End Function
 
+        ''' <summary>
+        ''' The report's rows as text in the plainest form of each format: HTML, ASP, DAP and Snapshot
+        ''' as an HTML table (HTML with Access's First/Previous/Next/Last links, which MergeHTMLFiles
+        ''' cuts at), IIS as an IDC file naming the data source, its HTX template and the SQL (HTX:
+        ''' the template, with a detail section per row), Rich Text Format as RTF lines, MS-DOS Text
+        ''' as tab-separated lines.
+        ''' </summary>
+        Function Render(app As Application, reportName As String, format As String, file As String) As String
+            Dim all = Rows(app, reportName)
+            Dim cols = all(0), body = all.Skip(1)
             Dim sb As New StringBuilder
+            Dim h = Function(s As String) WebUtility.HtmlEncode(s)
             Select Case format
                 Case "MS-DOS Text"
-                    sb.Append(String.Join(vbTab, cols)).Append(vbCrLf)
-                    For Each row In rows
+                    For Each row In all
                         sb.Append(String.Join(vbTab, row)).Append(vbCrLf)
                     Next
                 Case "Rich Text Format"
                     sb.Append("{\rtf1\ansi\deff0{\fonttbl{\f0 Arial;}}\f0\fs20 {\b ").Append(Rtf(reportName)).Append("}\par" & vbCrLf)
-                    For Each row In {cols.ToArray()}.Concat(rows)
+                    For Each row In all
                         sb.Append(String.Join("\tab ", row.Select(AddressOf Rtf))).Append("\par" & vbCrLf)
                     Next
                     sb.Append("}")
-                Case "HTML", "Microsoft Active Server Pages", "Microsoft Access Data Access Page", "Microsoft IIS", "Snapshot Format", "Microsoft Excel"
-                    Dim h = Function(s As String) WebUtility.HtmlEncode(s)
+                Case "Microsoft IIS"
+                    sb.Append("Datasource: ").Append(Path.GetFileNameWithoutExtension(app.DatabasePath.Replace("\"c, "/"c))).Append(vbCrLf)
+                    sb.Append("Template: ").Append(Path.ChangeExtension(Path.GetFileName(file.Replace("\"c, "/"c)), ".htx")).Append(vbCrLf)
+                    sb.Append("SQLStatement:" & vbCrLf & "+").Append(SourceSQL(app, reportName).Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf & "+")).Append(vbCrLf)
+                Case "HTX"
+                    sb.Append("<html><head><title>").Append(h(reportName)).Append("</title></head><body>" & vbCrLf)
+                    sb.Append("<table border=""1""><caption>").Append(h(reportName)).Append("</caption>" & vbCrLf)
+                    sb.Append("<tr><th>").Append(String.Join("</th><th>", cols.Select(h))).Append("</th></tr>" & vbCrLf)
+                    sb.Append("<%begindetail%>" & vbCrLf & "<tr><td><%").Append(String.Join("%></td><td><%", cols)).Append("%></td></tr>" & vbCrLf & "<%enddetail%>" & vbCrLf)
+                    sb.Append("</table>" & vbCrLf & "</body></html>" & vbCrLf)
+                Case "HTML", "Microsoft Active Server Pages", "Microsoft Access Data Access Page", "Snapshot Format"
                     sb.Append("<html><head><meta charset=""utf-8""><title>").Append(h(reportName)).Append("</title></head><body>" & vbCrLf)
                     sb.Append("<table border=""1""><caption>").Append(h(reportName)).Append("</caption>" & vbCrLf)
                     sb.Append("<tr><th>").Append(String.Join("</th><th>", cols.Select(h))).Append("</th></tr>" & vbCrLf)
-                    For Each row In rows
+                    For Each row In body
                         sb.Append("<tr><td>").Append(String.Join("</td><td>", row.Select(h))).Append("</td></tr>" & vbCrLf)
                     Next
                     sb.Append("</table>" & vbCrLf)
@@ -147,8 +160,29 @@ Namespace Access
                 Case Else
                     Throw New ArgumentException("The format '" & format & "' is not one Access can output a report in.")
             End Select
-            IO.File.WriteAllText(file, sb.ToString())
-        End Sub
+            Return sb.ToString()
+        End Function
+
+        ''' <summary>An Excel worksheet in BIFF: BOF, CODEPAGE 1252, one LABEL record a cell (names in row 0), EOF.</summary>
+        Function Biff(all As List(Of String())) As Byte()
+            Using ms As New MemoryStream, w As New BinaryWriter(ms)
+                For Each v As Short In {&H809S, 8S, 0S, &H10S, 0S, 0S, &H42S, 2S, 1252S}
+                    w.Write(v)
+                Next
+                For r = 0 To all.Count - 1
+                    For c = 0 To all(r).Length - 1
+                        Dim b = Encoding.GetEncoding(1252).GetBytes(Left(all(r)(c), 255))
+                        For Each v As Short In {&H204S, CShort(8 + b.Length), CShort(r), CShort(c), 0S, CShort(b.Length)}
+                            w.Write(v)
+                        Next
+                        w.Write(b)
+                    Next
+                Next
+                w.Write(&HAS)
+                w.Write(0S)
+                Return ms.ToArray()
+            End Using
+        End Function
 
         Private Function Rtf(s As String) As String
             Dim sb As New StringBuilder
