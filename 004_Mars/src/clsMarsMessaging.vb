@@ -322,6 +322,7 @@ error1:
                 Dim sMessage As String
 
                 sMessage = (.sError & ": Connection failure. " & .sErrorDesc)
+                gErrorDesc = sMessage
             End If
         End With
 

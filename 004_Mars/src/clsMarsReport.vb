@@ -565,6 +565,8 @@ ErrHandler:
 
                     oUI._BusyProgress(75, "Printing reports...")
 
+                    gErrorDesc = ""
+
                     ' For data-driven printing, each non-empty value from _GetDynamicData is
                     ' passed as the printer name. The report then prints once on each of those
                     ' printers.
@@ -579,8 +581,8 @@ ErrHandler:
                             End If
                         Next
 
-                        ' Success is judged from the global error text, so any message already
-                        ' left in gErrorDesc makes the print run report failure.
+                        ' Success is judged from the global error text, which a failed print
+                        ' fills.
                         If gErrorDesc.Length = 0 Then
                             bOK = True
 
@@ -1189,14 +1191,14 @@ ErrHandler:
                 oPDF.Export(sOutput)
 
             Case "TIFF"
-                oTiff = New CalmeZa.Tuner()
+                oTiff = CreateObject("CalmeZa.Tuner")
 
                 If sExt.Length = 0 Then sExt = ".tif"
 
                 ' The tuner gets the path without an extension, and the extension is appended to
                 ' the returned path after printing.
                 sOutput = sOutputPath & sFileName & sDateStamp
-                sOutput = sOutput.ToLower.Replace(".rtf", String.Empty)
+                sOutput = sOutput.Replace(".rtf", String.Empty)
 
                 oTiff.FileName = sOutput
                 oTiff.UnLock = "YOUR-UNLOCK-CODE"
@@ -1418,7 +1420,7 @@ ErrHandler:
     Public Sub _CleanAccess()
         Dim oProcess As Process
 
-        For Each oProcess In Process.GetProcesses
+        For Each oProcess In Process.GetProcessesByName("msaccess")
             If oProcess.ProcessName.ToLower = "msaccess" Then
                 oProcess.Kill()
             End If

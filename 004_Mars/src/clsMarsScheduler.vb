@@ -117,9 +117,7 @@ Public Class clsMarsScheduler
 
                 sUntil = oRs("RepeatUntil").Value
 
-                ' The NextRun update below is keyed on the PackID and ReportID pair, not on
-                ' ScheduleID.
-                sWhere = " WHERE PackID = " & nPackID & " AND ReportID = " & ReportID
+                sWhere = " WHERE ScheduleID = " & nScheduleID
 
                 ' Package takes precedence over report, and report over automation, when a row
                 ' carries more than one ID.
@@ -133,7 +131,21 @@ Public Class clsMarsScheduler
 
                 ElseIf ReportID > 0 Then
                     _TaskManager("Add", ReportID)
-                    RunSuccess = oReport._RunSingleSchedule(ReportID, False)
+
+                    ' A data-driven report runs once for each of its key values.
+                    Dim oCmd As New ADODB.Command
+                    Dim oDyn As ADODB.Recordset
+
+                    oCmd.ActiveConnection = gCon
+                    oCmd.CommandText = "SELECT Dynamic FROM ReportAttr WHERE ReportID = ?"
+                    oCmd.Parameters.Append(oCmd.CreateParameter("ReportID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , ReportID))
+                    oDyn = oCmd.Execute()
+
+                    If oDyn.EOF = False AndAlso RemoveNull(oDyn(0).Value) = "1" Then
+                        RunSuccess = oReport._RunDynamicSchedule(ReportID, False)
+                    Else
+                        RunSuccess = oReport._RunSingleSchedule(ReportID, False)
+                    End If
                     _TaskManager("Remove", ReportID)
 
                 ElseIf nAutoID > 0 Then
@@ -151,16 +163,16 @@ Public Class clsMarsScheduler
                 ' waits for its next slot instead of being retried on every pass.
                 sSQL = "UPDATE ScheduleAttr SET NextRun = '" & _GetNextRun(nScheduleID, sFrequency, _
                  StartDate, StartTime, Convert.ToBoolean(oRs("Repeat").Value), _
-                 Repeat, sUntil, "") & "' " & sWhere
+                 Repeat, sUntil, RemoveNull(oRs("CalendarName").Value)) & "' " & sWhere
 
                 oData._WriteData(sSQL)
 
                 If RunSuccess = True Then
-                    _SetScheduleHistory(True, , ReportID, nPackID)
+                    _SetScheduleHistory(True, , ReportID, nPackID, nAutoID)
                 Else
                     ' The failure text comes from the shared gErrorDesc and gErrorNumber, for
                     ' example "Timeout [5]".
-                    _SetScheduleHistory(False, gErrorDesc & " [" & gErrorNumber & "]", ReportID, nPackID)
+                    _SetScheduleHistory(False, gErrorDesc & " [" & gErrorNumber & "]", ReportID, nPackID, nAutoID)
                 End If
 
                 oRs.MoveNext()
@@ -253,7 +265,7 @@ Public Class clsMarsScheduler
                     Else
                         Try
                             repeatDateTime = Date.Now
-                            nDate = repeatDateTime.AddDays(oRs("ncount").Value)
+                            nDate = repeatDateTime.Date.AddDays(oRs("ncount").Value)
                         Catch
                             repeatDateTime = Date.Now
                             nDate = repeatDateTime.Date.AddDays(1)
