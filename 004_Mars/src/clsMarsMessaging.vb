@@ -233,9 +233,13 @@ error1:
             sSMTPErr = ""
             oSMTP = CreateObject("vbSendMail.clsSendMail")
 
+            ' InBody embeds the report's text (HTML or plain-text output) in the body; the report
+            ' is then attached only when IncludeGraphs ("include attachment") is set.
+            If InBody = True And SendType = "Single" Then Body &= vbCrLf & ReadTextFromFile(Attach)
+
             ' Same attachments as SendMAPI: the one report for "Single", every report file for
             ' "Package", then the extra paths.
-            If SendType = "Single" And Attach <> "" Then
+            If SendType = "Single" And Attach <> "" And (InBody = False Or IncludeGraphs = True) Then
                 sFiles = Attach & ";"
             ElseIf SendType = "Package" And Not rptFileNames Is Nothing Then
                 For Each s As String In rptFileNames

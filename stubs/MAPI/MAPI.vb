@@ -155,7 +155,8 @@ Namespace Global.MAPI
             mime.Subject = If(subject, "")
             Dim builder As New MimeKit.BodyBuilder With {.TextBody = If(body, "")}
             For Each file In attachments
-                builder.Attachments.Add(file)
+                ' The program's paths use "\", no separator here: the name is what follows the last one.
+                builder.Attachments.Add(file.Substring(file.LastIndexOfAny({"\"c, "/"c}) + 1), IO.File.ReadAllBytes(file))
             Next
             mime.Body = builder.ToMessageBody()
             Dim sent = Path.Combine(Session.Store, "Sent")

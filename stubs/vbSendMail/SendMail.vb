@@ -191,7 +191,8 @@ Namespace vbSendMailStub
             Dim oBody As New BodyBuilder()
             If AsHTML Then oBody.HtmlBody = Message Else oBody.TextBody = Message
             For Each sFile In Parts(Attachment)
-                Dim oPart = oBody.Attachments.Add(sFile)
+                ' The program's paths use "\", no separator here: the name is what follows the last one.
+                Dim oPart = oBody.Attachments.Add(sFile.Substring(sFile.LastIndexOfAny({"\"c, "/"c}) + 1), File.ReadAllBytes(sFile))
                 If EncodeType = vbSendMail.ENCODE_METHOD.UU_ENCODE Then
                     CType(oPart, MimePart).ContentTransferEncoding = ContentEncoding.UUEncode
                 End If
