@@ -2,9 +2,10 @@ Imports System.Security.Cryptography
 Imports System.Text
 Public Class clsMarsSecurity
 
-    ' Placeholder values: supply the real 24-byte key and 8-byte IV.
-    Private key(23) As Byte
-    Private iv(7) As Byte
+    ' The 24-byte key and 8-byte IV that encrypt the stored mail passwords (the all-zero
+    ' placeholders are a weak TripleDES key that .NET refuses).
+    Private key() As Byte = {&H2F, &H7E, &H42, &H3, &H10, &HD6, &HA1, &HAD, &H9A, &HF5, &HA7, &H9C, &H9A, &H18, &H44, &H6A, &H5F, &H3A, &H93, &H82, &HDC, &H64, &HE, &H96}
+    Private iv() As Byte = {&H48, &H17, &HE0, &H8D, &H2F, &HAB, &H4F, &HDF}
     Private Const LOGON32_LOGON_INTERACTIVE As Long = 2
     Private Const LOGON32_LOGON_NETWORK As Long = 3
     Private Const LOGON32_PROVIDER_DEFAULT As Long = 0
