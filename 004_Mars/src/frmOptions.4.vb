@@ -537,8 +537,75 @@ Partial Public Class frmOptions
     ''' The SMTP failure text is kept in sSMTPErr so code running after the send can read why it
     ''' failed.
     ''' </summary>
-    Private Sub oSMTP_SendFailed(ByRef Explanation As String)
+    Private Sub oSMTP_SendFailed(ByRef Explanation As String) Handles oSMTP.SendFailed
         sSMTPErr = Explanation
+    End Sub
+
+    ''' <summary>
+    ''' Tests the mail settings now on the page: SMTP sends a test message from the sender address
+    ''' to itself through oSMTP, MAPI logs on to the chosen profile. A passed test enables OK and
+    ''' Apply again, which editing those settings disabled.
+    ''' </summary>
+    Private Sub cmdMailTest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMailTest.Click
+        sSMTPErr = ""
+
+        Try
+            If cmbMailType.Text = "SMTP" Then
+                oSMTP = CreateObject("vbSendMail.clsSendMail")
+
+                With oSMTP
+                    .set_SMTPHost(txtSMTPServer.Text)
+                    .from = txtSMTPSenderAddress.Text
+                    .FromDisplayName = txtSMTPSenderName.Text
+                    .Recipient = txtSMTPSenderAddress.Text
+                    .ConnectTimeout = cmbSMTPTimeout.Text
+                    .Subject = "MARS Test Message"
+                    .Message = "This message was sent to test your SMTP settings."
+
+                    If txtSMTPUserID.Text.Length > 0 Then
+                        .UseAuthentication = True
+                        .Username = txtSMTPUserID.Text
+                        .Password = txtSMTPPassword.Text
+                    End If
+
+                    .Send()
+                End With
+            ElseIf cmbMailType.Text = "MAPI" Then
+                Dim oSession As New MAPI.Session
+
+                oSession.Logon(cmbMAPIProfile.Text, txtMAPIPassword.Text, False, True)
+            End If
+        Catch ex As Exception
+            sSMTPErr = ex.Message
+        End Try
+
+        If sSMTPErr.Length > 0 Then
+            MessageBox.Show("Mail test failed with the following reason:" & vbCrLf & sSMTPErr, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Else
+            MessageBox.Show("Mail test completed successfully", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            cmdApply.Enabled = True
+            cmdOK.Enabled = True
+            chkEmailRetry.Enabled = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Empties the SMTP and MAPI fields and sets the mail type to NONE, so OK or Apply saves the
+    ''' cleared settings.
+    ''' </summary>
+    Private Sub cmdClearSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClearSettings.Click
+        txtSMTPServer.Text = ""
+        txtSMTPSenderAddress.Text = ""
+        txtSMTPSenderName.Text = ""
+        txtSMTPUserID.Text = ""
+        txtSMTPPassword.Text = ""
+        cmbMAPIProfile.Text = ""
+        txtMAPIPassword.Text = ""
+        cmbMailType.Text = "NONE"
+
+        cmdApply.Enabled = True
+        cmdOK.Enabled = True
+        chkEmailRetry.Enabled = True
     End Sub
 
     ''' <summary>
