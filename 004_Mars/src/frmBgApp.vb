@@ -49,6 +49,12 @@ Partial Public Class frmBgApp
     Private Sub RunSchedule()
         Dim oSchedule As New clsMarsScheduler
         oSchedule._Schedule()
+
+        ' "Try re-sending failed emails" (EmailRetry "1") retries the mail queue on every poll.
+        If New clsMarsUI()._ReadRegistry(Registry.LocalMachine, sKey, "EmailRetry", "0") = "1" Then
+            Dim oMsg As New clsMarsMessaging
+            oMsg.ProcessEmailQueue()
+        End If
     End Sub
 
     Private Sub MenuItem3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem3.Click

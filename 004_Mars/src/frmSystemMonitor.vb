@@ -189,6 +189,8 @@ Public Class frmSystemMonitor
 
         oRs = oData._GetData(Sql)
 
+        Me.lsvEmailQueue.Items.Clear()
+
         If Not oRs Is Nothing Then
             Do While oRs.EOF = False
 
@@ -237,6 +239,8 @@ ErrHandler:
         Sql = "SELECT * FROM EmailLog"
 
         oRs = oData._GetData(Sql)
+
+        Me.lsvLog.Items.Clear()
 
         If Not oRs Is Nothing Then
             Do While oRs.EOF = False
