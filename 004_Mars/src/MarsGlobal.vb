@@ -436,6 +436,9 @@ Module MarsGlobal
                 MailType = gMailType.MARSMAIL
         End Select
 
+        ' The customer number Options saves (CustNo), e.g. the subject of a shared calendar.
+        CustID = Val(oUI._ReadRegistry(Registry.LocalMachine, sKey, "CustNo", "0"))
+
         ' The folder keeps its case, so C:\Tools\mars.exe gives C:\Tools\marslive.dat. Replace
         ' matches only the lowercase file name "mars.exe".
         Dim sDataFile As String = Application.ExecutablePath.Replace("mars.exe", "marslive.dat")

@@ -474,6 +474,21 @@ Partial Class frmMain
                         oPacked._EditReport(nCount)
                 End Select
 
+            Case "ad-hoc email"
+                frm = oWindow(nWindowCurrent)
+
+                If frm.lsvWindow.SelectedItems.Count = 0 Then Return
+
+                ' Mails the selected report's or package's e-mail recipients (tag "type:id").
+                Dim sItem() As String = Convert.ToString(frm.lsvWindow.SelectedItems(0).Tag).Split(":")
+                Dim oAdhoc As New frmAdhocSend
+
+                If sItem(0).ToLower = "report" Then
+                    oAdhoc.AdHocSend(sItem(1))
+                ElseIf sItem(0).ToLower = "package" Then
+                    oAdhoc.AdHocSend(, sItem(1))
+                End If
+
 
             Case "address book"
 
