@@ -10,6 +10,10 @@ Public Class frmFolders
 	''' calling _GetFolder.
 	''' </summary>
 	Public SelectDeskTop As Boolean = False
+    ''' <summary>
+    ''' The node last selected, kept because the tree gives up its selection once the dialog closes.
+    ''' </summary>
+    Dim oSelected As TreeNode
 
 	Public Sub New()
 		MyBase.New()
@@ -52,8 +56,8 @@ Public Class frmFolders
             isCancel = False
             Return sVals
         Else
-            sVals(0) = tvFolders.SelectedNode.FullPath
-            sVals(1) = GetDelimitedWord(tvFolders.SelectedNode.Tag, 2, ":")
+            sVals(0) = oSelected.FullPath
+            sVals(1) = GetDelimitedWord(oSelected.Tag, 2, ":")
 
             Return sVals
         End If
@@ -62,6 +66,7 @@ Public Class frmFolders
     Private Sub tvFolders_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvFolders.AfterSelect
         Dim sVals As String
 
+        oSelected = e.Node
         sVals = GetDelimitedWord(tvFolders.SelectedNode.Tag, 1, ":")
 
 		If sVals = "Folder" Then

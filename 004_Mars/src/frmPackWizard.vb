@@ -403,7 +403,7 @@ Public Class frmPackWizard
 
             oErr._BusyProgress(70, "Saving error handling data...", False)
 
-            SQL = "INSERT INTO BlankReportAlert(BlankID,Type,To,Msg,PackID) VALUES (" & _
+            SQL = "INSERT INTO BlankReportAlert(BlankID,Type,[To],Msg,PackID) VALUES (" & _
             oData._CreateDataID & ",'" & sType & "','" & SQLPrepare(txtAlertTo.Text) & "','" & _
             SQLPrepare(txtBlankMsg.Text) & "'," & nTooked & ")"
             oData._WriteData(SQL)

@@ -551,7 +551,7 @@ Public Class frmSingleScheduleWizard
             nScheduleID & ",'" & .sFrequency & "','" & ucSet.StartDate.Value & "','" & ucSet.EndDate.Value & "','" & ConDate(.StartDate.Value.Date) & " " & ConTime(ucSet.RunAt.Value) & "','" & _
             .RunAt.Value.ToShortTimeString & "'," & CInt(ucSet.chkRepeat.Checked) & "," & _
             .cmbRpt.Value & ",'" & _
-            .RepeatUntil.Value.ToShortTimeString & "'," & CInt(ucSet.chkStatus.Checked) & "," & _
+            .RepeatUntil.Value.ToShortTimeString & "'," & Convert.ToInt32(ucSet.chkStatus.Checked) & "," & _
             lnID & ",'" & SQLPrepare(txtDesc.Text) & "','" & SQLPrepare(txtKeyWord.Text) & "','" & SQLPrepare(.cmbCustom.Text) & "')"
             End With
 
@@ -616,7 +616,7 @@ Public Class frmSingleScheduleWizard
                     oErr._BusyProgress(95, "Cleaning up...")
 
                     SQL = "INSERT INTO BlankReportAlert(" & _
-                    "BlankID,Type,To,Msg,ReportID) " & _
+                    "BlankID,Type,[To],Msg,ReportID) " & _
                     "VALUES (" & clsMarsData._CreateDataID & ",'" & _
                     blanktype & "','" & txtAlertTo.Text.Replace("'", "''") & "','" & _
                     txtBlankMsg.Text.Replace("'", "''") & "'," & lnID & ")"

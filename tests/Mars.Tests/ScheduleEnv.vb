@@ -1,0 +1,182 @@
+Imports System.IO
+
+''' <summary>
+''' Helpers of the schedule tests: a small "Access database" and the dialogs a wizard opens.
+''' </summary>
+Friend Module ScheduleEnv
+    ''' <summary>
+    ''' An "Access database" as the DAO and Access stand-ins read it: a Sales table, the report
+    ''' "Sales by Region" on the saved query qrySales, whose PARAMETERS clause declares [Which Region].
+    ''' </summary>
+    Public Function NewAccessDatabase(ByVal sDir As String) As String
+        Dim sFile As String = Path.Combine(sDir, "sales.mdb")
+        Dim sSQL As String = "CREATE TABLE Sales (Region TEXT, Amount INTEGER);" &
+            "INSERT INTO Sales VALUES ('North', 10), ('South', 20);" &
+            "CREATE TABLE MSysReports (Name TEXT, RecordSource TEXT);" &
+            "INSERT INTO MSysReports VALUES ('Sales by Region', 'qrySales');" &
+            "CREATE TABLE MSysQueries (Name TEXT, SQL TEXT);" &
+            "INSERT INTO MSysQueries VALUES ('qrySales', 'PARAMETERS [Which Region] Text(255); SELECT * FROM Sales WHERE Region = [Which Region]');"
+        Dim oProc As Process = Process.Start(New ProcessStartInfo("sqlite3", """" & sFile & """") With {.UseShellExecute = False, .RedirectStandardInput = True})
+
+        oProc.StandardInput.Write(sSQL)
+        oProc.StandardInput.Close()
+        oProc.WaitForExit()
+        Return sFile
+    End Function
+
+    ''' <summary>
+    ''' The main window as the program shows it after the first run, with its desktop window open.
+    ''' </summary>
+    Public Function NewDesktop() As frmMain
+        Dim oMain As New frmMain
+
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey(sKey).SetValue("FirstRun", 0)
+        oMain.Show()
+        Return oMain
+    End Function
+
+    ''' <summary>
+    ''' Runs a job and answers the modal dialogs it opens in turn: each answer gets the newest
+    ''' dialog not answered yet (it may open further dialogs, answered by the next answers). Dialogs
+    ''' past the last answer are cancelled; their titles are returned.
+    ''' </summary>
+    Public Function Dialogs(ByVal job As Action, ParamArray answers() As Action(Of Form)) As List(Of String)
+        Dim oDone As New HashSet(Of Form)
+        Dim oExtra As New List(Of String)
+        Dim n As Integer = 0
+        Dim Watch As Func(Of Timer) = Nothing
+
+        ' A timer does not tick again while its handler runs, so the dialogs an answer opens are
+        ' watched by a new timer until that answer returns.
+        Watch = Function()
+                    Dim oTimer As New Timer With {.Interval = 200}
+
+                    AddHandler oTimer.Tick, Sub()
+                                                Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso Not oDone.Contains(x))
+
+                                                If f Is Nothing Then Return
+                                                oDone.Add(f)
+                                                If n < answers.Length Then
+                                                    n += 1
+                                                    Dim oInner As Timer = Watch()
+                                                    Try
+                                                        answers(n - 1)(f)
+                                                    Finally
+                                                        oInner.Dispose()
+                                                    End Try
+                                                Else
+                                                    oExtra.Add(f.GetType.Name & ": " & f.Text & " " & MessageText(f))
+                                                    f.DialogResult = DialogResult.Cancel
+                                                    f.Close()
+                                                End If
+                                            End Sub
+                    oTimer.Start()
+                    Return oTimer
+                End Function
+
+        Dim oOuter As Timer = Watch()
+        Try
+            job()
+        Finally
+            oOuter.Dispose()
+        End Try
+        Return oExtra
+    End Function
+
+    Private Function MessageText(ByVal f As Form) As String
+        Dim oField = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+        If oField Is Nothing Then Return ""
+        Return CStr(oField.GetValue(f))
+    End Function
+
+    ''' <summary>Picks the folder of that name in frmFolders and presses OK.</summary>
+    Public Function PickFolder(ByVal sName As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim oPick As frmFolders = DirectCast(f, frmFolders)
+
+                   oPick.tvFolders.SelectedNode = FindNode(oPick.tvFolders.Nodes, sName)
+                   oPick.cmdOK.PerformClick()
+               End Sub
+    End Function
+
+    Public Function FindNode(ByVal oNodes As TreeNodeCollection, ByVal sText As String) As TreeNode
+        For Each oNode As TreeNode In oNodes
+            If oNode.Text = sText Then Return oNode
+            Dim oFound As TreeNode = FindNode(oNode.Nodes, sText)
+            If oFound IsNot Nothing Then Return oFound
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Fills frmDestinationSelect with a disk destination and presses OK.</summary>
+    Public Function DiskDestination(ByVal sName As String, ByVal sFolder As String, Optional ByVal sFormat As String = "MS-DOS Text (*.txt)") As Action(Of Form)
+        Return Sub(f)
+                   Dim oDest As frmDestinationSelect = DirectCast(f, frmDestinationSelect)
+
+                   oDest.cmbDestination.Text = "Disk"
+                   oDest.txtName.Text = sName
+                   oDest.txtDirectory.Text = sFolder
+                   If oDest.cmbFormat.Enabled Then oDest.cmbFormat.Text = sFormat
+                   oDest.cmdOK.PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>Types the values of frmParameters' parameters in order and presses OK.</summary>
+    Public Function ParameterValues(ParamArray sValues() As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim oPar As frmParameters = DirectCast(f, frmParameters)
+
+                   For I As Integer = 0 To sValues.Length - 1
+                       oPar.lsvParameters.Items(I).Selected = True
+                       oPar.txtValue.Text = sValues(I)
+                   Next
+                   oPar.cmdOK.PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>Picks the database's report in frmPackedReport, gives its parameter a value and presses OK.</summary>
+    Public Function PackedReport(ByVal sName As String, ByVal sMdb As String, ByVal sFormat As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim oRpt As frmPackedReport = DirectCast(f, frmPackedReport)
+
+                   oRpt.txtReportName.Text = sName
+                   oRpt.txtDBLocation.Text = sMdb
+                   oRpt.cmdConnect.PerformClick()
+                   oRpt.cmbReport.SelectedIndex = 0
+                   oRpt.cmbFormat.Text = sFormat
+                   Press(oRpt.cmdParameters)
+                   Press(oRpt.cmdOK)
+               End Sub
+    End Function
+
+    ''' <summary>Brings the tab page holding the button forward, as a user would, and presses it.</summary>
+    Public Sub Press(ByVal oButton As Button)
+        Dim oParent As Control = oButton.Parent
+
+        Do Until oParent Is Nothing
+            If TypeOf oParent Is TabPage Then DirectCast(oParent.Parent, TabControl).SelectedTab = DirectCast(oParent, TabPage)
+            oParent = oParent.Parent
+        Loop
+        oButton.PerformClick()
+    End Sub
+
+    ''' <summary>Types the text into an input box and presses its OK button.</summary>
+    Public Function Typing(ByVal sText As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim All As Func(Of Control, IEnumerable(Of Control)) = Nothing
+
+                   All = Function(c) c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(All(x)))
+                   All(f).OfType(Of TextBox).First.Text = sText
+                   DirectCast(f.AcceptButton, Button).PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>Presses a button of a message box or dialog by giving it that answer.</summary>
+    Public Function Reply(ByVal answer As DialogResult) As Action(Of Form)
+        Return Sub(f)
+                   f.DialogResult = answer
+                   f.Close()
+               End Sub
+    End Function
+End Module
