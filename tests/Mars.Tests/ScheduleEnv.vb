@@ -172,6 +172,31 @@ Friend Module ScheduleEnv
                End Sub
     End Function
 
+    ''' <summary>
+    ''' Picks the task type in frmTaskSelection, presses Select (the next answer fills in the
+    ''' task's own form) and closes the picker.
+    ''' </summary>
+    Public Function TaskOfType(ByVal sType As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim oSel As frmTaskSelection = DirectCast(f, frmTaskSelection)
+
+                   oSel.tvTaskTypes.SelectedNode = FindNode(oSel.tvTaskTypes.Nodes, sType)
+                   oSel.cmdSelect.PerformClick()
+                   oSel.Close()
+               End Sub
+    End Function
+
+    ''' <summary>Names a Wait/Pause task and presses OK.</summary>
+    Public Function PauseTask(ByVal sName As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim oPause As frmTaskPause = DirectCast(f, frmTaskPause)
+
+                   oPause.txtName.Text = sName
+                   oPause.txtInterval.Value = 5
+                   oPause.cmdOK.PerformClick()
+               End Sub
+    End Function
+
     ''' <summary>Presses a button of a message box or dialog by giving it that answer.</summary>
     Public Function Reply(ByVal answer As DialogResult) As Action(Of Form)
         Return Sub(f)

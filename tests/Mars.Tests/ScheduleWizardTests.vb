@@ -139,4 +139,105 @@ Public Class ScheduleWizardTests
         Assert.Equal("customers.email", Scalar("SELECT ValueColumn FROM DynamicLink WHERE KeyColumn = 'customers.custname' AND ReportID = " & nReportID))
         Assert.Equal("North", Scalar("SELECT ParValue FROM ReportParameter WHERE ReportID = " & nReportID))
     End Sub
+
+    <Fact>
+    Public Sub AutomationWizardSavesTheScheduleWithItsTasks()
+        NewRepository()
+        Dim oMain As frmMain = NewDesktop()
+        Dim oExtra As List(Of String)
+
+        oData._WriteData("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (7, 'Reports', 0)")
+        oExtra = Dialogs(Sub() MainCommand(oMain, "Automation Schedule"),
+            Sub(f)
+                Dim w As frmAutoScheduleWizard = DirectCast(f, frmAutoScheduleWizard)
+
+                w.txtName.Text = "Nightly pause"
+                w.cmdLoc.PerformClick()
+                w.cmdNext.PerformClick()
+                w.ucSet.optWeekly.Checked = True
+                w.cmdNext.PerformClick()
+                w.UcTasks.cmdAdd.PerformClick()
+                w.UcTasks.cmdAdd.PerformClick()
+                w.cmdFinish.PerformClick()
+            End Sub,
+            PickFolder("Reports"),
+            TaskOfType("Wait/Pause"), PauseTask("First"),
+            TaskOfType("Wait/Pause"), PauseTask("Second"))
+
+        Assert.Empty(oExtra)
+        Dim nAutoID As Integer = Scalar("SELECT AutoID FROM AutomationAttr WHERE AutoName = 'Nightly pause' AND Parent = 7")
+        Dim nScheduleID As Integer = Scalar("SELECT ScheduleID FROM ScheduleAttr WHERE Frequency = 'Weekly' AND Status = 1 AND AutoID = " & nAutoID)
+        Assert.Equal(2, Scalar("SELECT COUNT(*) FROM Tasks WHERE TaskType = 'Pause' AND ScheduleID = " & nScheduleID))
+    End Sub
+
+    <Fact>
+    Public Sub SmartFolderWizardSavesTheCriteria()
+        NewRepository()
+        Dim oMain As frmMain = NewDesktop()
+        Dim oExtra As List(Of String)
+
+        oExtra = Dialogs(Sub() MainCommand(oMain, "Smart Folder"),
+            Sub(f)
+                Dim w As frmSmartFolders = DirectCast(f, frmSmartFolders)
+
+                w.txtName.Text = "Daily sales"
+                w.cmdNext.PerformClick()
+                w.cmbColumn.Text = "Frequency"
+                w.cmbOperator.Text = "="
+                w.cmbValue.Text = "Daily"
+                w.cmdAddWhere.PerformClick()
+                w.cmbColumn.Text = "ReportTitle"
+                w.cmbOperator.Text = "CONTAINS"
+                w.cmbValue.Text = "Sales"
+                w.cmdAddWhere.PerformClick()
+                w.cmdFinish.PerformClick()
+            End Sub)
+
+        Assert.Empty(oExtra)
+        Dim nSmartID As Integer = Scalar("SELECT SmartID FROM SmartFolders WHERE SmartName = 'Daily sales' AND SmartType = 'All'")
+        Assert.Equal("= 'Daily'", Scalar("SELECT SmartCriteria FROM SmartFolderAttr WHERE SmartColumn = 'Frequency' AND SmartID = " & nSmartID))
+        Assert.Equal("LIKE '%Sales%'", Scalar("SELECT SmartCriteria FROM SmartFolderAttr WHERE SmartColumn = 'ReportTitle' AND SmartID = " & nSmartID))
+        Assert.Equal("tester", Scalar("SELECT UserID FROM UserView WHERE SmartID = " & nSmartID))
+    End Sub
+
+    <Fact>
+    Public Sub SingleReportWizardStopsOnAMissingOrTakenNameAndCancelPurgesItsRows()
+        Dim sDir As String = NewRepository()
+        Dim sMdb As String = NewAccessDatabase(sDir)
+        Dim oMain As frmMain = NewDesktop()
+        Dim sSteps As New List(Of String)
+
+        oData._WriteData("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (7, 'Reports', 0)")
+        oData._WriteData("INSERT INTO ReportAttr (ReportID, ReportTitle, Owner) VALUES (1, 'Daily sales', 'tester')")
+        Dialogs(Sub() MainCommand(oMain, "Single Report Schedule"),
+            Sub(f)
+                Dim w As frmSingleScheduleWizard = DirectCast(f, frmSingleScheduleWizard)
+
+                w.cmdLoc.PerformClick()
+                w.txtDBLoc.Text = sMdb
+                w.cmdConnect.PerformClick()
+                w.cmbReport.SelectedIndex = 0
+                w.cmdNext.PerformClick()
+                sSteps.Add(w.lblStep.Text & " / " & w.ErrProv.GetError(w.txtName))
+                w.txtName.Text = "Daily sales"
+                w.cmdNext.PerformClick()
+                sSteps.Add(w.lblStep.Text & " / " & w.ErrProv.GetError(w.txtName))
+                w.txtName.Text = "Weekly sales"
+                w.cmdNext.PerformClick()
+                w.cmdNext.PerformClick()
+                w.UcDest.cmdAdd.PerformClick()
+                w.cmdParameters.PerformClick()
+                w.cmdCancel.PerformClick()
+            End Sub,
+            PickFolder("Reports"),
+            DiskDestination("Share", sDir & "/out/"),
+            ParameterValues("North"))
+
+        Assert.Equal({"Step 1: Report Setup / Please provide a name for this schedule",
+                      "Step 1: Report Setup / A single report schedule already exist with this name"}, sSteps)
+        Assert.Equal(1, Scalar("SELECT COUNT(*) FROM ReportAttr"))
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM ScheduleAttr"))
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM DestinationAttr"))
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM ReportParameter"))
+    End Sub
 End Class
