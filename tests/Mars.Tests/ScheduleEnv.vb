@@ -197,6 +197,32 @@ Friend Module ScheduleEnv
                End Sub
     End Function
 
+    ''' <summary>Clicks the link of a property form's navigation bar that has that caption.</summary>
+    Public Sub Link(ByVal oForm As Form, ByVal sCaption As String)
+        Dim All As Func(Of Control, IEnumerable(Of Control)) = Nothing
+
+        All = Function(c) c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(All(x)))
+        All(oForm).OfType(Of DevExpress.XtraNavBar.NavBarControl).SelectMany(Function(n) n.Controls.OfType(Of Button)).First(Function(b) b.Text = sCaption).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' A single-report schedule (report 100, schedule 200) as the wizard saves it: on the report
+    ''' "Sales by Region" in folder 7 "Reports", daily, with a disk destination (300) and its
+    ''' parameter [Which Region] = North.
+    ''' </summary>
+    Public Sub SavedSingleSchedule(ByVal sMdb As String)
+        Dim oData As New clsMarsData
+
+        oData._WriteData("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (7, 'Reports', 0)")
+        oData._WriteData("INSERT INTO ReportAttr (ReportID, DatabasePath, ReportName, PackID, Parent, DatabasePassword, ReportTitle, Retry, AssumeFail, CheckBlank, SelectionFormula, Owner, Dynamic) " &
+                         "VALUES (100, '" & sMdb & "', 'Sales by Region', 0, 7, '', 'Daily sales', 0, 0, 0, 'SELECT * FROM Sales', 'tester', 0)")
+        oData._WriteData("INSERT INTO ScheduleAttr (ScheduleID, Frequency, StartDate, EndDate, NextRun, StartTime, Repeat, RepeatInterval, RepeatUntil, Status, ReportID, Description, KeyWord, CalendarName) " &
+                         "VALUES (200, 'Daily', '2026-01-01 00:00:00', '2126-01-01 00:00:00', '2026-01-02 09:00:00', '09:00:00', 0, 0, '17:00:00', 1, 100, '', '', '')")
+        oData._WriteData("INSERT INTO DestinationAttr (DestinationID, DestinationType, DestinationName, OutputPath, ReportID, PackID, OutputFormat, CustomExt, AppendDateTime, DateTimeFormat, CustomName, IncludeAttach, Compress, Embed, HTMLSplit) " &
+                         "VALUES (300, 'Disk', 'Share', '/tmp/out/', 100, 0, 'MS-DOS Text (*.txt)', '', 0, '', '', 0, 0, 0, 0)")
+        oData._WriteData("INSERT INTO ReportParameter (ParID, ReportID, ParName, ParValue, ParType) VALUES (400, 100, '[Which Region]', 'North', 10)")
+    End Sub
+
     ''' <summary>Presses a button of a message box or dialog by giving it that answer.</summary>
     Public Function Reply(ByVal answer As DialogResult) As Action(Of Form)
         Return Sub(f)
