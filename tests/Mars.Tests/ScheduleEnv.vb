@@ -223,6 +223,25 @@ Friend Module ScheduleEnv
         oData._WriteData("INSERT INTO ReportParameter (ParID, ReportID, ParName, ParValue, ParType) VALUES (400, 100, '[Which Region]', 'North', 10)")
     End Sub
 
+    ''' <summary>
+    ''' A package (110, schedule 210) as the package wizard saves it: in folder 7 "Reports", with a
+    ''' disk destination (310) and the packed report 120 "1:North" on "Sales by Region" as text.
+    ''' </summary>
+    Public Sub SavedPackage(ByVal sMdb As String)
+        Dim oData As New clsMarsData
+
+        oData._WriteData("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (7, 'Reports', 0)")
+        oData._WriteData("INSERT INTO PackageAttr (PackID, PackageName, Parent, Retry, AssumeFail, CheckBlank, Owner, FailOnOne) VALUES (110, 'Month end', 7, 0, 0, 0, 'tester', 0)")
+        oData._WriteData("INSERT INTO ScheduleAttr (ScheduleID, Frequency, StartDate, EndDate, NextRun, StartTime, Repeat, RepeatInterval, RepeatUntil, Status, PackID, Description, KeyWord, CalendarName) " &
+                         "VALUES (210, 'Monthly', '2026-01-01 00:00:00', '2126-01-01 00:00:00', '2026-02-01 09:00:00', '09:00:00', 0, 0, '17:00:00', 1, 110, '', '', '')")
+        oData._WriteData("INSERT INTO DestinationAttr (DestinationID, DestinationType, DestinationName, OutputPath, ReportID, PackID, OutputFormat, CustomExt, AppendDateTime, DateTimeFormat, CustomName, IncludeAttach, Compress, Embed, HTMLSplit) " &
+                         "VALUES (310, 'Disk', 'Share', '/tmp/out/', 0, 110, 'Package', '', 0, '', '', 0, 0, 0, 0)")
+        oData._WriteData("INSERT INTO ReportAttr (ReportID, DatabasePath, ReportName, PackID, Parent, DatabasePassword, ReportTitle, Retry, SelectionFormula, Owner) " &
+                         "VALUES (120, '" & sMdb & "', 'Sales by Region', 110, 0, '', '1:North', 0, 'SELECT * FROM Sales', 'tester')")
+        oData._WriteData("INSERT INTO PackagedReportAttr (AttrID, PackID, ReportID, OutputFormat, CustomExt, AppendDateTime, DateTimeFormat, CustomName) VALUES (700, 110, 120, 'MS-DOS Text (*.txt)', '', 0, '', '')")
+        oData._WriteData("INSERT INTO ReportParameter (ParID, ReportID, ParName, ParValue, ParType) VALUES (410, 120, '[Which Region]', 'North', 10)")
+    End Sub
+
     ''' <summary>Presses a button of a message box or dialog by giving it that answer.</summary>
     Public Function Reply(ByVal answer As DialogResult) As Action(Of Form)
         Return Sub(f)

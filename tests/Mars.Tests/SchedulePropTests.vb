@@ -68,4 +68,58 @@ Public Class SchedulePropTests
         Assert.Equal("South", Scalar("SELECT KeyColumn FROM DynamicAttr WHERE KeyParameter = '[Which Region]' AND ReportID = 100"))
         Assert.Equal(1, Scalar("SELECT COUNT(*) FROM DynamicAttr"))
     End Sub
+
+    <Fact>
+    Public Sub PackageOKSavesThePackageAndAReportAddedToIt()
+        Dim sDir As String = NewRepository()
+        Dim sMdb As String = NewAccessDatabase(sDir)
+        Dim oExtra As List(Of String)
+
+        SavedPackage(sMdb)
+        NewDesktop()
+        oExtra = Dialogs(Sub() Call New frmPackageProp().EditPackage(110),
+            Sub(f)
+                Dim p As frmPackageProp = DirectCast(f, frmPackageProp)
+
+                p.txtName.Text = "Quarter end"
+                Link(p, "Schedule")
+                p.ucUpdate.optYearly.Checked = True
+                Link(p, "Reports")
+                p.cmdAddReport.PerformClick()
+                p.cmdOK.PerformClick()
+            End Sub,
+            PackedReport("South", sMdb, "HTML (*.htm)"), ParameterValues("South"))
+
+        Assert.Empty(oExtra)
+        Assert.Equal("Quarter end", Scalar("SELECT PackageName FROM PackageAttr WHERE PackID = 110"))
+        Assert.Equal("Yearly", Scalar("SELECT Frequency FROM ScheduleAttr WHERE Status = 1 AND PackID = 110"))
+        Dim nReportID As Integer = Scalar("SELECT ReportID FROM ReportAttr WHERE ReportTitle = '2:South' AND PackID = 110")
+        Assert.Equal("HTML (*.htm)", Scalar("SELECT OutputFormat FROM PackagedReportAttr WHERE PackID = 110 AND ReportID = " & nReportID))
+        Assert.Equal("South", Scalar("SELECT ParValue FROM ReportParameter WHERE ReportID = " & nReportID))
+    End Sub
+
+    <Fact>
+    Public Sub PackedReportOKSavesItsNameFormatAndParameters()
+        Dim sDir As String = NewRepository()
+        Dim sTitle As String = Nothing
+        Dim oExtra As List(Of String)
+
+        SavedPackage(NewAccessDatabase(sDir))
+        oExtra = Dialogs(Sub() sTitle = New frmPackedReport()._EditReport(120),
+            Sub(f)
+                Dim p As frmPackedReport = DirectCast(f, frmPackedReport)
+
+                p.txtReportName.Text = "West"
+                p.cmbFormat.Text = "Rich Text Format (*.rtf)"
+                Press(p.cmdParameters)
+                Press(p.cmdOK)
+            End Sub,
+            ParameterValues("West"))
+
+        Assert.Empty(oExtra)
+        Assert.Equal("1:West", sTitle)
+        Assert.Equal("1:West", Scalar("SELECT ReportTitle FROM ReportAttr WHERE ReportID = 120 AND PackID = 110"))
+        Assert.Equal("Rich Text Format (*.rtf)", Scalar("SELECT OutputFormat FROM PackagedReportAttr WHERE ReportID = 120"))
+        Assert.Equal("West", Scalar("SELECT ParValue FROM ReportParameter WHERE ReportID = 120"))
+    End Sub
 End Class
