@@ -122,4 +122,60 @@ Public Class SchedulePropTests
         Assert.Equal("Rich Text Format (*.rtf)", Scalar("SELECT OutputFormat FROM PackagedReportAttr WHERE ReportID = 120"))
         Assert.Equal("West", Scalar("SELECT ParValue FROM ReportParameter WHERE ReportID = 120"))
     End Sub
+
+    <Fact>
+    Public Sub AutomationOKSavesTheScheduleAndATaskAddedToIt()
+        Dim oExtra As List(Of String)
+
+        NewRepository()
+        oData._WriteData("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (7, 'Reports', 0)")
+        oData._WriteData("INSERT INTO AutomationAttr (AutoID, AutoName, Parent, Owner) VALUES (130, 'Nightly', 7, 'tester')")
+        oData._WriteData("INSERT INTO ScheduleAttr (ScheduleID, Frequency, StartDate, EndDate, NextRun, StartTime, Repeat, RepeatInterval, RepeatUntil, Status, AutoID, Description, KeyWord, CalendarName) " &
+                         "VALUES (230, 'Daily', '2026-01-01 00:00:00', '2126-01-01 00:00:00', '2026-01-02 22:00:00', '22:00:00', 0, 0, '23:00:00', 1, 130, '', '', '')")
+        oData._WriteData("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, PauseInt, OrderID) VALUES (800, 230, 'Pause', 'First', 5, 1)")
+        NewDesktop()
+        oExtra = Dialogs(Sub() Call New frmAutoProp().EditSchedule(130),
+            Sub(f)
+                Dim p As frmAutoProp = DirectCast(f, frmAutoProp)
+
+                p.txtName.Text = "Nightly pauses"
+                Link(p, "Schedule")
+                p.ucUpdate.optMonthly.Checked = True
+                Link(p, "Tasks")
+                p.UcTasks.cmdAdd.PerformClick()
+                p.cmdOK.PerformClick()
+            End Sub,
+            TaskOfType("Wait/Pause"), PauseTask("Second"))
+
+        Assert.Empty(oExtra)
+        Assert.Equal("Nightly pauses", Scalar("SELECT AutoName FROM AutomationAttr WHERE AutoID = 130"))
+        Assert.Equal("Monthly", Scalar("SELECT Frequency FROM ScheduleAttr WHERE Status = 1 AND AutoID = 130"))
+        Assert.Equal(2, Scalar("SELECT COUNT(*) FROM Tasks WHERE ScheduleID = 230"))
+    End Sub
+
+    <Fact>
+    Public Sub HistoryPageListsTheRunsInTheChosenOrder()
+        Dim sDir As String = NewRepository()
+        Dim sNewestFirst As New List(Of String)
+
+        SavedSingleSchedule(NewAccessDatabase(sDir))
+        oData._WriteData("INSERT INTO ScheduleHistory (HistoryID, ReportID, EntryDate, Success, ErrMsg) VALUES (1, 100, '2026-01-02 09:00:05', 1, '')")
+        oData._WriteData("INSERT INTO ScheduleHistory (HistoryID, ReportID, EntryDate, Success, ErrMsg) VALUES (2, 100, '2026-01-03 09:00:05', 0, 'Disk full')")
+        Dialogs(Sub() Call New frmSingleProp().EditSchedule(100),
+            Sub(f)
+                Dim p As frmSingleProp = DirectCast(f, frmSingleProp)
+
+                p.optDesc.Checked = True
+                Link(p, "History")
+                For Each oNode As TreeNode In p.tvHistory.Nodes(0).Nodes(0).Nodes
+                    sNewestFirst.Add(oNode.Text)
+                Next
+                p.cmdCancel.PerformClick()
+            End Sub)
+
+        Assert.Equal(3, sNewestFirst.Count)
+        Assert.StartsWith("Recurring ", sNewestFirst(0))
+        Assert.EndsWith(" - Disk full", sNewestFirst(1))
+        Assert.EndsWith(" - Success", sNewestFirst(2))
+    End Sub
 End Class
