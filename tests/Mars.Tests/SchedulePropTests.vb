@@ -178,4 +178,37 @@ Public Class SchedulePropTests
         Assert.EndsWith(" - Disk full", sNewestFirst(1))
         Assert.EndsWith(" - Success", sNewestFirst(2))
     End Sub
+
+    <Fact>
+    Public Sub SmartFolderOKNeedsANameAndSavesTheNewCriteria()
+        Dim sNameError As String = Nothing
+        Dim oExtra As List(Of String)
+
+        NewRepository()
+        oData._WriteData("INSERT INTO SmartFolders (SmartID, SmartName, SmartDesc, SmartType, Owner) VALUES (140, 'Daily', '', 'All', 'tester')")
+        oData._WriteData("INSERT INTO SmartFolderAttr (SmartDefID, SmartID, SmartColumn, SmartCriteria) VALUES (900, 140, 'Frequency', '= ''Daily''')")
+        NewDesktop()
+        oExtra = Dialogs(Sub() Call New frmSmartProp().EditSmartFolder(140),
+            Sub(f)
+                Dim p As frmSmartProp = DirectCast(f, frmSmartProp)
+
+                p.txtName.Text = ""
+                p.cmdOK.PerformClick()
+                sNameError = p.ep.GetError(p.txtName)
+                p.txtName.Text = "Daily or weekly"
+                p.cmbAnyAll.Text = "Any"
+                Link(p, "Definition")
+                p.cmbColumn.Text = "Frequency"
+                p.cmbOperator.Text = "="
+                p.cmbValue.Text = "Weekly"
+                p.cmdAddWhere.PerformClick()
+                p.cmdOK.PerformClick()
+            End Sub)
+
+        Assert.Empty(oExtra)
+        Assert.Equal("Please enter a name for this smart folder", sNameError)
+        Assert.Equal("Any", Scalar("SELECT SmartType FROM SmartFolders WHERE SmartName = 'Daily or weekly' AND SmartID = 140"))
+        Assert.Equal(2, Scalar("SELECT COUNT(*) FROM SmartFolderAttr WHERE SmartColumn = 'Frequency' AND SmartID = 140"))
+        Assert.Equal("='Weekly'", Scalar("SELECT SmartCriteria FROM SmartFolderAttr WHERE SmartCriteria LIKE '%Weekly%'"))
+    End Sub
 End Class
