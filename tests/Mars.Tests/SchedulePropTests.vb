@@ -124,7 +124,7 @@ Public Class SchedulePropTests
     End Sub
 
     <Fact>
-    Public Sub AutomationOKSavesTheScheduleAndATaskAddedToIt()
+    Public Sub AutomationOKSavesTheScheduleItsOptionsAndATaskAddedToIt()
         Dim oExtra As List(Of String)
 
         NewRepository()
@@ -141,13 +141,22 @@ Public Class SchedulePropTests
                 p.txtName.Text = "Nightly pauses"
                 Link(p, "Schedule")
                 p.ucUpdate.optMonthly.Checked = True
+                p.ucUpdate.cmdMonthly.PerformClick()
                 Link(p, "Tasks")
                 p.UcTasks.cmdAdd.PerformClick()
                 p.cmdOK.PerformClick()
             End Sub,
+            Sub(f)
+                Dim o As frmScheduleOptions = DirectCast(f, frmScheduleOptions)
+
+                o.cmbWeekNumber.Text = "Last"
+                o.cmbDayName.Text = "Friday"
+                o.cmdOK.PerformClick()
+            End Sub,
             TaskOfType("Wait/Pause"), PauseTask("Second"))
 
         Assert.Empty(oExtra)
+        Assert.Equal(5, Scalar("SELECT DayNo FROM ScheduleOptions WHERE ScheduleType = 'Monthly' AND WeekNo = 5 AND MonthsIn = '1|2|3|4|5|6|7|8|9|10|11|12|' AND ScheduleID = 230"))
         Assert.Equal("Nightly pauses", Scalar("SELECT AutoName FROM AutomationAttr WHERE AutoID = 130"))
         Assert.Equal("Monthly", Scalar("SELECT Frequency FROM ScheduleAttr WHERE Status = 1 AND AutoID = 130"))
         Assert.Equal(2, Scalar("SELECT COUNT(*) FROM Tasks WHERE ScheduleID = 230"))

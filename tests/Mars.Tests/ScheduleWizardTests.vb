@@ -87,7 +87,7 @@ Public Class ScheduleWizardTests
     End Sub
 
     <Fact>
-    Public Sub DynamicWizardSavesTheKeyParameterAndItsLinkToTheDataSource()
+    Public Sub DynamicWizardSavesTheCalendarKeyParameterAndItsLinkToTheDataSource()
         Dim sDir As String = NewRepository()
         Dim sMdb As String = NewAccessDatabase(sDir)
         Dim oMain As frmMain = NewDesktop()
@@ -95,6 +95,7 @@ Public Class ScheduleWizardTests
 
         Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\ODBC\ODBC.INI\ODBC Data Sources").SetValue("MarsTest", "PostgreSQL Unicode")
         oData._WriteData("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (7, 'Reports', 0)")
+        oData._WriteData("INSERT INTO CalendarAttr (CalendarID, CalendarName, CalendarDate) VALUES (1, 'Month ends', '2099-01-31'), (2, 'Month ends', '2099-02-28')")
         oExtra = Dialogs(Sub() MainCommand(oMain, "Dynamic Schedule"),
             Sub(f)
                 Dim w As frmDynamicSchedule = DirectCast(f, frmDynamicSchedule)
@@ -105,6 +106,10 @@ Public Class ScheduleWizardTests
                 w.cmdConnect.PerformClick()
                 w.cmbReport.SelectedIndex = 0
                 w.cmdNext.PerformClick()
+                w.ucSet.optCustom.Checked = True
+                w.ucSet.cmbCustom.DroppedDown = True
+                w.ucSet.cmbCustom.SelectedItem = "Month ends"
+                w.ucSet.cmbCustom.DroppedDown = False
                 w.cmbDestination.Text = "Email"
                 w.cmdNext.PerformClick()
                 w.cmbKey.SelectedIndex = 0
@@ -133,7 +138,9 @@ Public Class ScheduleWizardTests
 
         Assert.Empty(oExtra)
         Dim nReportID As Integer = Scalar("SELECT ReportID FROM ReportAttr WHERE Dynamic = 1 AND ReportTitle = 'Sales per customer' AND Parent = 7")
-        Assert.Equal(1, Scalar("SELECT Status FROM ScheduleAttr WHERE ReportID = " & nReportID))
+        Assert.Equal(1, Scalar("SELECT Status FROM ScheduleAttr WHERE Frequency = 'Custom' AND CalendarName = 'Month ends' AND StartDate = NextRun AND ReportID = " & nReportID))
+        Assert.Equal(#1/31/2099#, CDate(Scalar("SELECT StartDate FROM ScheduleAttr")).Date)
+        Assert.Equal(#2/28/2099#, CDate(Scalar("SELECT EndDate FROM ScheduleAttr")).Date)
         Assert.Equal("Email", Scalar("SELECT DestinationType FROM DestinationAttr WHERE PackID = 0 AND ReportID = " & nReportID))
         Assert.Equal("North", Scalar("SELECT KeyColumn FROM DynamicAttr WHERE KeyParameter = '[Which Region]' AND ReportID = " & nReportID))
         Assert.Equal("customers.email", Scalar("SELECT ValueColumn FROM DynamicLink WHERE KeyColumn = 'customers.custname' AND ReportID = " & nReportID))
@@ -141,7 +148,7 @@ Public Class ScheduleWizardTests
     End Sub
 
     <Fact>
-    Public Sub AutomationWizardSavesTheScheduleWithItsTasks()
+    Public Sub AutomationWizardSavesTheScheduleWithItsOptionsAndTasks()
         NewRepository()
         Dim oMain As frmMain = NewDesktop()
         Dim oExtra As List(Of String)
@@ -155,12 +162,22 @@ Public Class ScheduleWizardTests
                 w.cmdLoc.PerformClick()
                 w.cmdNext.PerformClick()
                 w.ucSet.optWeekly.Checked = True
+                w.ucSet.cmdWeekly.PerformClick()
                 w.cmdNext.PerformClick()
                 w.UcTasks.cmdAdd.PerformClick()
                 w.UcTasks.cmdAdd.PerformClick()
                 w.cmdFinish.PerformClick()
             End Sub,
             PickFolder("Reports"),
+            Sub(f)
+                Dim o As frmScheduleOptions = DirectCast(f, frmScheduleOptions)
+
+                o.txtWeeklyRpt.Value = 2
+                For Each c As CheckBox In {o.chkSun, o.chkTue, o.chkWed, o.chkFri, o.chkSat}
+                    c.Checked = False
+                Next
+                o.cmdOK.PerformClick()
+            End Sub,
             TaskOfType("Wait/Pause"), PauseTask("First"),
             TaskOfType("Wait/Pause"), PauseTask("Second"))
 
@@ -168,6 +185,7 @@ Public Class ScheduleWizardTests
         Dim nAutoID As Integer = Scalar("SELECT AutoID FROM AutomationAttr WHERE AutoName = 'Nightly pause' AND Parent = 7")
         Dim nScheduleID As Integer = Scalar("SELECT ScheduleID FROM ScheduleAttr WHERE Frequency = 'Weekly' AND Status = 1 AND AutoID = " & nAutoID)
         Assert.Equal(2, Scalar("SELECT COUNT(*) FROM Tasks WHERE TaskType = 'Pause' AND ScheduleID = " & nScheduleID))
+        Assert.Equal("1|4|", Scalar("SELECT MonthsIn FROM ScheduleOptions WHERE ScheduleType = 'Weekly' AND nCount = 2 AND ScheduleID = " & nScheduleID))
     End Sub
 
     <Fact>
