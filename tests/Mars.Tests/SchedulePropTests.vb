@@ -220,4 +220,53 @@ Public Class SchedulePropTests
         Assert.Equal(2, Scalar("SELECT COUNT(*) FROM SmartFolderAttr WHERE SmartColumn = 'Frequency' AND SmartID = 140"))
         Assert.Equal("='Weekly'", Scalar("SELECT SmartCriteria FROM SmartFolderAttr WHERE SmartCriteria LIKE '%Weekly%'"))
     End Sub
+
+    <Fact>
+    Public Sub DestinationEditNeedsANameKeepsTheNamingOptionsAndDeleteRemovesIt()
+        Dim sDir As String = NewRepository()
+        Dim sNameError As String = Nothing
+        Dim oSaved As Object() = Nothing
+        Dim oExtra As List(Of String)
+
+        SavedSingleSchedule(NewAccessDatabase(sDir))
+        oData._WriteData("INSERT INTO PrinterAttr (PrinterID, ReportID, PackID, PrinterName, Copies, DestinationID) VALUES (1, 100, 0, 'Old', 1, 300)")
+        oExtra = Dialogs(Sub() Call New frmSingleProp().EditSchedule(100),
+            Sub(f)
+                Dim p As frmSingleProp = DirectCast(f, frmSingleProp)
+
+                Link(p, "Output")
+                p.UcDest.lsvDestination.Items(0).Selected = True
+                p.UcDest.cmdEdit.PerformClick()
+                oSaved = {Scalar("SELECT DestinationName FROM DestinationAttr"), Scalar("SELECT CustomName FROM DestinationAttr"),
+                          Scalar("SELECT CustomExt FROM DestinationAttr"), Scalar("SELECT DateTimeFormat FROM DestinationAttr WHERE AppendDateTime = 1 AND Compress = 1"),
+                          p.UcDest.lsvDestination.Items(0).Text}
+                p.UcDest.lsvDestination.Items(0).Selected = True
+                p.UcDest.cmdDelete.PerformClick()
+                p.cmdCancel.PerformClick()
+            End Sub,
+            Sub(f)
+                Dim d As frmDestinationSelect = DirectCast(f, frmDestinationSelect)
+
+                d.txtName.Text = ""
+                d.cmdOK.PerformClick()
+                sNameError = d.ep.GetError(d.txtName)
+                d.txtName.Text = "Archive"
+                d.tabDestination.SelectedTab = d.tbNaming
+                d.optCustomName.Checked = True
+                d.txtCustomName.Text = "<[m]CurrentYear> sales"
+                d.chkCustomExt.Checked = True
+                d.txtCustomExt.Text = "log"
+                d.chkAppendDateTime.Checked = True
+                d.cmbDateTime.Text = "yyyyMMdd"
+                d.tabDestination.SelectedTab = d.tbOutput
+                d.chkZip.Checked = True
+                d.cmdOK.PerformClick()
+            End Sub)
+
+        Assert.Empty(oExtra)
+        Assert.Equal("Please provide a name for this destination", sNameError)
+        Assert.Equal({"Archive", "<[m]CurrentYear> sales", "log", "yyyyMMdd", "Archive"}, oSaved)
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM DestinationAttr"))
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM PrinterAttr"))
+    End Sub
 End Class
