@@ -54,8 +54,8 @@ Public Class clsMarsParser
             Try
                 If oRs.EOF = False Then
                     ' The whole token, markers included, is swapped for the stored
-                    ' formuladefinition text of the first matching row.
-                    sIn = sIn.Replace(oT, oRs("formuladefinition").Value)
+                    ' FormulaDef text of the first matching row.
+                    sIn = sIn.Replace(oT, oRs("FormulaDef").Value)
                 End If
             Catch ex As Exception
 

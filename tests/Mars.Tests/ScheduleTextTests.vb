@@ -1,0 +1,74 @@
+''' <summary>
+''' Placeholders in schedule texts: inserted by the pickers (F10), user constants (F11) and data
+''' items (F12), and expanded at run time by clsMarsParser (B9).
+''' </summary>
+Public Class ScheduleTextTests
+    Private ReadOnly oParse As New clsMarsParser
+
+    <Fact>
+    Public Sub UserConstantMadeFromTheInserterExpandsInText()
+        Dim sToken As String = Nothing
+
+        NewRepository()
+        Dialogs(Sub() sToken = New frmInserter().GetConstants(),
+            Sub(f)
+                Dim i As frmInserter = DirectCast(f, frmInserter)
+
+                i.cmbType.Text = "@@User Defined Constants"
+                i.cmbName.Text = "[New...]"
+                i.cmbName.SelectedIndex = 0
+                i.cmbName.SelectedItem = "Region"
+                i.cmdSelect.PerformClick()
+            End Sub,
+            Sub(f)
+                Dim o As frmFormulaEditor = DirectCast(f, frmFormulaEditor)
+
+                o.cmbName.Text = "Region"
+                o.txtDefinition.Text = "North"
+                o.cmdSave.PerformClick()
+                o.cmdCancel.PerformClick()
+            End Sub)
+
+        Assert.Equal("<[u]Region>", sToken)
+        Assert.Equal("Sales North " & Now.Year, oParse._ParseString("Sales " & sToken & " <[m]CurrentYear>"))
+    End Sub
+
+    <Fact>
+    Public Sub DataItemMadeInItsEditorExpandsToItsQueryResult()
+        Dim sToken As String = Nothing
+
+        NewRepository()
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\ODBC\ODBC.INI\ODBC Data Sources").SetValue("MarsTest", "PostgreSQL Unicode")
+        Dialogs(Sub() sToken = New frmDataItems()._GetDataItem(),
+            Sub(f)
+                Dim d As frmDataItems = DirectCast(f, frmDataItems)
+
+                d.cmdAdd.PerformClick()
+                d.lsvItems.Items(0).Selected = True
+                d.cmdAddWhere.PerformClick()
+                d.cmdOK.PerformClick()
+            End Sub,
+            Typing("Second customer"),
+            Sub(f)
+                Dim q As frmDynamicParameter = DirectCast(f, frmDynamicParameter)
+
+                q.UcDSN.cmbDSN.Text = "MarsTest"
+                q.UcDSN.txtUserID.Text = "mars"
+                q.UcDSN.txtPassword.Text = "mars"
+                q.cmdConnect.PerformClick()
+                q.cmbTable.SelectedItem = "customers"
+                q.cmbColumn.Text = "custname"
+                q.cmbWhere.Text = "custid"
+                q.cmbOperator.Text = "="
+                q.cmbValue.Text = "2"
+                q.cmdAddWhere.PerformClick()
+                q.cmdParse.PerformClick()
+                q.cmdOK.PerformClick()
+            End Sub,
+            Reply(DialogResult.No))
+
+        Assert.Equal("<[d]Second customer>", sToken)
+        Assert.Equal("MarsTest|mars|mars|", Scalar("SELECT ConString FROM DataItems WHERE ItemName = 'Second customer'"))
+        Assert.Equal("Dear Beta", oParse._ParseString("Dear " & sToken))
+    End Sub
+End Class
