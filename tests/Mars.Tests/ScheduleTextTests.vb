@@ -1,9 +1,10 @@
 ''' <summary>
-''' Placeholders in schedule texts: inserted by the pickers (F10), user constants (F11) and data
-''' items (F12), and expanded at run time by clsMarsParser (B9).
+''' Texts of a schedule: recipients from the address book (F9), placeholders inserted by the pickers
+''' (F10), user constants (F11) and data items (F12), expanded at run time by clsMarsParser (B9).
 ''' </summary>
 Public Class ScheduleTextTests
     Private ReadOnly oParse As New clsMarsParser
+    Private ReadOnly oData As New clsMarsData
 
     <Fact>
     Public Sub UserConstantMadeFromTheInserterExpandsInText()
@@ -70,5 +71,34 @@ Public Class ScheduleTextTests
         Assert.Equal("<[d]Second customer>", sToken)
         Assert.Equal("MarsTest|mars|mars|", Scalar("SELECT ConString FROM DataItems WHERE ItemName = 'Second customer'"))
         Assert.Equal("Dear Beta", oParse._ParseString("Dear " & sToken))
+    End Sub
+
+    <Fact>
+    Public Sub AddressBookPickerFillsTheRecipientsOfAnEmailDestination()
+        NewRepository()
+        oData._WriteData("INSERT INTO ContactAttr (ContactID, ContactName, ContactType) VALUES (1, 'Boss', 'contact'), (2, 'Sales team', 'group')")
+        oData._WriteData("INSERT INTO ContactDetail (DetailID, ContactID, EmailAddress) VALUES (3, 1, 'boss@example.com')")
+        Dialogs(Sub() Call New frmDestinationSelect().AddDestination(99999, 99999),
+            Sub(f)
+                Dim d As frmDestinationSelect = DirectCast(f, frmDestinationSelect)
+
+                d.cmbDestination.Text = "Email"
+                d.txtName.Text = "Managers"
+                d.mnuMARS.PerformClick()
+                d.cmbFormat.Text = "HTML (*.htm)"
+                d.cmdOK.PerformClick()
+            End Sub,
+            Sub(f)
+                Dim p As frmPickContact = DirectCast(f, frmPickContact)
+
+                p.txtName.Text = "bo"
+                p.cmdTo.PerformClick()
+                p.txtName.Text = "sal"
+                p.cmdCc.PerformClick()
+                p.cmdOK.PerformClick()
+            End Sub)
+
+        Assert.Equal("<[a]Boss>;", Scalar("SELECT SendTo FROM DestinationAttr WHERE ReportID = 99999 AND PackID = 99999"))
+        Assert.Equal("<[a]Sales team>;", Scalar("SELECT CC FROM DestinationAttr"))
     End Sub
 End Class
