@@ -5,7 +5,7 @@ Public Class SchedulePropTests
     Private ReadOnly oData As New clsMarsData
 
     <Fact>
-    Public Sub SingleScheduleOKSavesTheEditedReportScheduleParametersAndDestinations()
+    Public Sub SingleScheduleOKSavesTheEditedReportScheduleParametersFormulaAndDestinations()
         Dim sDir As String = NewRepository()
         Dim oExtra As List(Of String)
 
@@ -20,11 +20,18 @@ Public Class SchedulePropTests
                 p.ucUpdate.optWeekly.Checked = True
                 Link(p, "Report")
                 p.cmdParameters.PerformClick()
+                p.cmdAdvanced.PerformClick()
                 Link(p, "Output")
                 p.UcDest.cmdAdd.PerformClick()
                 p.cmdOK.PerformClick()
             End Sub,
             ParameterValues("South"),
+            Sub(f)
+                Dim a As frmReportAdvanced = DirectCast(f, frmReportAdvanced)
+
+                a.txtSel.Text &= " WHERE Amount > 5"
+                a.cmdOK.PerformClick()
+            End Sub,
             Sub(f)
                 Dim oDest As frmDestinationSelect = DirectCast(f, frmDestinationSelect)
 
@@ -39,6 +46,7 @@ Public Class SchedulePropTests
         Assert.Equal("Daily sales north", Scalar("SELECT ReportTitle FROM ReportAttr WHERE ReportID = 100"))
         Assert.Equal("Weekly", Scalar("SELECT Frequency FROM ScheduleAttr WHERE Status = 1 AND ReportID = 100"))
         Assert.Equal("South", Scalar("SELECT ParValue FROM ReportParameter WHERE ParName = '[Which Region]' AND ReportID = 100"))
+        Assert.Equal("SELECT * FROM Sales WHERE Amount > 5", Scalar("SELECT SelectionFormula FROM ReportAttr WHERE ReportID = 100"))
         Assert.Equal("boss@example.com", Scalar("SELECT SendTo FROM DestinationAttr WHERE DestinationType = 'Email' AND PackID = 0 AND ReportID = 100"))
         Assert.Equal(2, Scalar("SELECT COUNT(*) FROM DestinationAttr WHERE ReportID = 100"))
     End Sub
