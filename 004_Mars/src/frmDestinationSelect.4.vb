@@ -240,6 +240,12 @@ Partial Public Class frmDestinationSelect
             SQL = "UPDATE DestinationAttr SET " & SQL & ReportFilter
 
             oData._WriteData(SQL)
+
+            ' HTML output has further options, kept per destination in ReportOptions.
+            If cmbFormat.Text = "HTML (*.htm)" Then
+                Dim oOptions As New frmRptOptions
+                oOptions.HTMLOptions(nID)
+            End If
         End If
     End Sub
 

@@ -230,7 +230,7 @@ Public Class SchedulePropTests
     End Sub
 
     <Fact>
-    Public Sub DestinationEditNeedsANameKeepsTheNamingOptionsAndDeleteRemovesIt()
+    Public Sub DestinationEditNeedsANameKeepsTheNamingAndHTMLOptionsAndDeleteRemovesIt()
         Dim sDir As String = NewRepository()
         Dim sNameError As String = Nothing
         Dim oSaved As Object() = Nothing
@@ -247,7 +247,7 @@ Public Class SchedulePropTests
                 p.UcDest.cmdEdit.PerformClick()
                 oSaved = {Scalar("SELECT DestinationName FROM DestinationAttr"), Scalar("SELECT CustomName FROM DestinationAttr"),
                           Scalar("SELECT CustomExt FROM DestinationAttr"), Scalar("SELECT DateTimeFormat FROM DestinationAttr WHERE AppendDateTime = 1 AND Compress = 1"),
-                          p.UcDest.lsvDestination.Items(0).Text}
+                          p.UcDest.lsvDestination.Items(0).Text, Scalar("SELECT HTMLMerge FROM ReportOptions WHERE DestinationID = 300")}
                 p.UcDest.lsvDestination.Items(0).Selected = True
                 p.UcDest.cmdDelete.PerformClick()
                 p.cmdCancel.PerformClick()
@@ -267,13 +267,20 @@ Public Class SchedulePropTests
                 d.chkAppendDateTime.Checked = True
                 d.cmbDateTime.Text = "yyyyMMdd"
                 d.tabDestination.SelectedTab = d.tbOutput
+                d.cmbFormat.Text = "HTML (*.htm)"
                 d.chkZip.Checked = True
                 d.cmdOK.PerformClick()
+            End Sub,
+            Sub(f)
+                Dim o As frmRptOptions = DirectCast(f, frmRptOptions)
+
+                o.chkMerge.Checked = True
+                o.cmdOK.PerformClick()
             End Sub)
 
         Assert.Empty(oExtra)
         Assert.Equal("Please provide a name for this destination", sNameError)
-        Assert.Equal({"Archive", "<[m]CurrentYear> sales", "log", "yyyyMMdd", "Archive"}, oSaved)
+        Assert.Equal({"Archive", "<[m]CurrentYear> sales", "log", "yyyyMMdd", "Archive", 1}, oSaved)
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM DestinationAttr"))
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM PrinterAttr"))
     End Sub
