@@ -208,10 +208,13 @@ Friend Module ScheduleEnv
     ''' <summary>
     ''' A single-report schedule (report 100, schedule 200) as the wizard saves it: on the report
     ''' "Sales by Region" in folder 7 "Reports", daily, with a disk destination (300) and its
-    ''' parameter [Which Region] = North.
+    ''' parameter [Which Region] = North. The machine has the data source MarsTest, which the
+    ''' form's data source list reads from the ODBC key.
     ''' </summary>
     Public Sub SavedSingleSchedule(ByVal sMdb As String)
         Dim oData As New clsMarsData
+
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\ODBC\ODBC.INI\ODBC Data Sources").SetValue("MarsTest", "PostgreSQL Unicode")
 
         oData._WriteData("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (7, 'Reports', 0)")
         oData._WriteData("INSERT INTO ReportAttr (ReportID, DatabasePath, ReportName, PackID, Parent, DatabasePassword, ReportTitle, Retry, AssumeFail, CheckBlank, SelectionFormula, Owner, Dynamic) " &
