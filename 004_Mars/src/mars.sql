@@ -342,7 +342,7 @@ CREATE TABLE ContactDetail (
 CREATE TABLE FormulaAttr (
     FormulaID       INTEGER,                      -- key
     FormulaName     TEXT COLLATE NOCASE,
-    FormulaDef      TEXT COLLATE NOCASE           -- memo. NB clsMarsParser reads a column "FormulaDefinition" (code bug, see schema.md)
+    FormulaDef      TEXT COLLATE NOCASE           -- memo
 );
 
 CREATE TABLE DataItems (

@@ -38,7 +38,7 @@ Friend Module ScheduleEnv
     ''' <summary>
     ''' Runs a job and answers the modal dialogs it opens in turn: each answer gets the newest
     ''' dialog not answered yet (it may open further dialogs, answered by the next answers). Dialogs
-    ''' past the last answer are cancelled; their titles are returned.
+    ''' past the last answer, and dialogs an answer left open, are cancelled and returned by name.
     ''' </summary>
     Public Function Dialogs(ByVal job As Action, ParamArray answers() As Action(Of Form)) As List(Of String)
         Dim oDone As New HashSet(Of Form)
@@ -64,6 +64,12 @@ Friend Module ScheduleEnv
                                                     Finally
                                                         oInner.Dispose()
                                                     End Try
+                                                    ' A dialog its answer left open would wait for ever.
+                                                    If f.Visible AndAlso f.DialogResult = DialogResult.None Then
+                                                        oExtra.Add("left open: " & f.GetType.Name)
+                                                        f.DialogResult = DialogResult.Cancel
+                                                        f.Close()
+                                                    End If
                                                 Else
                                                     oExtra.Add(f.GetType.Name & ": " & f.Text & " " & MessageText(f))
                                                     f.DialogResult = DialogResult.Cancel
@@ -110,14 +116,14 @@ Friend Module ScheduleEnv
     End Function
 
     ''' <summary>Fills frmDestinationSelect with a disk destination and presses OK.</summary>
-    Public Function DiskDestination(ByVal sName As String, ByVal sFolder As String, Optional ByVal sFormat As String = "MS-DOS Text (*.txt)") As Action(Of Form)
+    Public Function DiskDestination(ByVal sName As String, ByVal sFolder As String) As Action(Of Form)
         Return Sub(f)
                    Dim oDest As frmDestinationSelect = DirectCast(f, frmDestinationSelect)
 
                    oDest.cmbDestination.Text = "Disk"
                    oDest.txtName.Text = sName
                    oDest.txtDirectory.Text = sFolder
-                   If oDest.cmbFormat.Enabled Then oDest.cmbFormat.Text = sFormat
+                   If oDest.cmbFormat.Enabled Then oDest.cmbFormat.Text = "MS-DOS Text (*.txt)"
                    oDest.cmdOK.PerformClick()
                End Sub
     End Function
@@ -161,13 +167,14 @@ Friend Module ScheduleEnv
         oButton.PerformClick()
     End Sub
 
+    Private Function AllControls(ByVal oParent As Control) As IEnumerable(Of Control)
+        Return oParent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
+
     ''' <summary>Types the text into an input box and presses its OK button.</summary>
     Public Function Typing(ByVal sText As String) As Action(Of Form)
         Return Sub(f)
-                   Dim All As Func(Of Control, IEnumerable(Of Control)) = Nothing
-
-                   All = Function(c) c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(All(x)))
-                   All(f).OfType(Of TextBox).First.Text = sText
+                   AllControls(f).OfType(Of TextBox).First.Text = sText
                    DirectCast(f.AcceptButton, Button).PerformClick()
                End Sub
     End Function
@@ -199,10 +206,7 @@ Friend Module ScheduleEnv
 
     ''' <summary>Clicks the link of a property form's navigation bar that has that caption.</summary>
     Public Sub Link(ByVal oForm As Form, ByVal sCaption As String)
-        Dim All As Func(Of Control, IEnumerable(Of Control)) = Nothing
-
-        All = Function(c) c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(All(x)))
-        All(oForm).OfType(Of DevExpress.XtraNavBar.NavBarControl).SelectMany(Function(n) n.Controls.OfType(Of Button)).First(Function(b) b.Text = sCaption).PerformClick()
+        AllControls(oForm).OfType(Of DevExpress.XtraNavBar.NavBarControl).SelectMany(Function(n) n.Controls.OfType(Of Button)).First(Function(b) b.Text = sCaption).PerformClick()
     End Sub
 
     ''' <summary>

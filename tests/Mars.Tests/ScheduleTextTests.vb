@@ -16,8 +16,7 @@ Public Class ScheduleTextTests
                 Dim i As frmInserter = DirectCast(f, frmInserter)
 
                 i.cmbType.Text = "@@User Defined Constants"
-                i.cmbName.Text = "[New...]"
-                i.cmbName.SelectedIndex = 0
+                i.cmbName.SelectedItem = "[New...]"
                 i.cmbName.SelectedItem = "Region"
                 i.cmdSelect.PerformClick()
             End Sub,

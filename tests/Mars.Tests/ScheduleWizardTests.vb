@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>
 ''' The creation wizards (D1-D5, D7) as frmMain opens them: the rows each Finish writes.
 ''' </summary>
