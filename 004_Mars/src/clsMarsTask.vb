@@ -354,17 +354,19 @@ L14:
     End Function
 
     ''' <summary>
-    ''' Starts another schedule by kind. "report" and "package" start the single-report and package
-    ''' runners with the given ID, while an unlisted kind does nothing.
+    ''' Starts another schedule by kind, compared in lower case. "report", "automation" and
+    ''' "package" start the single-report, automation and package runners with the given ID, while
+    ''' an unlisted kind does nothing.
     ''' </summary>
     Private Sub RunSchedule(ByVal sObject As String, ByVal nID As Integer)
         Dim oReport As New clsMarsReport
         Dim oAuto As clsMarsAutoSchedule
-        Select Case sObject
+        Select Case sObject.ToLower
             Case "report"
                 oReport._RunSingleSchedule(nID, False)
             Case "automation"
                 oAuto = New clsMarsAutoSchedule
+                oAuto.ExecuteAutomationSchedule(nID)
             Case "package"
                 oReport._RunPackageSchedule(nID, False)
         End Select

@@ -95,10 +95,24 @@ Namespace ADODB
             db.Open()
         End Sub
 
+        ''' <summary>On a data source, a command that does not run as a statement is tried, as ADO tries a
+        ''' command of unknown type, as a stored procedure: its first word the name, the rest the arguments.</summary>
         Public Sub Execute(CommandText As String)
-            Using cmd = NewCommand(CommandText, Nothing)
-                cmd.ExecuteNonQuery()
-            End Using
+            Try
+                Using cmd = NewCommand(CommandText, Nothing)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Catch ex As OdbcException
+                Dim proc = Regex.Match(CommandText, "^\s*([\w.]+)\s*(.*?)\s*$", RegexOptions.Singleline)
+                If Not proc.Success Then Throw
+                Try
+                    Using cmd = NewCommand("{call " & proc.Groups(1).Value & "(" & proc.Groups(2).Value & ")}", Nothing)
+                        cmd.ExecuteNonQuery()
+                    End Using
+                Catch
+                    Throw ex
+                End Try
+            End Try
         End Sub
 
         Public Sub Close()
