@@ -15,6 +15,11 @@ Public Class frmTaskRunSchedule
     ''' Set only by the Cancel button; AddTask and EditTask skip saving when it is True.
     ''' </summary>
     Dim UserCancel As Boolean
+    ''' <summary>
+    ''' The schedule node selected when OK closed the dialog. AddTask and EditTask read it after
+    ''' ShowDialog returns, when the closed tree (under Mono) no longer reports a selection.
+    ''' </summary>
+    Dim oNode As TreeNode
 
     Public Sub New()
         MyBase.New()
@@ -58,8 +63,8 @@ Public Class frmTaskRunSchedule
 
         ' Fields 1 and 2 of the Tag go to Subject and PauseInt; a Tag such as "A:3" gives sPath
         ' "A" and nPause 3.
-        Dim sPath As String = GetDelimitedWord(tvMars.SelectedNode.Tag, 1, ":")
-        Dim nPause As Integer = GetDelimitedWord(tvMars.SelectedNode.Tag, 2, ":")
+        Dim sPath As String = GetDelimitedWord(oNode.Tag, 1, ":")
+        Dim nPause As Integer = GetDelimitedWord(oNode.Tag, 2, ":")
 
         'build insert statement
         sVals = oData._CreateDataID & "," & _
@@ -68,7 +73,7 @@ Public Class frmTaskRunSchedule
         "'" & txtName.Text.Replace("'", "''") & "'," & _
         "'" & Replace(sPath, "'", "''") & "'," & _
         nPause & ",'" & _
-        SQLPrepare(tvMars.SelectedNode.Text) & "'," & _
+        SQLPrepare(oNode.Text) & "'," & _
         oTask.GetOrderID(ScheduleID)
 
         SQL = "INSERT INTO Tasks (" & sCols & ") VALUES (" & sVals & ")"
@@ -111,13 +116,13 @@ Public Class frmTaskRunSchedule
         If UserCancel = True Then Exit Sub
 
 
-        Dim sPath As String = GetDelimitedWord(tvMars.SelectedNode.Tag, 1, ":")
-        Dim nPause As Integer = GetDelimitedWord(tvMars.SelectedNode.Tag, 2, ":")
+        Dim sPath As String = GetDelimitedWord(oNode.Tag, 1, ":")
+        Dim nPause As Integer = GetDelimitedWord(oNode.Tag, 2, ":")
 
         ' Only the name, path, subject and pause change; TaskType, ScheduleID and OrderID keep
         ' their stored values.
         SQL = "TaskName = '" & txtName.Text.Replace("'", "''") & "'," & _
-        "ProgramPath = '" & SQLPrepare(tvMars.SelectedNode.Text) & "'," & _
+        "ProgramPath = '" & SQLPrepare(oNode.Text) & "'," & _
         "Subject = '" & Replace(sPath, "'", "''") & "'," & _
         "PauseInt = " & nPause
         SQL = "UPDATE Tasks SET " & SQL & " WHERE TaskID = " & nTaskID
@@ -156,6 +161,7 @@ Public Class frmTaskRunSchedule
             Exit Sub
         End If
 
+        oNode = tvMars.SelectedNode
         Me.Close()
     End Sub
 

@@ -19,18 +19,18 @@ Public Class frmTaskSQLScript
 
         Me.Controls.Add(New Label With {.Text = "Task name", .Left = 8, .Top = 11, .Width = 70})
         Me.Controls.Add(New Label With {.Text = "Script file", .Left = 8, .Top = 39, .Width = 70})
-        txtName.SetBounds(80, 8, 200, 20)
-        txtPath.SetBounds(80, 36, 170, 20)
-        cmdBrowse.SetBounds(254, 35, 26, 22)
+        txtName.SetBounds(80, 8, 232, 20)
+        txtPath.SetBounds(80, 36, 202, 20)
+        cmdBrowse.SetBounds(286, 35, 26, 22)
         cmdBrowse.Text = "..."
         UcDSN.Location = New Point(8, 64)
         cmdOK.Text = "&OK"
         cmdCancel.Text = "&Cancel"
         cmdCancel.DialogResult = DialogResult.Cancel
         Me.Controls.AddRange(New Control() {txtName, txtPath, cmdBrowse, UcDSN, cmdOK, cmdCancel})
-        Me.ClientSize = New Size(290, UcDSN.Bottom + 40)
-        cmdOK.SetBounds(124, UcDSN.Bottom + 8, 75, 23)
-        cmdCancel.SetBounds(205, UcDSN.Bottom + 8, 75, 23)
+        Me.ClientSize = New Size(UcDSN.Right + 8, UcDSN.Bottom + 40)
+        cmdOK.SetBounds(156, UcDSN.Bottom + 8, 75, 23)
+        cmdCancel.SetBounds(237, UcDSN.Bottom + 8, 75, 23)
         Me.Text = "Execute SQL Script"
     End Sub
 

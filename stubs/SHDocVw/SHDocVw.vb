@@ -1,6 +1,7 @@
-' Stand-in for SHDocVw (Internet Explorer automation). Internet Explorer is a host program: Navigate
-' opens the address with the system's default handler when the window is to be visible, then raises
-' NavigateComplete2. Nothing is loaded here, so there is no page Document and the browser is never Busy.
+' Stand-in for SHDocVw (Internet Explorer automation). Internet Explorer is a host program: its window
+' here is a plain one with an address box. Navigate, or an address entered in the box, loads nothing and
+' raises NavigateComplete2 with the address, so there is no page Document and the browser is never Busy.
+Imports System.Windows.Forms
 
 Namespace Global.SHDocVw
 
@@ -12,16 +13,32 @@ Namespace Global.SHDocVw
     Public Class InternetExplorer
         Public Event NavigateComplete2(pDisp As Object, ByRef URL As Object)
 
+        Private ReadOnly window As New Form With {.Text = "Internet Explorer", .Width = 600, .Height = 80}
+        Private ReadOnly address As New TextBox With {.Dock = DockStyle.Top}
+
+        Public Sub New()
+            window.Controls.Add(address)
+            AddHandler address.KeyDown, Sub(sender, e) If e.KeyCode = Keys.Enter Then Navigate(address.Text)
+        End Sub
+
         Public Property Visible As Boolean
+            Get
+                Return window.Visible
+            End Get
+            Set(value As Boolean)
+                window.Visible = value
+            End Set
+        End Property
 
         Public ReadOnly Property Busy As Boolean = False
 
         Public ReadOnly Property Document As Object = Nothing
 
         Public Sub Navigate(URL As String)
-            If Visible Then Process.Start(URL)
-            Dim address As Object = URL
-            RaiseEvent NavigateComplete2(Me, address)
+            Dim sAddress As Object = URL
+
+            address.Text = URL
+            RaiseEvent NavigateComplete2(Me, sAddress)
         End Sub
     End Class
 

@@ -117,18 +117,18 @@ Public Class TaskTests
 
     <Fact>
     Public Sub RegistryTasksCreateSetAndDeleteKeys()
-        Dim sRoot As String = "HKEY_CURRENT_USER\Software\MarsTaskTests"
+        Dim sRoot As String = "HKEY_LOCAL_MACHINE\Software\MarsTaskTests"
 
-        Registry.CurrentUser.CreateSubKey("Software\MarsTaskTests").Close()
+        Registry.LocalMachine.CreateSubKey("Software\MarsTaskTests").Close()
         AddTask(1, "RegistryCreateKey", "AFTER", "Delivery", "ProgramPath", sRoot, "FileList", "Made")
         AddTask(1, "RegistrySetKey", "AFTER", "Delivery", "ProgramPath", sRoot & "\Made", "ProgramParameters", "Colour", "FileList", "blue")
         AddTask(1, "RegistryDeleteKey", "AFTER", "Production", "ProgramPath", sRoot & "\Made")
 
         oTask.TaskPreProcessor(1, clsMarsTask.enRunTime.AFTERDEL)
-        Assert.Equal("blue", Registry.CurrentUser.OpenSubKey("Software\MarsTaskTests\Made").GetValue("Colour"))
+        Assert.Equal("blue", Registry.LocalMachine.OpenSubKey("Software\MarsTaskTests\Made").GetValue("Colour"))
 
         oTask.TaskPreProcessor(1, clsMarsTask.enRunTime.AFTERPROD)
-        Assert.Null(Registry.CurrentUser.OpenSubKey("Software\MarsTaskTests\Made"))
+        Assert.Null(Registry.LocalMachine.OpenSubKey("Software\MarsTaskTests\Made"))
     End Sub
 
     <Fact>
