@@ -7,6 +7,7 @@ Imports System.IO
 ''' templates.
 ''' </summary>
 Public Class TaskListTests
+    Implements IDisposable
     Private ReadOnly sDir As String
     Private ReadOnly oHost As New Form
     Private ReadOnly oTasks As New ucTasks With {.ScheduleID = 5}
@@ -16,6 +17,10 @@ Public Class TaskListTests
         Registry.LocalMachine.CreateSubKey("Software\ODBC\ODBC.INI\ODBC Data Sources").SetValue("MarsTest", "PostgreSQL Unicode")
         oHost.Controls.Add(oTasks)
         oHost.Show()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        oHost.Close()
     End Sub
 
     ''' <summary>One step: what to do with the next modal dialog of type T.</summary>

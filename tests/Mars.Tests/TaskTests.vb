@@ -107,6 +107,7 @@ Public Class TaskTests
     Public Sub RunScheduleTaskRunsTheChosenSchedule()
         gCon.Execute("INSERT INTO AutomationAttr (AutoID, AutoName, Parent) VALUES (7, 'Tidy', 0)")
         gCon.Execute("INSERT INTO ScheduleAttr (ScheduleID, AutoID, Frequency, Status) VALUES (70, 7, 'Daily', 1)")
+        ' The automation schedule's own task, at the hook its runner starts with.
         AddTask(70, "CreateFolder", "BEFORE", "", "ProgramPath", Local("tidied"))
         AddTask(1, "RunSchedule", "AFTER", "Delivery", "Subject", "Automation", "PauseInt", 7, "ProgramPath", "Tidy")
 
