@@ -256,14 +256,15 @@ Public Class clsMarsTask
                 Case "renamefile"
                     oUI._BusyProgress(75, "Custom actions: Rename File...")
                     Me.RenameFile(oRs("programpath").Value, oRs("filelist").Value, CInt(oRs("replacefiles").Value))
-                ' The programpath value is handed to the shell as the file to start, so a URL
-                ' opens in whatever program the system associates with it.
+                ' The programpath value is handed to xdg-open, the system's default handler, so a
+                ' URL opens in whatever program the system associates with it.
                 Case "webbrowse"
                     Dim oProc As New Process
 
                     oUI._BusyProgress(75, "Custom actions: Web Browse...")
 
-                    oProc.StartInfo.FileName = oRs("programpath").Value
+                    oProc.StartInfo.FileName = "xdg-open"
+                    oProc.StartInfo.Arguments = oRs("programpath").Value
                     oProc.Start()
                 Case "writefile"
                     oUI._BusyProgress(75, "Custom actions: Write to File...")

@@ -1,6 +1,7 @@
 ' Stand-in for SHDocVw (Internet Explorer automation). Internet Explorer is a host program: its window
-' here is a plain one with an address box. Navigate, or an address entered in the box, loads nothing and
-' raises NavigateComplete2 with the address, so there is no page Document and the browser is never Busy.
+' here is a plain one with an address box. Navigate, or an address entered in the box, opens the address
+' with the system's default handler when the window is visible, then raises NavigateComplete2. Nothing is
+' loaded here, so there is no page Document and the browser is never Busy.
 Imports System.Windows.Forms
 
 Namespace Global.SHDocVw
@@ -14,11 +15,11 @@ Namespace Global.SHDocVw
         Public Event NavigateComplete2(pDisp As Object, ByRef URL As Object)
 
         Private ReadOnly window As New Form With {.Text = "Internet Explorer", .Width = 600, .Height = 80}
-        Private ReadOnly address As New TextBox With {.Dock = DockStyle.Top}
+        Private ReadOnly box As New TextBox With {.Dock = DockStyle.Top}
 
         Public Sub New()
-            window.Controls.Add(address)
-            AddHandler address.KeyDown, Sub(sender, e) If e.KeyCode = Keys.Enter Then Navigate(address.Text)
+            window.Controls.Add(box)
+            AddHandler box.KeyDown, Sub(sender, e) If e.KeyCode = Keys.Enter Then Navigate(box.Text)
         End Sub
 
         Public Property Visible As Boolean
@@ -35,10 +36,10 @@ Namespace Global.SHDocVw
         Public ReadOnly Property Document As Object = Nothing
 
         Public Sub Navigate(URL As String)
-            Dim sAddress As Object = URL
-
-            address.Text = URL
-            RaiseEvent NavigateComplete2(Me, sAddress)
+            box.Text = URL
+            If Visible Then Process.Start("xdg-open", URL)
+            Dim address As Object = URL
+            RaiseEvent NavigateComplete2(Me, address)
         End Sub
     End Class
 

@@ -91,16 +91,29 @@ Public Class TaskTests
     End Sub
 
     <Fact>
-    Public Sub ProgramAndPauseTasksRunInTurn()
+    Public Sub ProgramWebAddressAndPauseTasksRunInTurn()
+        Dim sPath As String = Environment.GetEnvironmentVariable("PATH")
+        Dim sBin As String = Path.Combine(sDir, "bin")
         Dim oWatch As Stopwatch = Stopwatch.StartNew()
 
-        AddTask(1, "Program", "AFTER", "Delivery", "ProgramPath", "/usr/bin/touch", "ProgramParameters", Local("ran.txt").Replace("\", "/"), "WindowStyle", "Hidden")
-        AddTask(1, "Pause", "AFTER", "Delivery", "PauseInt", 2)
+        ' The system's default handler, standing in for the browser: it notes the address.
+        Directory.CreateDirectory(sBin)
+        File.WriteAllText(Path.Combine(sBin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > '" & Path.Combine(sDir, "url.txt") & "'" & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(sBin, "xdg-open")).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", sBin & ":" & sPath)
 
-        oTask.TaskPreProcessor(1, clsMarsTask.enRunTime.AFTERDEL)
+        AddTask(1, "Program", "AFTER", "Delivery", "ProgramPath", "/usr/bin/touch", "ProgramParameters", Path.Combine(sDir, "ran.txt"), "WindowStyle", "Hidden")
+        AddTask(1, "WebBrowse", "AFTER", "Delivery", "ProgramPath", "http://127.0.0.1/support")
+        AddTask(1, "Pause", "AFTER", "Delivery", "PauseInt", 2)
+        Try
+            oTask.TaskPreProcessor(1, clsMarsTask.enRunTime.AFTERDEL)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", sPath)
+        End Try
 
         Assert.True(oWatch.Elapsed.TotalSeconds >= 2)
-        Assert.True(File.Exists(Local("ran.txt")))
+        Assert.True(File.Exists(Path.Combine(sDir, "ran.txt")))
+        Assert.Equal("http://127.0.0.1/support", File.ReadAllText(Path.Combine(sDir, "url.txt")).Trim())
     End Sub
 
     <Fact>
