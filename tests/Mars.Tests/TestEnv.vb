@@ -32,6 +32,11 @@ Friend Module TestEnv
         gVisible = False
         oData._CloseMainDataConnection()
         oData._OpenMainDataConnection()
+        ' No window of an earlier test stays open into this one.
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            f.Dispose()
+        Next
+        oMain = Nothing
         Return sDir
     End Function
 
