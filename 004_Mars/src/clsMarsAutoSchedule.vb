@@ -166,6 +166,10 @@ Trap:
 
         Dim nScheduleID As Integer = oSchedule.GetScheduleID(, , nID)
 
+        ' An automation schedule's tasks are saved without a run time (its task list hides that
+        ' choice), so they run first, unfiltered, as the scheduler runs them.
+        oTask.ProcessTasks(nScheduleID, "NONE")
+
         'now run the events
         oTask.TaskPreProcessor(nScheduleID, clsMarsTask.enRunTime.BEFORE)
 

@@ -221,7 +221,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub RunsAnAutomationNowAndCancelStopsIt()
         AddItems()
-        oData._WriteData("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, PauseInt, OrderID, RunWhen, AfterType) VALUES (60, 16, 'Pause', 'Wait', 5, 1, 'AFTER', 'Delivery')")
+        oData._WriteData("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, PauseInt, OrderID, RunWhen, AfterType) VALUES (60, 16, 'Pause', 'Wait', 5, 1, NULL, NULL)")
         Dim oWin As frmWindow = OpenMain()
         oWin.tvFolders.SelectedNode = Node(oWin.tvFolders, "Sales")
 

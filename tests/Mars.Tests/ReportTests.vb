@@ -79,7 +79,7 @@ Public Class ReportTests
         Directory.CreateDirectory(Path.Combine(sDir, "out", "Beta"))
         oData._WriteData("INSERT INTO AutomationAttr (AutoID, AutoName, Parent, Owner) VALUES (40, 'Tidy', 0, 'tester')")
         AddSchedule(41, "AutoID", 40)
-        oData._WriteData("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, ProgramPath, OrderID, RunWhen, AfterType) VALUES (42, 41, 'CreateFolder', 'Make', '" & Path.Combine(sDir, "made") & "', 1, 'AFTER', 'Delivery')")
+        oData._WriteData("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, ProgramPath, OrderID, RunWhen, AfterType) VALUES (42, 41, 'CreateFolder', 'Make', '" & Path.Combine(sDir, "made") & "', 1, NULL, NULL)")
 
         Answering(Sub()
                       Call New clsMarsThreading With {.xReportID = 10}.SingleScheduleThread()
