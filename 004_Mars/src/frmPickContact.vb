@@ -210,12 +210,12 @@ Public Class frmPickContact
         If sName.Length = 0 Then Exit Sub
 
         ' Reloading brings in the new entry; the loop then selects the first entry whose
-        ' lowercased text equals the returned name.
+        ' text equals the returned name in any letter case.
         LoadContacts()
 
         Dim oItem As ListViewItem
         For Each oItem In lsvContacts.Items
-            If oItem.Text.ToLower = sName Then
+            If oItem.Text.ToLower = sName.ToLower Then
                 oItem.Selected = True
                 oItem.EnsureVisible()
                 Exit For
@@ -236,7 +236,7 @@ Public Class frmPickContact
 
         Dim oItem As ListViewItem
         For Each oItem In lsvContacts.Items
-            If oItem.Text.ToLower = sName Then
+            If oItem.Text.ToLower = sName.ToLower Then
                 oItem.Selected = True
                 oItem.EnsureVisible()
                 Exit For

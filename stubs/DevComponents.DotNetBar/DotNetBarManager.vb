@@ -62,7 +62,18 @@ Namespace DevComponents.DotNetBar
         ''' <summary>Shortcuts left to the focused control (no bar item takes a shortcut here).</summary>
         Public ReadOnly Property AutoDispatchShortcuts As New List(Of eShortcut)
         Public Property DefinitionName As String
+        Private _parentForm As Form
+
+        ''' <summary>The form the bars go on: they are built when it loads, or on first use before that.</summary>
         Public Property ParentForm As Form
+            Get
+                Return _parentForm
+            End Get
+            Set(ByVal value As Form)
+                _parentForm = value
+                If value IsNot Nothing Then AddHandler value.Load, Sub(s, e) EnsureLoaded()
+            End Set
+        End Property
         Public Property TopDockSite As DockSite
         Public Property BottomDockSite As DockSite
         Public Property LeftDockSite As DockSite
