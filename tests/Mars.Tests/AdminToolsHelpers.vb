@@ -17,22 +17,34 @@ Friend Module AdminTools
 
     ''' <summary>
     ''' Runs a job, handing every modal dialog it opens to answer once, as it appears (outside the
-    ''' timer, so an answer may open dialogs of its own). A dialog
-    ''' still open after 30 seconds is closed and the job fails with its title.
+    ''' timer, so an answer may open dialogs of its own). A dialog whose answer fails, or that is
+    ''' still open after 30 seconds, is closed and the job fails.
     ''' </summary>
     Public Sub Driving(ByVal job As Action, ByVal answer As Action(Of Form))
         Dim seen As New Dictionary(Of Form, Date)
-        Dim stuck As String = Nothing
+        Dim failed As String = Nothing
         Dim oTimer As New Timer With {.Interval = 200}
 
         AddHandler oTimer.Tick, Sub()
-                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                        If Not f.Modal Then Continue For
+                                    Dim open = Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToArray()
+
+                                    ' A dialog shown again (file dialogs are) counts as new.
+                                    For Each f In seen.Keys.Except(open).ToArray()
+                                        seen.Remove(f)
+                                    Next
+                                    For Each f In open
                                         If Not seen.ContainsKey(f) Then
                                             seen(f) = Date.Now
-                                            f.BeginInvoke(answer, f)
+                                            f.BeginInvoke(Sub()
+                                                              Try
+                                                                  answer(f)
+                                                              Catch ex As Exception
+                                                                  failed &= ex.ToString() & vbLf
+                                                                  f.Close()
+                                                              End Try
+                                                          End Sub)
                                         ElseIf Date.Now.Subtract(seen(f)).TotalSeconds > 30 Then
-                                            stuck = If(stuck, f.GetType().Name & " '" & f.Text & "'")
+                                            failed &= "left open: " & f.GetType().Name & " '" & f.Text & "'" & vbLf
                                             f.DialogResult = DialogResult.Cancel
                                             f.Close()
                                         End If
@@ -44,7 +56,7 @@ Friend Module AdminTools
         Finally
             oTimer.Stop()
         End Try
-        Assert.True(stuck Is Nothing, "left open: " & stuck)
+        Assert.True(failed Is Nothing, failed)
     End Sub
 
     Public Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
