@@ -397,6 +397,10 @@ Module MarsGlobal
                 p.StartInfo.FileName = sAppPath & "link.exe"
 
                 p.Start()
+            ElseIf sCommand = "service" Then
+                'started by the service manager
+                gVisible = False
+                ServiceProcess.ServiceBase.Run(New clsMarsService)
             Else
                 'background switch
 

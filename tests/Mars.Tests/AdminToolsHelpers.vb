@@ -89,6 +89,13 @@ Friend Module AdminTools
     End Sub
 
     ''' <summary>
+    ''' The text of a message box (Mono's MessageBoxForm keeps it in a field).
+    ''' </summary>
+    Public Function MessageText(ByVal f As Form) As String
+        Return f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+    End Function
+
+    ''' <summary>
     ''' The first column of every row a query on the repository returns, joined by ";".
     ''' </summary>
     Public Function Column(ByVal sSQL As String) As String
