@@ -24,7 +24,7 @@ Public Class AddressBookTests
         Dim book = OpenBook()
 
         Assert.Equal({"Alice", "Bob"}, book.lsvContacts.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
-        Dim bar = AllControls(book).OfType(Of ToolStrip).Single(Function(t) t.Name = "toolbar")
+        Dim bar = DescendantsOf(book).OfType(Of ToolStrip).Single(Function(t) t.Name = "toolbar")
         Assert.Equal({"New Contact", "New Group", "Edit", "Delete", "Import", "Export"}, bar.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text))
         oMain.Close()
     End Sub
@@ -132,8 +132,8 @@ Public Class AddressBookTests
                 Sub(f)
                     If f.Text = "Please select the file to import" Then
                         Answer(f, "Open")
-                    ElseIf AllControls(f).OfType(Of TextBox).Any() Then
-                        Answer(f, "OK", If(AllControls(f).Any(Function(c) c.Text.Contains("delimiter")), ";", "Alice Two"))
+                    ElseIf DescendantsOf(f).OfType(Of TextBox).Any() Then
+                        Answer(f, "OK", If(DescendantsOf(f).Any(Function(c) c.Text.Contains("delimiter")), ";", "Alice Two"))
                     Else
                         Answer(f, "No")
                     End If

@@ -59,15 +59,15 @@ Friend Module AdminTools
         Assert.True(failed Is Nothing, failed)
     End Sub
 
-    Public Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    Public Function DescendantsOf(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(DescendantsOf(x)))
     End Function
 
     ''' <summary>
     ''' Clicks the button, toolbar item or navigation link of a form with this text.
     ''' </summary>
     Public Sub Click(ByVal f As Control, ByVal sText As String)
-        For Each c In AllControls(f)
+        For Each c In DescendantsOf(f)
             If TypeOf c Is ToolStrip Then
                 For Each it As ToolStripItem In CType(c, ToolStrip).Items
                     If it.Text = sText Then it.PerformClick() : Return
@@ -84,14 +84,14 @@ Friend Module AdminTools
     ''' button. A file dialog takes the file name preset on it by the test.
     ''' </summary>
     Public Sub Answer(ByVal f As Form, ByVal sButton As String, Optional ByVal sText As String = Nothing)
-        If sText IsNot Nothing Then AllControls(f).OfType(Of TextBox).First().Text = sText
+        If sText IsNot Nothing Then DescendantsOf(f).OfType(Of TextBox).First().Text = sText
         Click(f, sButton)
     End Sub
 
     ''' <summary>
     ''' The text of a message box (Mono's MessageBoxForm keeps it in a field).
     ''' </summary>
-    Public Function MessageText(ByVal f As Form) As String
+    Public Function BoxText(ByVal f As Form) As String
         Return f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
     End Function
 

@@ -23,10 +23,10 @@ Public Class CalendarTests
                     If TypeOf f Is frmAddCalendar Then
                         steps(CType(f, frmAddCalendar))
                         f.Close()
-                    ElseIf AllControls(f).OfType(Of TextBox).Any() Then
+                    ElseIf DescendantsOf(f).OfType(Of TextBox).Any() Then
                         Answer(f, "OK", sInput)
                     Else
-                        Dim b = AllControls(f).OfType(Of Button).Select(Function(x) x.Text)
+                        Dim b = DescendantsOf(f).OfType(Of Button).Select(Function(x) x.Text)
                         Answer(f, If(b.Contains("Open"), "Open", If(b.Contains("Save"), "Save", If(b.Contains(sAnswer), sAnswer, "OK"))))
                     End If
                 End Sub)

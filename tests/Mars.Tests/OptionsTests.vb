@@ -25,8 +25,8 @@ Public Class OptionsTests
                         steps(CType(f, frmOptions))
                         If f.Visible Then f.Close()
                     Else
-                        msgs.Add(MessageText(f))
-                        Answer(f, If(AllControls(f).Any(Function(c) c.Text = sAnswer), sAnswer, "OK"))
+                        msgs.Add(BoxText(f))
+                        Answer(f, If(DescendantsOf(f).Any(Function(c) c.Text = sAnswer), sAnswer, "OK"))
                     End If
                 End Sub)
         oMain.Close()
