@@ -282,27 +282,17 @@ Public Class EventTests
     <Fact>
     Public Sub PastingCopiesTheEventAndItsLinksUnderANewName()
         Dim nEvent As Integer = NewEvent("File exists", True, "FilePath", "/srv/in/orders.csv")
-        Dim oTimer As New Timer With {.Interval = 300}
-        Dim oEvent As New clsMarsEvent
-
-        AddHandler oTimer.Tick, Sub()
-                                    For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToArray
-                                        If TypeOf f Is frmEventProp Then
-                                            f.Close()
-                                        Else
-                                            f.Controls.OfType(Of TextBox).First.Text = "Orders copy"
-                                            f.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                                        End If
-                                    Next
-                                End Sub
         gClipboard(1) = nEvent
         gUser = "clerk"
-        oTimer.Start()
-        Try
-            oEvent.PasteSchedule()
-        Finally
-            oTimer.Stop()
-        End Try
+        Answering(Sub() Call New clsMarsEvent().PasteSchedule(), _
+                  Sub(f As Form)
+                      If TypeOf f Is frmEventProp Then
+                          f.Close()
+                      Else
+                          f.Controls.OfType(Of TextBox).First.Text = "Orders copy"
+                          f.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                      End If
+                  End Sub)
 
         Dim nCopy As Integer = CInt(Scalar("SELECT EventID FROM EventAttr WHERE EventName = 'Orders copy' AND Owner = 'clerk' AND FilePath = '/srv/in/orders.csv'"))
         Assert.NotEqual(nEvent, nCopy)
