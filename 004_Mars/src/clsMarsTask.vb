@@ -598,8 +598,8 @@ L14:
     End Sub
 
     ''' <summary>
-    ''' Makes the requested printer the system default, sends each file to the shell "Print" verb,
-    ''' and then restores the previous default.
+    ''' Makes the requested printer the system default, sends each file to the shell "Print" verb
+    ''' (the printer stand-in's: Mono's shell has no verbs), and then restores the previous default.
     ''' </summary>
     Private Sub PrintFiles(ByVal sFile As String, ByVal sPrinter As String)
         Dim sFiles As String() = sFile.Split("|")
@@ -619,11 +619,11 @@ L14:
                 oProc.StartInfo.FileName = sFile
                 oProc.StartInfo.Verb = "Print"
                 oProc.StartInfo.CreateNoWindow = True
-                oProc.Start()
+                Printers.Spooler.PrintFile(oProc.StartInfo.FileName)
             End If
         Next
 
-        oUtil.SetDefaultPrinter(sOldPrinter)
+        oUtil.SetDefaultPrinter(sOldPrinter.Split(",")(0))
     End Sub
 
     Private Sub WriteText(ByVal strData As String, ByVal FullPath As String, _

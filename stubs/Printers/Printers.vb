@@ -1,8 +1,10 @@
 ' Stand-in for the printers (a device) and for the one WMI query the program makes about them
 ' (System.Management's ManagementObjectSearcher over Win32_Printer, which Mono does not implement).
 ' A printer here is a spool folder, <temp>/mars-printers/<printer name>/: a printer is installed
-' when its folder exists, and each job printed on it is written there as one text file. A printer
-' driver that makes files (the TIFF printer) takes the printer's jobs while it is tuned.
+' when its folder exists or the machine lists it (PrinterSettings.InstalledPrinters, CUPS's queues
+' under Mono; its folder is made on first use), and each job printed on it is written there as one
+' text file. A printer driver that makes files (the TIFF printer) takes the printer's jobs while it
+' is tuned. The shell's "Print" verb prints a file's text on the default printer.
 Imports System.IO
 Imports System.Text.RegularExpressions
 
@@ -17,9 +19,15 @@ Namespace Printers
 
         ''' <summary>The spool folder of an installed printer (names compare without regard to case), or Nothing.</summary>
         Public Function PrinterFolder(printerName As String) As String
-            If Not Directory.Exists(Folder) Then Return Nothing
             Dim sName = SafeName(printerName)
-            Return Directory.GetDirectories(Folder).FirstOrDefault(Function(d) String.Equals(Path.GetFileName(d), sName, StringComparison.OrdinalIgnoreCase))
+            If Directory.Exists(Folder) Then
+                Dim sFound = Directory.GetDirectories(Folder).FirstOrDefault(Function(d) String.Equals(Path.GetFileName(d), sName, StringComparison.OrdinalIgnoreCase))
+                If sFound IsNot Nothing Then Return sFound
+            End If
+            For Each sListed As String In System.Drawing.Printing.PrinterSettings.InstalledPrinters
+                If String.Equals(sListed, printerName, StringComparison.OrdinalIgnoreCase) Then Return Directory.CreateDirectory(Path.Combine(Folder, SafeName(sListed))).FullName
+            Next
+            Return Nothing
         End Function
 
         ''' <summary>The default printer: the name before the first comma of HKCU\...\Windows\Device, as Windows keeps it.</summary>
@@ -44,6 +52,11 @@ Namespace Printers
                 n += 1
             End While
             File.WriteAllText(Path.Combine(sFolder, "Job " & n & " - " & SafeName(documentName) & ".txt"), text)
+        End Sub
+
+        ''' <summary>The shell's "Print" verb on a file: its text becomes one job on the default printer.</summary>
+        Public Sub PrintFile(fileName As String)
+            Print(DefaultPrinter(), Path.GetFileName(fileName), File.ReadAllText(fileName))
         End Sub
 
         Private Function SafeName(name As String) As String

@@ -148,16 +148,31 @@ Public Class SchedulerTests
     End Sub
 
     <Fact>
-    Public Sub APrinterDestinationPrintsEachCopyAndGivesTheDefaultPrinterBack()
+    Public Sub APrinterPickedInTheDestinationDialogGetsEachCopyAndTheDefaultPrinterComesBack()
         Dim sDir As String = NewReportRepository()
-        Dim sOffice As String = NewPrinter("Office")
+        ' The machine's printer: .ci/servers adds the queue, the printer stand-in makes its folder.
+        Dim sOffice As String = Path.Combine(Printers.Spooler.Folder, "MarsPrinter")
         Dim oPrinters As New clsPrinters
 
+        If Directory.Exists(sOffice) Then Directory.Delete(sOffice, True)
         NewPrinter("Front Desk")
         Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows NT\CurrentVersion\Windows").SetValue("Device", "Front Desk,Spool folder,")
         AddReport(700, SampleDatabase(sDir), "Sales", "Sales")
-        AddDestination(700, 0, "Printer", "Printer Format")
-        AddPrinter(700, 0, "Office", 2)
+        Dialogs(Sub() Call New frmDestinationSelect().AddDestination(700, 0),
+            Sub(f)
+                Dim d As frmDestinationSelect = DirectCast(f, frmDestinationSelect)
+
+                d.cmbDestination.Text = "Printer"
+                d.txtName.Text = "Office"
+                d.cmbPrinters.Text = "MarsPrinter"
+                d.cmdAddPrinter.PerformClick()
+                d.cmdOK.PerformClick()
+            End Sub,
+            Sub(f)
+                ' The input box asking for the number of copies.
+                f.Controls.OfType(Of TextBox).First().Text = "2"
+                f.AcceptButton.PerformClick()
+            End Sub)
         ' As an earlier failed delivery of the same background process leaves it.
         gErrorDesc = "Put Failed: 550"
 

@@ -152,6 +152,33 @@ Public Class TaskListTests
     End Sub
 
     <Fact>
+    Public Sub APrintTaskPrintsItsFilesOnAPrinterOfTheMachine()
+        Dim sFile As String = Path.Combine(sDir, "notice.txt")
+        Dim sSpool As String = Path.Combine(Printers.Spooler.Folder, "MarsPrinter")
+
+        File.WriteAllText(sFile, "Closed on Friday")
+        If Directory.Exists(sSpool) Then Directory.Delete(sSpool, True)
+        NewPrinter("Front Desk")
+        Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows NT\CurrentVersion\Windows").SetValue("Device", "Front Desk,Spool folder,")
+        Driving(Sub() oTasks.cmdAdd.PerformClick(),
+                Picking("Print Document"),
+                [On](Of frmTaskPrint)(Sub(f)
+                                          f.txtName.Text = "Notice"
+                                          ' .ci/servers adds this printer to the machine.
+                                          f.cmbPrinterName.Text = "MarsPrinter"
+                                          f.lsvFiles.Items.Add(sFile)
+                                          f.cmdOK.PerformClick()
+                                      End Sub),
+                Running("AFTER", False),
+                [On](Of frmTaskSelection)(Sub(f) f.cmdCancel.PerformClick()))
+
+        Call New clsMarsTask().TaskPreProcessor(5, clsMarsTask.enRunTime.AFTERDEL)
+
+        Assert.Equal("Closed on Friday", File.ReadAllText(Assert.Single(Directory.GetFiles(sSpool))))
+        Assert.StartsWith("Front Desk,", New clsPrinters().GetDefaultPrinter())
+    End Sub
+
+    <Fact>
     Public Sub ATaskListIsSavedAsATemplateAndLoadedIntoAnotherSchedule()
         gCon.Execute("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, PauseInt, OrderID, RunWhen, AfterType) VALUES (1, 5, 'Pause', 'Wait', 3, 1, 'AFTER', 'Delivery')")
         gCon.Execute("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, ProgramPath, OrderID, RunWhen, AfterType) VALUES (2, 5, 'CreateFolder', 'Make', 'x', 2, 'BEFORE', '')")
