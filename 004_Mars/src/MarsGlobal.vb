@@ -396,7 +396,7 @@ Module MarsGlobal
             ElseIf sCommand = "service" Then
                 'started by the service manager
                 gVisible = False
-                ServiceProcess.ServiceBase.Run(New clsMarsService)
+                System.ServiceProcess.ServiceBase.Run(New clsMarsService)
             Else
                 'background switch
 

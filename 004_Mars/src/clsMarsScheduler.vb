@@ -5,7 +5,7 @@ Public Class clsMarsScheduler
     ''' <summary>
     ''' Controls the scheduler's Windows service (Options, scheduling page).
     ''' </summary>
-    Public Shared NTController As New ServiceController("MARS")
+    Public Shared NTController As New ServiceProcess.ServiceController("MARS")
     ''' <summary>
     ''' Data access object shared by every method here except _GetNextRun, which makes its own;
     ''' all SQL is built as text and sent through it.
