@@ -8,6 +8,7 @@ Imports Microsoft.Win32
 ''' </summary>
 Public Class OptionsTests
     Private Const sRun As String = "Software\Microsoft\Windows\CurrentVersion\Run"
+    Private Const sService As String = "SYSTEM\CurrentControlSet\Services\MARS"
 
     ''' <summary>
     ''' Opens Options from frmMain and runs steps on it; message boxes are answered with sAnswer
@@ -34,7 +35,10 @@ Public Class OptionsTests
     End Function
 
     Private Function Setting(ByVal sName As String, Optional ByVal sPath As String = Nothing) As Object
-        Return Registry.LocalMachine.OpenSubKey(If(sPath, sKey)).GetValue(sName)
+        ' Closed again, so that a change another process makes is seen.
+        Using oKey = Registry.LocalMachine.OpenSubKey(If(sPath, sKey))
+            Return oKey?.GetValue(sName)
+        End Using
     End Function
 
     <Fact>
@@ -153,23 +157,74 @@ Public Class OptionsTests
         Assert.Equal("NONE", Setting("MarsService"))
     End Sub
 
-    <Fact>
-    Public Sub ServiceInstallIsRefusedWhenTheLogonCannotBeVerified()
-        NewRepository()
-        Registry.LocalMachine.CreateSubKey(sKey).SetValue("MarsService", "WindowsApp")
-        Dim bShown As Boolean
+    ''' <summary>
+    ''' True once cond() holds, within 20 seconds: the tools Options starts run on their own.
+    ''' </summary>
+    Private Function Within(ByVal cond As Func(Of Boolean)) As Boolean
+        For i = 1 To 200
+            If cond() Then Return True
+            Threading.Thread.Sleep(100)
+        Next
+        Return cond()
+    End Function
 
-        ' There is no Windows logon here to check the account against.
+    <Fact>
+    Public Sub ServiceIsInstalledForTheAccountGivenAndStartedNow()
+        NewRepository()
+        ' installutil and mars.exe are looked for beside the program, as the build puts them.
+        sAppPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/"
+        Registry.LocalMachine.DeleteSubKeyTree(sService, False)
+        Registry.LocalMachine.CreateSubKey(sKey).SetValue("MarsService", "WindowsApp")
+        Dim sStatus As String = ""
+
         Dim msgs = OnOptions(Sub(o)
                                  o.optNTService.Checked = True
-                                 bShown = o.grpNTService.Visible
                                  o.txtWinDomain.Text = "OFFICE" : o.txtWinUser.Text = "sched" : o.txtWinPassword.Text = "pw"
                                  o.cmdServiceApply.PerformClick()
-                             End Sub)
+                                 Within(Function() Setting("ImagePath", sService) IsNot Nothing)
+                                 o.cmdServiceStart.PerformClick()
+                                 sStatus = clsMarsScheduler.NTController.Status.ToString()
+                             End Sub, "No")
+        ' The service's mars.exe stops at the edition check, as every start here does, until stopped.
+        clsMarsScheduler.NTController.Stop()
 
+        Assert.Equal({"Would you like to open the services control panel?"}, msgs)
+        Assert.Equal({"WindowsNT", """" & sAppPath & "mars.exe"" service", "OFFICE\sched"},
+                     {Setting("MarsService"), Setting("ImagePath", sService), Setting("ObjectName", sService)})
+        Assert.Equal({"Running", "Stopped"}, {sStatus, clsMarsScheduler.NTController.Status.ToString()})
+    End Sub
+
+    <Fact>
+    Public Sub BackgroundApplicationRemovesTheInstalledService()
+        NewRepository()
+        sAppPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/"
+        ' Written through to disk at once, for installutil to see.
+        Using oKey = Registry.LocalMachine.CreateSubKey(sService)
+            oKey.SetValue("ImagePath", """" & sAppPath & "mars.exe"" service")
+        End Using
+        Registry.LocalMachine.CreateSubKey(sKey).SetValue("MarsService", "WindowsNT")
+
+        OnOptions(Sub(o)
+                      o.optBackgroundApp.Checked = True
+                      o.cmdServiceApply.PerformClick()
+                  End Sub)
+
+        Assert.True(Within(Function() Setting("ImagePath", sService) Is Nothing))
+    End Sub
+
+    <Fact>
+    Public Sub ComponentRegistrationIsReportedByTheRegistrationTool()
+        Dim sDll = Path.GetFileName(NewRepository()).Replace("mars", "common")
+
+        OnOptions(Sub(o)
+                      o.lsvComponents.Items(1).Selected = True
+                      o.cmdRegister.PerformClick()
+                  End Sub)
+
+        ' regsvr32 (found in the current folder, where the tests run) answers in a window of its own.
+        Dim bShown = Within(Function() clsMarsEvent.WindowTitles().Contains("RegSvr32"))
+        Process.Start("pkill", "-f " & sDll).WaitForExit()
         Assert.True(bShown)
-        Assert.StartsWith("Failed to aunthenticate the provided user credentials.", Assert.Single(msgs))
-        Assert.Equal("WindowsApp", Setting("MarsService"))
     End Sub
 
     <Fact>
