@@ -221,7 +221,8 @@ ErrorHandler:
 
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
-        lProcID = Shell(sCmd, AppWinStyle.Hide)
+        ' Shell itself waits for the command to end: kernel32's wait below is missing under Mono.
+        lProcID = Shell(sCmd, AppWinStyle.Hide, True)
 
         dwDesiredAccess = SYNCHRONIZE
         bInheritHandle = -1

@@ -158,7 +158,7 @@ Public Class OptionsTests
     End Sub
 
     ''' <summary>
-    ''' True once cond() holds, within 20 seconds: the tools Options starts run on their own.
+    ''' True once cond() holds, within 20 seconds: the registration tool runs on its own.
     ''' </summary>
     Private Function Within(ByVal cond As Func(Of Boolean)) As Boolean
         For i = 1 To 200
@@ -181,7 +181,6 @@ Public Class OptionsTests
                                  o.optNTService.Checked = True
                                  o.txtWinDomain.Text = "OFFICE" : o.txtWinUser.Text = "sched" : o.txtWinPassword.Text = "pw"
                                  o.cmdServiceApply.PerformClick()
-                                 Within(Function() Setting("ImagePath", sService) IsNot Nothing)
                                  o.cmdServiceStart.PerformClick()
                                  sStatus = clsMarsScheduler.NTController.Status.ToString()
                              End Sub, "No")
@@ -209,7 +208,7 @@ Public Class OptionsTests
                       o.cmdServiceApply.PerformClick()
                   End Sub)
 
-        Assert.True(Within(Function() Setting("ImagePath", sService) Is Nothing))
+        Assert.Null(Setting("ImagePath", sService))
     End Sub
 
     <Fact>
