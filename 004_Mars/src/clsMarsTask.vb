@@ -532,7 +532,13 @@ L14:
 
         oProc.StartInfo.WindowStyle = oStyle
 
-        oProc.Start()
+        ' Mono 6.8's shell no longer hands a document to its program, so a file that cannot be run
+        ' is opened with xdg-open, the system's default handler.
+        Try
+            oProc.Start()
+        Catch ex As System.ComponentModel.Win32Exception When IO.File.Exists(sPath)
+            Process.Start("xdg-open", """" & sPath & """")
+        End Try
     End Sub
     ''' <summary>
     ''' Copies each pipe-separated source file into sDestination under its own file name. Empty

@@ -96,13 +96,15 @@ Public Class TaskTests
         Dim sBin As String = Path.Combine(sDir, "bin")
         Dim oWatch As Stopwatch = Stopwatch.StartNew()
 
-        ' The system's default handler, standing in for the browser: it notes the address.
+        ' The system's default handler, standing in for the browser and the text editor: it notes what it opens.
         Directory.CreateDirectory(sBin)
-        File.WriteAllText(Path.Combine(sBin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > '" & Path.Combine(sDir, "url.txt") & "'" & vbLf)
+        File.WriteAllText(Path.Combine(sBin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & Path.Combine(sDir, "url.txt") & "'" & vbLf)
+        File.WriteAllText(Path.Combine(sDir, "notes.txt"), "")
         Process.Start("chmod", "+x " & Path.Combine(sBin, "xdg-open")).WaitForExit()
         Environment.SetEnvironmentVariable("PATH", sBin & ":" & sPath)
 
         AddTask(1, "Program", "AFTER", "Delivery", "ProgramPath", "/usr/bin/touch", "ProgramParameters", Path.Combine(sDir, "ran.txt"), "WindowStyle", "Hidden")
+        AddTask(1, "Program", "AFTER", "Delivery", "ProgramPath", Path.Combine(sDir, "notes.txt"), "ProgramParameters", "", "WindowStyle", "Normal")
         AddTask(1, "WebBrowse", "AFTER", "Delivery", "ProgramPath", "http://127.0.0.1/support")
         AddTask(1, "Pause", "AFTER", "Delivery", "PauseInt", 2)
         Try
@@ -113,7 +115,7 @@ Public Class TaskTests
 
         Assert.True(oWatch.Elapsed.TotalSeconds >= 2)
         Assert.True(File.Exists(Path.Combine(sDir, "ran.txt")))
-        Assert.Equal("http://127.0.0.1/support", File.ReadAllText(Path.Combine(sDir, "url.txt")).Trim())
+        Assert.Equal({Path.Combine(sDir, "notes.txt"), "http://127.0.0.1/support"}, File.ReadAllLines(Path.Combine(sDir, "url.txt")))
     End Sub
 
     <Fact>
