@@ -105,6 +105,23 @@ Friend Module ReportEnv
         Return sFolder
     End Function
 
+    ''' <summary>Installs a printer of the printer stand-in and makes it the default, as Windows keeps it.</summary>
+    Public Sub NewDefaultPrinter(ByVal sName As String)
+        NewPrinter(sName)
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows NT\CurrentVersion\Windows").SetValue("Device", sName & ",Spool folder,")
+    End Sub
+
+    ''' <summary>
+    ''' The spool folder of the machine's printer MarsPrinter (.ci/servers adds its queue), emptied:
+    ''' the printer stand-in makes it again on the first job.
+    ''' </summary>
+    Public Function MachinePrinterFolder() As String
+        Dim sFolder As String = Path.Combine(Printers.Spooler.Folder, "MarsPrinter")
+
+        If Directory.Exists(sFolder) Then Directory.Delete(sFolder, True)
+        Return sFolder
+    End Function
+
     ''' <summary>A folder for delivered files, written the way the destination dialog's browse button leaves it (ending in a backslash).</summary>
     Public Function OutFolder(ByVal sRepository As String, ByVal sName As String) As String
         Dim sFolder As String = Path.Combine(sRepository, sName)

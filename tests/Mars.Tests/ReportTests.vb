@@ -27,9 +27,8 @@ Public Class ReportTests
     Public Sub EachOutputFormatIsWrittenInItsOwnForm(ByVal sFormat As String, ByVal bSplit As Boolean, ByVal sFile As String, ByVal sStart As String, ByVal sContains As String)
         Dim sDir As String = NewReportRepository()
 
-        NewPrinter("Front Desk")
+        NewDefaultPrinter("Front Desk")
         Dim sTiffPrinter As String = NewPrinter("TIFF-Xchange V3")
-        Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows NT\CurrentVersion\Windows").SetValue("Device", "Front Desk,Spool folder,")
         AddReport(1, SampleDatabase(sDir), "Sales", "Sales")
         AddDestination(1, 0, "Disk", sFormat, OutFolder(sDir, "out"), bSplit:=bSplit)
 

@@ -150,13 +150,10 @@ Public Class SchedulerTests
     <Fact>
     Public Sub APrinterPickedInTheDestinationDialogGetsEachCopyAndTheDefaultPrinterComesBack()
         Dim sDir As String = NewReportRepository()
-        ' The machine's printer: .ci/servers adds the queue, the printer stand-in makes its folder.
-        Dim sOffice As String = Path.Combine(Printers.Spooler.Folder, "MarsPrinter")
+        Dim sOffice As String = MachinePrinterFolder()
         Dim oPrinters As New clsPrinters
 
-        If Directory.Exists(sOffice) Then Directory.Delete(sOffice, True)
-        NewPrinter("Front Desk")
-        Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows NT\CurrentVersion\Windows").SetValue("Device", "Front Desk,Spool folder,")
+        NewDefaultPrinter("Front Desk")
         AddReport(700, SampleDatabase(sDir), "Sales", "Sales")
         Dialogs(Sub() Call New frmDestinationSelect().AddDestination(700, 0),
             Sub(f)

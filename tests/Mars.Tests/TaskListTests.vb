@@ -154,12 +154,10 @@ Public Class TaskListTests
     <Fact>
     Public Sub APrintTaskPrintsItsFilesOnAPrinterOfTheMachine()
         Dim sFile As String = Path.Combine(sDir, "notice.txt")
-        Dim sSpool As String = Path.Combine(Printers.Spooler.Folder, "MarsPrinter")
+        Dim sSpool As String = MachinePrinterFolder()
 
         File.WriteAllText(sFile, "Closed on Friday")
-        If Directory.Exists(sSpool) Then Directory.Delete(sSpool, True)
-        NewPrinter("Front Desk")
-        Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows NT\CurrentVersion\Windows").SetValue("Device", "Front Desk,Spool folder,")
+        NewDefaultPrinter("Front Desk")
         Driving(Sub() oTasks.cmdAdd.PerformClick(),
                 Picking("Print Document"),
                 [On](Of frmTaskPrint)(Sub(f)
