@@ -118,6 +118,7 @@ ErrorHandler:
         Dim fileNamePart As String
 
 
+        FilePath = Replace(FilePath, "/", "\")
         wildcard = FindOccurence(FilePath, "\") + 1
 
         fileNamePart = GetDelimitedWord(FilePath, wildcard, "\")

@@ -428,7 +428,7 @@ Public Class clsMarsParser
                 If folder.Length > 0 Then
                     ' Removes characters that are not allowed in folder names. The colon is not
                     ' removed, so a drive segment such as "C:" survives.
-                    folder = folder.Replace("/", "").Replace("*", "").Replace("""", "").Replace("?", "").Replace("<", "").Replace(">", "").Replace("|", "")
+                    folder = folder.Replace("*", "").Replace("""", "").Replace("?", "").Replace("<", "").Replace(">", "").Replace("|", "")
 
                     ' sCurPath starts as Nothing, which VB concatenation treats as empty. For
                     ' example, "C:\Reports\Q1" builds "C:\", then "C:\Reports\", then

@@ -593,12 +593,12 @@ L14:
 
     ''' <summary>
     ''' The folder name is taken from the second-to-last segment, so sOriginal is expected to end
-    ''' with a backslash. For example, C:\a\b\ splits into C:, a, b and an empty string, giving b.
+    ''' with \ or /. For example, C:\a\b\ splits into C:, a, b and an empty string, giving b.
     ''' sDestination is joined directly to that name, so it needs its own trailing separator.
     ''' </summary>
     Private Sub MoveFolder(ByVal sOriginal As String, ByVal sDestination As String)
-        Dim nTemp As Integer = sOriginal.Split("\").GetUpperBound(0)
-        Dim sFolder As String = sOriginal.Split("\")(nTemp - 1)
+        Dim nTemp As Integer = sOriginal.Split("\"c, "/"c).GetUpperBound(0)
+        Dim sFolder As String = sOriginal.Split("\"c, "/"c)(nTemp - 1)
 
         IO.Directory.Move(sOriginal, sDestination & sFolder)
     End Sub

@@ -278,7 +278,7 @@ Public Class frmAddCalendar
 
         If oFileRs.EOF = False Then
 
-            sName = GetDelimitedWord(nXML, FindOccurence(nXML, "\") + 1, "\")
+            sName = ExtractFileName(nXML)
             ' What is left is the name the dates will be stored under, unless the user renames it
             ' below.
             sName = Replace(sName, ".xml", "")
@@ -371,9 +371,9 @@ Public Class frmAddCalendar
 
         If sfd.FileName.Length = 0 Then Exit Sub
 
-        ' Lowercasing the path makes the suffix check match any case. For example, C:\Out\Hols
-        ' becomes c:\out\hols.cal, with the working file c:\out\hols.xml.
-        sPath = sfd.FileName.ToLower
+        ' Lowercasing the file name makes the suffix check match any case. For example, C:\Out\Hols
+        ' becomes C:\Out\hols.cal, with the working file C:\Out\hols.xml.
+        sPath = GetDirectory(sfd.FileName) & ExtractFileName(sfd.FileName).ToLower
 
         If sPath.Substring(sPath.Length - 4, 4) <> ".cal" Then
             sPath &= ".cal"
@@ -446,6 +446,7 @@ Public Class frmAddCalendar
         End If
 
         sPath = sAppPath & "Output\"
+        IO.Directory.CreateDirectory(sPath)
 
         sPath &= sName
 

@@ -94,20 +94,21 @@ Public Class CalendarTests
     Public Sub ExportedCalendarImportsBackAndATakenNameIsRenamed()
         Dim sDir = NewRepository()
         SeedHolidays()
-        Dim sFile = Path.Combine(sDir, "holidays.cal")
+        Dim sFolder = Directory.CreateDirectory(Path.Combine(sDir, "Calendars")).FullName
 
+        ' The export writes the file name in lower case; the import takes the calendar's name from
+        ' it, which is taken, so it asks for another.
         OnCalendar(Sub(c)
                        Pick(c, "Holidays")
-                       c.sfd.FileName = sFile
+                       c.sfd.FileName = Path.Combine(sFolder, "Holidays.cal")
                        c.cmdExport.PerformClick()
-                       c.ofd.FileName = sFile
-                       c.cmbImport.PerformClick()
+                       c.ofd.FileName = Path.Combine(sFolder, "holidays.cal")
                        c.cmbImport.PerformClick()
                    End Sub, "No", "Copy")
 
         Assert.Equal(ConDate(d1) & ";" & ConDate(d2), Dates("Copy"))
-        Assert.Equal(6, CInt(Scalar("SELECT COUNT(*) FROM CalendarAttr")))
-        Assert.False(File.Exists(Path.Combine(sDir, "holidays.xml")))
+        Assert.Equal(4, CInt(Scalar("SELECT COUNT(*) FROM CalendarAttr")))
+        Assert.False(File.Exists(Path.Combine(sFolder, "holidays.xml")))
     End Sub
 
     <Fact>

@@ -437,7 +437,7 @@ Public Class MailTests
     Public Sub SharedCalendarIsMailedToTheVendorUnderTheCustomerNumber()
         Setting("CustNo", "2001234")
         _SetGlobalVars()
-        Directory.CreateDirectory(Path.Combine(UseSmtp(), "Output"))
+        UseSmtp()
         oData._WriteData("INSERT INTO CalendarAttr (CalendarID,CalendarName,CalendarDate) VALUES (1,'Holidays','2030-12-25')")
 
         Driving(Sub() MainCommand(New frmMain, "Custom Calendar"),

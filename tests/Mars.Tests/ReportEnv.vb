@@ -10,8 +10,8 @@ Friend Module ReportEnv
 
     ''' <summary>
     ''' A fresh repository (NewRepository) with no error left from an earlier run, as a new
-    ''' process has it. The current folder is the repository folder: _ParseDirectory builds
-    ''' folders from the backslash-separated parts of a path, which here are relative.
+    ''' process has it. The current folder is the repository folder, where a relative path's
+    ''' folders are made.
     ''' </summary>
     Public Function NewReportRepository() As String
         Dim sDir As String = NewRepository()

@@ -75,7 +75,6 @@ Public Class ReportTests
         oData._WriteData("INSERT INTO DynamicAttr (DynamicID, KeyParameter, KeyColumn, ConString, Query, ReportID) VALUES (33, '[Which Region]', 'Beta', '_', '_', 30)")
         oData._WriteData("INSERT INTO DynamicLink (LinkID, ReportID, LinkSQL, ConString, KeyColumn, KeyParameter, ValueColumn) VALUES (34, 30, 'SELECT custname FROM customers', 'MarsTest|mars|mars|', 'custname', '[Which Region]', 'customers.custname')")
         AddDestination(30, 0, "Disk", "MS-DOS Text (*.txt)", sOut)
-        Directory.CreateDirectory(Path.Combine(sDir, "out", "Beta"))
         oData._WriteData("INSERT INTO AutomationAttr (AutoID, AutoName, Parent, Owner) VALUES (40, 'Tidy', 0, 'tester')")
         AddSchedule(41, "AutoID", 40)
         oData._WriteData("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, ProgramPath, OrderID, RunWhen, AfterType) VALUES (42, 41, 'CreateFolder', 'Make', '" & Path.Combine(sDir, "made") & "', 1, NULL, NULL)")

@@ -15,7 +15,8 @@ Public Class SchedulerTests
         Dim sDir As String = NewReportRepository()
 
         AddReport(100, SampleDatabase(sDir), "Sales", "Sales Report")
-        AddDestination(100, 0, "Disk", "MS-DOS Text (*.txt)", OutFolder(sDir, "out"))
+        ' A folder that does not exist yet, ending in a backslash as the destination dialog leaves it.
+        AddDestination(100, 0, "Disk", "MS-DOS Text (*.txt)", sDir & "/out\")
 
         Call New clsMarsScheduler()._Schedule()
 
@@ -101,9 +102,6 @@ Public Class SchedulerTests
         oData._WriteData("INSERT INTO DynamicAttr (DynamicID, KeyParameter, KeyColumn, ConString, Query, ReportID) VALUES (403, '[Which Region]', 'customers.custname', 'MarsTest|mars|mars|', 'SELECT custname FROM customers', 400)")
         oData._WriteData("INSERT INTO DynamicLink (LinkID, ReportID, LinkSQL, ConString, KeyColumn, KeyParameter, ValueColumn) VALUES (404, 400, 'SELECT custname FROM customers', 'MarsTest|mars|mars|', 'custname', '[Which Region]', 'customers.custname')")
         AddDestination(400, 0, "Disk", "MS-DOS Text (*.txt)", sOut)
-        ' The per-key folders already exist: _ParseDirectory cannot make an absolute folder here (see ReportEnv.NewReportRepository).
-        Directory.CreateDirectory(Path.Combine(sDir, "out", "Alpha"))
-        Directory.CreateDirectory(Path.Combine(sDir, "out", "Beta"))
 
         Call New clsMarsScheduler()._Schedule()
 

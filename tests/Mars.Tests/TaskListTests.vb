@@ -178,6 +178,8 @@ Public Class TaskListTests
 
     <Fact>
     Public Sub ATaskListIsSavedAsATemplateAndLoadedIntoAnotherSchedule()
+        Dim sShown As String = Nothing
+
         gCon.Execute("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, PauseInt, OrderID, RunWhen, AfterType) VALUES (1, 5, 'Pause', 'Wait', 3, 1, 'AFTER', 'Delivery')")
         gCon.Execute("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, ProgramPath, OrderID, RunWhen, AfterType) VALUES (2, 5, 'CreateFolder', 'Make', 'x', 2, 'BEFORE', '')")
         oTasks.LoadTasks()
@@ -194,9 +196,11 @@ Public Class TaskListTests
         oTasks.ScheduleID = 6
         Driving(Sub() oTasks.cmdLoad.PerformClick(),
                 [On](Of frmTaskManager)(Sub(f)
+                                            sShown = f.lsvTasks.Items(0).Text
                                             f.lsvTasks.Items(0).Selected = True
                                             f.cmdSelect.PerformClick()
                                         End Sub))
+        Assert.Equal("Daily", sShown)
         Assert.Equal("Pause:Wait:AFTER:Delivery;CreateFolder:Make:BEFORE:;", Rows(6))
         Assert.Equal(2, oTasks.lsvTasks.Items.Count)
     End Sub

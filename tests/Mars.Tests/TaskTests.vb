@@ -49,13 +49,14 @@ Public Class TaskTests
         File.WriteAllText(Local("in\a.txt"), "a")
         File.WriteAllText(Local("in\b.txt"), "b")
 
-        AddTask(1, "CopyFile", "AFTER", "Delivery", "ProgramPath", Local("out"), "FileList", Local("in\a.txt") & "|" & Local("in\b.txt") & "|", "ReplaceFiles", 0)
+        ' The copy and move paths as the editors' file and folder dialogs give them here.
+        AddTask(1, "CopyFile", "AFTER", "Delivery", "ProgramPath", sDir & "/out\", "FileList", sDir & "/in/a.txt|" & sDir & "/in/b.txt|", "ReplaceFiles", 0)
         AddTask(1, "RenameFile", "AFTER", "Delivery", "ProgramPath", Local("out\a.txt"), "FileList", Local("out\c.txt"), "ReplaceFiles", 1)
         AddTask(1, "DeleteFile", "AFTER", "Delivery", "FileList", Local("in\b.txt") & "|")
         AddTask(1, "WriteFile", "AFTER", "Delivery", "ProgramPath", Local("out\log.txt"), "Msg", "first", "ReplaceFiles", 1)
         AddTask(1, "WriteFile", "AFTER", "Delivery", "ProgramPath", Local("out\log.txt"), "Msg", "second", "ReplaceFiles", 0)
         AddTask(1, "CreateFolder", "AFTER", "Delivery", "ProgramPath", Local("out\made"))
-        AddTask(1, "MoveFolder", "AFTER", "Delivery", "ProgramPath", Local("move\box\"), "FileList", Local("out\"))
+        AddTask(1, "MoveFolder", "AFTER", "Delivery", "ProgramPath", sDir & "/move/box\", "FileList", sDir & "/out\")
         oTask.TaskPreProcessor(1, clsMarsTask.enRunTime.AFTERDEL)
 
         Assert.Equal("a", File.ReadAllText(Local("out\c.txt")))
