@@ -207,7 +207,8 @@ Public Class clsMarsEvent
                         Next
                     ' The messaging call returns the subject at index 0 and the body at index
                     ' 1. The subject is tested against Search1 first and the body against
-                    ' Search2 only if the subject test fails; both tests are case-sensitive.
+                    ' Search2 only if the subject test fails; both come lower-cased, so both
+                    ' tests ignore case.
                     Case "unread email is present"
                         Dim oMsg As New clsMarsMessaging
                         Dim results(1) As String
@@ -228,33 +229,27 @@ Public Class clsMarsEvent
                         body = results(1)
 
                         Console.WriteLine(subject.IndexOf(search1))
-                        If (subject.IndexOf(search1) > -1) = fireWhen Then
+                        If (subject.IndexOf(search1.ToLower) > -1) = fireWhen Then
                             fire = True
-                        ElseIf ((body.IndexOf(search2) > -1) = fireWhen) Then
+                        ElseIf ((body.IndexOf(search2.ToLower) > -1) = fireWhen) Then
                             fire = True
                         End If
 
                 End Select
 
+                ' Only file-modified events write the checked write time back to
+                ' ModDateTime, on every pass, fired or not and whatever the schedule result.
+                ' The same change therefore compares equal on the next pass.
+                If eventType.ToLower = "file has been modified" Then
+                    oData._WriteData("UPDATE EventAttr SET ModDateTime = '" & _
+                    fileMod & "' WHERE EventID =" & eventID)
+                End If
+
                 If fire = True Then
                     'run the schedule
                     Dim blah As Boolean
 
-                    ' Only file-modified events write the checked write time back to
-                    ' ModDateTime, and they do so whatever the schedule result. The same
-                    ' change therefore compares equal on the next pass.
-                    If eventType.ToLower = "file has been modified" Then
-
-                        blah = ExecuteSchedule(eventID)
-
-                        oData._WriteData("UPDATE EventAttr SET ModDateTime = '" & _
-                        fileMod & "' WHERE EventID =" & eventID)
-
-                    Else
-
-                        blah = ExecuteSchedule(eventID)
-
-                    End If
+                    blah = ExecuteSchedule(eventID)
 
                     ' On success, after-delivery tasks run and a success row is logged. On
                     ' failure, the error globals set by ExecuteSchedule are stored as "message

@@ -810,15 +810,16 @@ ErrHandler:
 
     End Function
     ''' <summary>
-    ''' Prints an open Access report on a chosen printer by swapping the system default printer. It
-    ''' opens the report in normal view once per copy, then restores the old default. The printer
-    ''' and copy count come from PrinterAttr, by package when nPackID &gt; 0 and otherwise by
-    ''' report. A dynamic printer name bypasses the table and prints one copy. Returns False when no
-    ''' printer row exists or an error occurs.
+    ''' Prints an open Access report on chosen printers by swapping the system default printer. It
+    ''' opens the report in normal view once per copy on each printer, then restores the old
+    ''' default. The printers and copy counts come from PrinterAttr, by package when nPackID &gt; 0
+    ''' and otherwise by report. A dynamic printer name bypasses the table and prints one copy.
+    ''' Returns False when no printer row exists or an error occurs.
     ''' </summary>
     Public Function _PrintReport(ByVal oAcc As Access.Application, _
     Optional ByVal nReportID As Integer = 0, Optional ByVal nPackID As Integer = 0, Optional ByVal sDynamicPrinter As String = "") As Boolean
         Dim oRs As ADODB.Recordset
+        Dim oPrinters As ADODB.Recordset
         Dim SQL As String
         Dim x As Integer
         Dim iCopies As Integer
@@ -837,18 +838,15 @@ ErrHandler:
                 SQL = "SELECT * FROM PrinterAttr WHERE ReportID = " & nReportID
             End If
 
-            oRs = oData._GetData(SQL)
+            oPrinters = oData._GetData(SQL)
 
-            If oRs Is Nothing Then
+            If oPrinters Is Nothing Then
                 Return False
-            ElseIf oRs.EOF = True Then
+            ElseIf oPrinters.EOF = True Then
                 Return False
             Else
-                ' Only the first matching PrinterAttr row is used.
-                iCopies = oRs("copies").Value
-                sPrinterName = oRs("printername").Value
-
-                oRs.Close()
+                iCopies = oPrinters("copies").Value
+                sPrinterName = oPrinters("printername").Value
             End If
         Else
             iCopies = 1
@@ -859,27 +857,36 @@ ErrHandler:
         ' to the default printer.
         sDefault = oPrint.GetDefaultPrinter
 
-        oPrint.SetDefaultPrinter(sPrinterName)
+        Do
+            oPrint.SetDefaultPrinter(sPrinterName)
 
-        'the report name may have changed in the frontend
-        SQL = "SELECT ReportName FROM ReportAttr WHERE ReportID=" & nReportID
+            'the report name may have changed in the frontend
+            SQL = "SELECT ReportName FROM ReportAttr WHERE ReportID=" & nReportID
 
-        oRs = oData._GetData(SQL)
+            oRs = oData._GetData(SQL)
 
-        ' With no matching ReportAttr row, sReportName stays Nothing and OpenReport fails into
-        ' ErrHandler.
-        If oRs.EOF = False Then sReportName = oRs("reportname").Value
+            ' With no matching ReportAttr row, sReportName stays Nothing and OpenReport fails into
+            ' ErrHandler.
+            If oRs.EOF = False Then sReportName = oRs("reportname").Value
 
-        oRs.Close()
+            oRs.Close()
 
 
-        ' Each pass prints one copy, and closing without saving keeps the design unchanged between
-        ' copies.
-        For x = 1 To iCopies
-            oAcc.DoCmd.OpenReport(sReportName, Access.AcView.acViewNormal)
+            ' Each pass prints one copy, and closing without saving keeps the design unchanged between
+            ' copies.
+            For x = 1 To iCopies
+                oAcc.DoCmd.OpenReport(sReportName, Access.AcView.acViewNormal)
 
-            oAcc.DoCmd.Close(Access.AcObjectType.acReport, sReportName, Access.AcCloseSave.acSaveNo)
-        Next
+                oAcc.DoCmd.Close(Access.AcObjectType.acReport, sReportName, Access.AcCloseSave.acSaveNo)
+            Next
+
+            ' The next PrinterAttr row, if any, prints its copies on its printer.
+            If oPrinters Is Nothing Then Exit Do
+            oPrinters.MoveNext()
+            If oPrinters.EOF = True Then Exit Do
+            iCopies = oPrinters("copies").Value
+            sPrinterName = oPrinters("printername").Value
+        Loop
 
         ' Errors are ignored from here so that restoring the printer cannot turn a finished print
         ' into a failure. Only the part before the first comma of the saved value is passed back.
@@ -1038,6 +1045,7 @@ ErrHandler:
         sFormat = sFormat.Split("(")(0).Trim
 
         sOutput = ""
+        HTMLPath = ""
 
         Dim strStr As String
 

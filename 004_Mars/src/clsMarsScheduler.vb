@@ -339,7 +339,7 @@ Public Class clsMarsScheduler
                 ' passes Saturday and Sunday and lands on Monday.
                 Case "WEEK-DAILY"
 
-                    nDate = Date.Now.AddDays(1)
+                    nDate = Date.Now.Date.AddDays(1)
 
                     Do While nDate.DayOfWeek = DayOfWeek.Saturday Or nDate.DayOfWeek = DayOfWeek.Sunday
                         nDate = nDate.AddDays(1)
@@ -349,7 +349,7 @@ Public Class clsMarsScheduler
                 ' Saturday this gives Sunday.
                 Case "WEEKENDS"
 
-                    nDate = Date.Now.AddDays(1)
+                    nDate = Date.Now.Date.AddDays(1)
 
                     Do Until nDate.DayOfWeek = DayOfWeek.Saturday Or nDate.DayOfWeek = DayOfWeek.Sunday
                         nDate = nDate.AddDays(1)
@@ -371,7 +371,7 @@ Public Class clsMarsScheduler
                     nDate = _GetCustomNextRunDate(CalendarName)
 
                 Case Else
-                    nDate = Date.Now.AddDays(1)
+                    nDate = Date.Now.Date.AddDays(1)
 
             End Select
         End If
@@ -764,7 +764,7 @@ Err_Handler:
         ' a Thursday, back four days is a Sunday, and forward one day is the Monday eleven
         ' days from now.
         If isNextWeek = True Then
-            newDate = Now.AddDays(nCount * 7)
+            newDate = Now.Date.AddDays(nCount * 7)
 
             Do Until newDate.DayOfWeek = DayOfWeek.Sunday
                 newDate = newDate.AddDays(-1)

@@ -244,6 +244,7 @@ CREATE TABLE ReportOptions (
 CREATE TABLE ReportParameter (
     ParID           INTEGER,                      -- key
     ReportID        INTEGER,                      -- 99999 while a wizard is open
+    PackID          INTEGER DEFAULT 0,            -- frmPackageProp removes a packed report's rows by ReportID and PackID
     ParName         TEXT COLLATE NOCASE,
     ParValue        TEXT COLLATE NOCASE,          -- must keep TEXT affinity ('007' stays '007')
     ParType         INTEGER                       -- DAO.DataTypeEnum (10 text, 12 memo, 18 char, 4 long, 8 date, ...)

@@ -130,6 +130,13 @@ Public Class EventTests
         RunEvents()
 
         Assert.Equal({1, 2}, Fired(nChanged, nUnchanged))
+
+        ' After a change, the FALSE event waits one pass and fires again while the file stays unchanged.
+        File.SetLastWriteTime(sFile, dWritten.AddMinutes(1))
+        RunEvents()
+        RunEvents()
+
+        Assert.Equal({2, 3}, Fired(nChanged, nUnchanged))
     End Sub
 
     <Fact>

@@ -463,13 +463,16 @@ Public Class MailTests
         Array.ForEach(Directory.GetFiles(oServers.Mailbox), AddressOf File.Delete)
         File.WriteAllText(Path.Combine(oServers.Mailbox, "1.eml"), "From: a@example.com" & vbCrLf & "To: mars@example.com" & vbCrLf & "Subject: Invoice 42 overdue" & vbCrLf & vbCrLf & "Please pay." & vbCrLf)
         Dim sInsert As String = "INSERT INTO EventAttr (EventID,Search1,EventName,EventType,FireWhen,Search2,PopServer,PopUserID,PopPassword,PopRemove,Status) VALUES ("
-        oData._WriteData(sInsert & "3,'invoice','Invoices','Unread email is present',1,'nothing','127.0.0.1','mars','mars',0,1)")
+        ' Search texts as typed, capitals and all: 3 matches the subject, 5 the body.
+        oData._WriteData(sInsert & "3,'Invoice','Invoices','Unread email is present',1,'nothing','127.0.0.1','mars','mars',0,1)")
         oData._WriteData(sInsert & "4,'refund','Refunds','Unread email is present',1,'nothing','127.0.0.1','mars','mars',0,1)")
+        oData._WriteData(sInsert & "5,'refund','Payments','Unread email is present',1,'Please Pay','127.0.0.1','mars','mars',0,1)")
 
         Call New clsMarsEvent().RunEvents()
 
         Assert.Equal(1, Scalar("SELECT COUNT(*) FROM EventHistory WHERE EventID = 3"))
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM EventHistory WHERE EventID = 4"))
+        Assert.Equal(1, Scalar("SELECT COUNT(*) FROM EventHistory WHERE EventID = 5"))
     End Sub
 
     <Fact>

@@ -78,7 +78,7 @@ Public Class SchedulePropTests
     End Sub
 
     <Fact>
-    Public Sub PackageOKSavesThePackageAndAReportAddedToIt()
+    Public Sub PackageOKSavesThePackageAndAReportAddedToItAndRemoveTakesOneOut()
         Dim sDir As String = NewRepository()
         Dim sMdb As String = NewAccessDatabase(sDir)
         Dim oExtra As List(Of String)
@@ -94,11 +94,15 @@ Public Class SchedulePropTests
                 p.ucUpdate.optYearly.Checked = True
                 Link(p, "Reports")
                 p.cmdAddReport.PerformClick()
+                p.lsvReports.Items.Cast(Of ListViewItem).First(Function(i) CStr(i.Tag) = "120").Selected = True
+                p.cmdRemoveReport.PerformClick()
                 p.cmdOK.PerformClick()
             End Sub,
-            PackedReport("South", sMdb, "HTML (*.htm)"), ParameterValues("South"))
+            PackedReport("South", sMdb, "HTML (*.htm)"), ParameterValues("South"), Reply(DialogResult.Yes))
 
         Assert.Empty(oExtra)
+        Assert.False(IO.File.Exists(IO.Path.Combine(sDir, "marserror.log")))
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM ReportAttr WHERE ReportID = 120"))
         Assert.Equal("Quarter end", Scalar("SELECT PackageName FROM PackageAttr WHERE PackID = 110"))
         Assert.Equal("Yearly", Scalar("SELECT Frequency FROM ScheduleAttr WHERE Status = 1 AND PackID = 110"))
         Dim nReportID As Integer = Scalar("SELECT ReportID FROM ReportAttr WHERE ReportTitle = '2:South' AND PackID = 110")

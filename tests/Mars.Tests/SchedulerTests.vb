@@ -13,12 +13,17 @@ Public Class SchedulerTests
     <Fact>
     Public Sub ADueReportIsDeliveredToDisk()
         Dim sDir As String = NewReportRepository()
+        Dim sDatabase As String = SampleDatabase(sDir)
 
-        AddReport(100, SampleDatabase(sDir), "Sales", "Sales Report")
+        ' Split HTML pages of a report earlier in the same pass.
+        AddReport(90, sDatabase, "Sales", "Pages")
+        AddDestination(90, 0, "Disk", "HTML (*.htm)", OutFolder(sDir, "html"), bSplit:=True)
+        AddReport(100, sDatabase, "Sales", "Sales Report")
         AddDestination(100, 0, "Disk", "MS-DOS Text (*.txt)", OutFolder(sDir, "out"))
 
         Call New clsMarsScheduler()._Schedule()
 
+        Assert.Equal({"Sales Report.log"}, Directory.GetFiles(Path.Combine(sDir, "out")).Select(Function(f) Path.GetFileName(f)))
         Assert.Equal("Region" & vbTab & "Product" & vbTab & "Amount", File.ReadAllLines(Path.Combine(sDir, "out", "Sales Report.log"))(0))
         Assert.Contains("Beta" & vbTab & "Pears" & vbTab & "20", File.ReadAllText(Path.Combine(sDir, "out", "Sales Report.log")))
         Assert.Equal(1, Scalar("SELECT Success FROM ScheduleHistory WHERE ReportID = 100"))
@@ -51,6 +56,21 @@ Public Class SchedulerTests
         If dNext.AddMinutes(15) <= Now.Date.AddMinutes(23 * 60 + 59) Then
             Assert.Equal(dNext, oSchedule._GetNextRun(13, "Daily", dStart, Now.Date, True, 0.25, "23:59"))
         End If
+
+        ' In a pass: week days, weekends, no frequency, and weekly on Sundays move to the first such day after today.
+        Dim dDays As IEnumerable(Of Date) = Enumerable.Range(1, 7).Select(Function(n) Now.Date.AddDays(n))
+        oData._WriteData("INSERT INTO ScheduleOptions (OptionID,ScheduleID,ScheduleType,nCount,MonthsIn,WeekNo,DayNo) VALUES (3,24,'Weekly',1,'0|',0,0)")
+        AddSchedule(21, "AutoID", 31, "Week-Daily")
+        AddSchedule(22, "AutoID", 32, "Weekends")
+        AddSchedule(23, "AutoID", 33, "None")
+        AddSchedule(24, "AutoID", 34, "Weekly")
+
+        oSchedule._Schedule()
+
+        Assert.Equal({dDays.First(Function(d) d.DayOfWeek <> DayOfWeek.Saturday AndAlso d.DayOfWeek <> DayOfWeek.Sunday), dDays.First(Function(d) d.DayOfWeek = DayOfWeek.Saturday OrElse d.DayOfWeek = DayOfWeek.Sunday),
+                      dDays.First(), dDays.First(Function(d) d.DayOfWeek = DayOfWeek.Sunday)},
+                     {21, 22, 23, 24}.Select(Function(n) CDate(Scalar("SELECT NextRun FROM ScheduleAttr WHERE ScheduleID = " & n)).Date))
+        Assert.Equal(4, Scalar("SELECT COUNT(*) FROM ScheduleHistory WHERE Success = 1"))
     End Sub
 
     <Fact>
@@ -148,10 +168,11 @@ Public Class SchedulerTests
     End Sub
 
     <Fact>
-    Public Sub APrinterPickedInTheDestinationDialogGetsEachCopyAndTheDefaultPrinterComesBack()
+    Public Sub EachPrinterOfTheDestinationGetsItsCopiesAndTheDefaultPrinterComesBack()
         Dim sDir As String = NewReportRepository()
         Dim sOffice As String = MachinePrinterFolder()
         Dim oPrinters As New clsPrinters
+        Dim sBack As String = NewPrinter("Back Office")
 
         NewDefaultPrinter("Front Desk")
         AddReport(700, SampleDatabase(sDir), "Sales", "Sales")
@@ -170,12 +191,15 @@ Public Class SchedulerTests
                 f.Controls.OfType(Of TextBox).First().Text = "2"
                 f.AcceptButton.PerformClick()
             End Sub)
+        ' A second printer of the destination, as the dialog's printer list saves it.
+        AddPrinter(700, 0, "Back Office", 1)
         ' As an earlier failed delivery of the same background process leaves it.
         gErrorDesc = "Put Failed: 550"
 
         Call New clsMarsScheduler()._Schedule()
 
         Assert.Equal(2, Directory.GetFiles(sOffice).Length)
+        Assert.Single(Directory.GetFiles(sBack))
         Assert.Contains("Beta" & vbTab & "Pears", File.ReadAllText(Directory.GetFiles(sOffice)(0)))
         Assert.StartsWith("Front Desk,", oPrinters.GetDefaultPrinter())
         Assert.Equal(1, Scalar("SELECT Success FROM ScheduleHistory WHERE ReportID = 700"))
