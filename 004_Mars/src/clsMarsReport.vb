@@ -810,15 +810,16 @@ ErrHandler:
 
     End Function
     ''' <summary>
-    ''' Prints an open Access report on a chosen printer by swapping the system default printer. It
-    ''' opens the report in normal view once per copy, then restores the old default. The printer
-    ''' and copy count come from PrinterAttr, by package when nPackID &gt; 0 and otherwise by
-    ''' report. A dynamic printer name bypasses the table and prints one copy. Returns False when no
-    ''' printer row exists or an error occurs.
+    ''' Prints an open Access report on chosen printers by swapping the system default printer. It
+    ''' opens the report in normal view once per copy on each printer, then restores the old
+    ''' default. The printers and copy counts come from PrinterAttr, by package when nPackID &gt; 0
+    ''' and otherwise by report. A dynamic printer name bypasses the table and prints one copy.
+    ''' Returns False when no printer row exists or an error occurs.
     ''' </summary>
     Public Function _PrintReport(ByVal oAcc As Access.Application, _
     Optional ByVal nReportID As Integer = 0, Optional ByVal nPackID As Integer = 0, Optional ByVal sDynamicPrinter As String = "") As Boolean
         Dim oRs As ADODB.Recordset
+        Dim oPrinters As ADODB.Recordset
         Dim SQL As String
         Dim x As Integer
         Dim iCopies As Integer
@@ -844,11 +845,10 @@ ErrHandler:
             ElseIf oRs.EOF = True Then
                 Return False
             Else
-                ' Only the first matching PrinterAttr row is used.
                 iCopies = oRs("copies").Value
                 sPrinterName = oRs("printername").Value
 
-                oRs.Close()
+                oPrinters = oRs
             End If
         Else
             iCopies = 1
@@ -858,7 +858,7 @@ ErrHandler:
         ' The current default is saved before switching, because Access prints normal-view reports
         ' to the default printer.
         sDefault = oPrint.GetDefaultPrinter
-
+NextPrinter:
         oPrint.SetDefaultPrinter(sPrinterName)
 
         'the report name may have changed in the frontend
@@ -880,6 +880,16 @@ ErrHandler:
 
             oAcc.DoCmd.Close(Access.AcObjectType.acReport, sReportName, Access.AcCloseSave.acSaveNo)
         Next
+
+        ' The next PrinterAttr row, if any, prints its copies on its printer.
+        If oPrinters IsNot Nothing Then
+            oPrinters.MoveNext()
+            If oPrinters.EOF = False Then
+                iCopies = oPrinters("copies").Value
+                sPrinterName = oPrinters("printername").Value
+                GoTo NextPrinter
+            End If
+        End If
 
         ' Errors are ignored from here so that restoring the printer cannot turn a finished print
         ' into a failure. Only the part before the first comma of the saved value is passed back.
@@ -1038,6 +1048,7 @@ ErrHandler:
         sFormat = sFormat.Split("(")(0).Trim
 
         sOutput = ""
+        HTMLPath = ""
 
         Dim strStr As String
 
