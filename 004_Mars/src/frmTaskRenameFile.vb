@@ -45,7 +45,7 @@ Public Class frmTaskRenameFile
         Dim sFile() As String
 
         fbd.Description = "Select the new file name and path"
-        sFile = txtOld.Text.Split("\"c)
+        sFile = txtOld.Text.Split("\"c, "/"c)
 
         fbd.ShowDialog()
 

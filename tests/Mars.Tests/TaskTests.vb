@@ -66,6 +66,15 @@ Public Class TaskTests
         Assert.Equal("first" & Environment.NewLine & "second", File.ReadAllText(Local("out\log.txt")))
         Assert.True(Directory.Exists(Local("out\made")))
         Assert.True(Directory.Exists(Local("out\box")))
+
+        ' The rename editor's New button keeps the file's name from a path as its file dialog gives it.
+        Dim oRename As New frmTaskRenameFile
+        oRename.Show()
+        oRename.ofd.FileName = Path.Combine(sDir, "out", "c.txt")
+        Answering(Sub() oRename.cmdBrowse.PerformClick())
+        oRename.fbd.SelectedPath = Path.Combine(sDir, "out", "made")
+        Answering(Sub() oRename.cmdNew.PerformClick())
+        Assert.Equal(Path.Combine(sDir, "out", "made") & "\c.txt", oRename.txtNew.Text)
     End Sub
     <Fact>
     Public Sub TasksRunAtTheirHooksInOrder()
