@@ -35,12 +35,11 @@ Public Class clsMarsAutoSchedule
         'copy the automation attributes
         Dim sCols As String = "AutoID,AutoName,Parent,Owner"
 
-        ' In the SELECT list, the new ID, the escaped new name and the current user are literals,
-        ' while Parent is read from the source row. The copy keeps the source's Parent but takes a
-        ' new owner.
+        ' In the SELECT list, the new ID, the escaped new name, the folder pasted into and the
+        ' current user are literals.
         Dim oVals As String = l_nNewID & ",'" & _
         MarsCommon.SQLPrepare(sNewName) & "', " & _
-        "Parent, " & _
+        nParent & ", " & _
         "'" & MarsCommon.SQLPrepare(gUser) & "'"
 
         Dim SQL As String = "INSERT INTO AutomationAttr (" & _
@@ -93,8 +92,9 @@ Public Class clsMarsAutoSchedule
             sCols = "TaskID,ScheduleID,TaskType,TaskName,ProgramPath,ProgramParameters,WindowStyle,PrinterName,FileList,PauseInt,ReplaceFiles,Msg,SendTo,CC,Bcc,Subject,OrderID,FTPServer,FTPPort,FTPUser,FTPPassword,FTPDirectory,RunWhen,AfterType"
 
             ' Each source task row yields one inserted row under the new schedule ID, with every
-            ' other column copied by name.
-            oVals = oData._CreateDataID & "," & l_nNewScheduleID & "," & _
+            ' other column copied by name. Its TaskID is a new ID plus its OrderID, so each task
+            ' gets its own.
+            oVals = oData._CreateDataID & "+OrderID," & l_nNewScheduleID & "," & _
             "TaskType," & _
             "TaskName," & _
             "ProgramPath," & _

@@ -1265,13 +1265,13 @@ ErrHandler:
 
         nNewID = oData._CreateDataID()
 
-        sCols = "ReportID,DatabasePath,ReportName,PackID,Parent,DatabasePassword,ReportTitle,Retry,AssumeFail,CheckBlank,Owner"
+        sCols = "ReportID,DatabasePath,ReportName,PackID,Parent,DatabasePassword,ReportTitle,Retry,AssumeFail,CheckBlank,Owner,SelectionFormula,Dynamic"
 
         ' The title and user are inlined as SQL literals with single quotes doubled. Unquoted
         ' names such as DatabasePath are column references, so their values are copied from the
         ' source row.
         sTemp = nNewID & ",DatabasePath,ReportName,PackID," & nParent & ",DatabasePassword,'" & _
-        sTitle.Replace("'", "''") & "',Retry,AssumeFail,CheckBlank, '" & gUser.Replace("'", "''") & "'"
+        sTitle.Replace("'", "''") & "',Retry,AssumeFail,CheckBlank, '" & gUser.Replace("'", "''") & "',SelectionFormula,Dynamic"
 
         SQL = "INSERT INTO ReportAttr (" & sCols & ") SELECT " & sTemp & " FROM ReportAttr " & sWhere
 
@@ -1296,11 +1296,16 @@ ErrHandler:
         'destination data
         sCols = "DestinationID,DestinationType,SendTo,CC,BCC,Subject,Message, Extras," & _
          "OutputPath,PrinterName,PrinterDriver,PrinterPort, Orientation,PageFrom,PageTo,Copies,[Collate]," & _
-         "ReportID,PackID, FTPServer,FTPUserName,FTPPassword,FTPPath,DestinationName,OutputFormat,CustomExt,AppendDateTime,CustomName,IncludeAttach,Compress,Embed"
+         "ReportID,PackID, FTPServer,FTPUserName,FTPPassword,FTPPath,DestinationName,OutputFormat,CustomExt,AppendDateTime,CustomName,IncludeAttach,Compress,Embed,MailFormat,DateTimeFormat,HTMLSplit"
 
-        sTemp = oData._CreateDataID & ",DestinationType,SendTo,CC,BCC,Subject,Message, Extras," & _
+        ' Each copied destination gets its own ID: the new ID plus the number of the source's
+        ' destinations before it. The copied printers below count the same way to point at theirs.
+        Dim nDestID As Integer = oData._CreateDataID
+
+        sTemp = nDestID & "+(SELECT COUNT(*) FROM DestinationAttr s WHERE s.ReportID = DestinationAttr.ReportID AND s.DestinationID < DestinationAttr.DestinationID)" & _
+        ",DestinationType,SendTo,CC,BCC,Subject,Message, Extras," & _
         "OutputPath,PrinterName,PrinterDriver,PrinterPort, Orientation,PageFrom,PageTo,Copies,[Collate]," & _
-        nNewID & ",PackID, FTPServer,FTPUserName,FTPPassword,FTPPath,DestinationName,OutputFormat,CustomExt,AppendDateTime,CustomName,IncludeAttach,Compress,Embed"
+        nNewID & ",PackID, FTPServer,FTPUserName,FTPPassword,FTPPath,DestinationName,OutputFormat,CustomExt,AppendDateTime,CustomName,IncludeAttach,Compress,Embed,MailFormat,DateTimeFormat,HTMLSplit"
 
         SQL = "INSERT INTO DestinationAttr (" & sCols & ") SELECT " & sTemp & " FROM DestinationAttr " & sWhere
 
@@ -1330,12 +1335,16 @@ ErrHandler:
 
         SQL = "INSERT INTO DynamicLink (" & sCols & ") SELECT " & sTemp & " FROM DynamicLink " & sWhere
 
+        oData._WriteData(SQL)
 
         'printer attributes
         sCols = "PrinterID,ReportID,PackID,PrinterName,Copies,DestinationID"
-        sTemp = oData._CreateDataID & "," & nNewID & ",PackID,PrinterName,Copies,DestinationID"
+        sTemp = oData._CreateDataID & "," & nNewID & ",PackID,PrinterName,Copies," & _
+        nDestID & "+(SELECT COUNT(*) FROM DestinationAttr s WHERE s.ReportID = PrinterAttr.ReportID AND s.DestinationID < PrinterAttr.DestinationID)"
 
         SQL = "INSERT INTO PrinterAttr (" & sCols & ") SELECT " & sTemp & " FROM PrinterAttr " & sWhere
+
+        oData._WriteData(SQL)
 
         oUI._BusyProgress(95, "Cleaning up...")
 

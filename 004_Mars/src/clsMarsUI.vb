@@ -323,6 +323,24 @@ L0:
                                     o.SubItems.Add(Convert.ToString(oRs("nextrun").Value))
                                     o.SubItems.Add(oRs("owner").Value)
                                 End If
+
+                            Case 3
+                                o = New ListViewItem
+                                o.Text = oRs("eventname").Value
+                                o.Tag = "Event:" & oRs("eventid").Value
+
+                                If oRs("status").Value = 1 Then
+                                    o.ImageIndex = 9
+                                Else
+                                    o.ImageIndex = 10
+                                End If
+
+                                If Value = "Details" Then
+                                    oList.View = View.Details
+                                    o.SubItems.Add("Event-Based")
+                                    o.SubItems.Add("_")
+                                    o.SubItems.Add(RemoveNull(oRs("owner").Value))
+                                End If
                         End Select
 
                         If o Is Nothing = False Then oList.Items.Add(o)
@@ -1301,7 +1319,7 @@ L0:
 
         Dim sFolderDate() As String = frmFolders._GetFolder("Please select the folder")
 
-        If sFolderDate Is Nothing Then Exit Function
+        If sFolderDate(0) = "" Then Exit Function
 
         nParent = sFolderDate(1)
 

@@ -193,7 +193,10 @@ Public Class MainWindowTests
 
         Answering(Sub() ContextCommand(oWin, Node(oWin.tvFolders, "Sales"), "ctxMoveFolder"), _
                   Sub(f As Form) CType(f, frmFolders).tvFolders.SelectedNode = Node(CType(f, frmFolders).tvFolders, "Archive"))
+        Assert.Equal(40, Scalar("SELECT Parent FROM Folders WHERE FolderID = 10"))
 
+        ' Cancel leaves the folder where it is.
+        Answering(Sub() ContextCommand(oWin, Node(oWin.tvFolders, "Sales"), "ctxMoveFolder"), Sub(f As Form) CType(f, frmFolders).cmdCancel.PerformClick())
         Assert.Equal(40, Scalar("SELECT Parent FROM Folders WHERE FolderID = 10"))
     End Sub
 
@@ -201,6 +204,15 @@ Public Class MainWindowTests
     Public Sub CopiesAndPastesReportAutomationAndEventSchedules()
         AddItems()
         oData._WriteData("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (50, 'Copies', 0)")
+        ' The report runs to disk and to a printer and has a dynamic link; the automation has two tasks.
+        Dim sPrinter As String = NewPrinter("Copy Desk")
+        oData._WriteData("UPDATE ReportAttr SET DatabasePath = '" & SampleDatabase(sAppPath) & "', ReportName = 'Sales' WHERE ReportID = 11")
+        AddDestination(11, 0, "Disk", "MS-DOS Text (*.txt)", OutFolder(sAppPath, "out"))
+        AddDestination(11, 0, "Printer", "Printer Format")
+        oData._WriteData("INSERT INTO PrinterAttr (PrinterID, ReportID, PackID, PrinterName, Copies, DestinationID) SELECT 70, 11, 0, 'Copy Desk', 1, DestinationID FROM DestinationAttr WHERE DestinationType = 'Printer'")
+        oData._WriteData("INSERT INTO DynamicLink (LinkID, ReportID, LinkSQL) VALUES (71, 11, 'SELECT 1')")
+        oData._WriteData("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, OrderID) VALUES (72, 16, 'Pause', 'One', 1)")
+        oData._WriteData("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, OrderID) VALUES (73, 16, 'Pause', 'Two', 2)")
         Dim oWin As frmWindow = OpenMain()
         oWin.tvFolders.SelectedNode = Node(oWin.tvFolders, "Sales")
 
@@ -214,7 +226,16 @@ Public Class MainWindowTests
         Next
 
         Assert.Equal(50, Scalar("SELECT Parent FROM ReportAttr WHERE ReportTitle = 'Copy of Daily Sales'"))
-        Assert.NotNull(Scalar("SELECT AutoID FROM AutomationAttr WHERE AutoName = 'Copy of Clean Up'"))
+        Dim nCopy As Integer = Scalar("SELECT ReportID FROM ReportAttr WHERE ReportTitle = 'Copy of Daily Sales'")
+        Answering(Sub() Call New clsMarsThreading With {.xReportID = nCopy}.SingleScheduleThread())
+        Assert.True(IO.File.Exists(sAppPath & "out/Copy of Daily Sales.log"))
+        Assert.Single(IO.Directory.GetFiles(sPrinter))
+        Assert.Equal(2, Scalar("SELECT COUNT(DISTINCT DestinationID) FROM DestinationAttr WHERE ReportID = " & nCopy))
+        Assert.Equal(Scalar("SELECT DestinationID FROM DestinationAttr WHERE DestinationType = 'Printer' AND ReportID = " & nCopy), Scalar("SELECT DestinationID FROM PrinterAttr WHERE ReportID = " & nCopy))
+        Assert.Equal(1, Scalar("SELECT COUNT(*) FROM DynamicLink WHERE ReportID = " & nCopy))
+
+        Assert.Equal(50, Scalar("SELECT Parent FROM AutomationAttr WHERE AutoName = 'Copy of Clean Up'"))
+        Assert.Equal(2, Scalar("SELECT COUNT(DISTINCT TaskID) FROM Tasks INNER JOIN ScheduleAttr ON Tasks.ScheduleID = ScheduleAttr.ScheduleID INNER JOIN AutomationAttr ON ScheduleAttr.AutoID = AutomationAttr.AutoID WHERE AutoName = 'Copy of Clean Up'"))
         Assert.Equal("File Exists", Scalar("SELECT EventType FROM EventAttr WHERE EventName = 'Copy of On File'"))
     End Sub
 
@@ -241,10 +262,14 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub EditsASmartFolder()
+    Public Sub OpensAndEditsASmartFolder()
+        AddItems()
         oData._WriteData("INSERT INTO SmartFolders (SmartID, SmartName, SmartDesc, SmartType) VALUES (18, 'Everything', '', 'Any')")
-        oData._WriteData("INSERT INTO SmartFolderAttr (SmartDefID, SmartID, SmartColumn, SmartCriteria) VALUES (19, 18, 'Frequency', '= ''Daily''')")
+        oData._WriteData("INSERT INTO SmartFolderAttr (SmartDefID, SmartID, SmartColumn, SmartCriteria) VALUES (19, 18, 'Status', '= ''1''')")
         Dim oWin As frmWindow = OpenMain()
+
+        oWin.tvSmartFolders.SelectedNode = Node(oWin.tvSmartFolders, "Everything")
+        Assert.Equal(New String() {"Daily Sales", "Month End", "Clean Up", "On File"}, oWin.lsvWindow.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
 
         Answering(Sub() ContextCommand(oWin, Node(oWin.tvSmartFolders, "Everything"), "ctxEditSmart"), _
                   Sub(f As Form)
@@ -253,7 +278,7 @@ Public Class MainWindowTests
                   End Sub)
 
         Assert.Equal("Daily ones", Scalar("SELECT SmartName FROM SmartFolders WHERE SmartID = 18"))
-        Assert.Equal("= 'Daily'", Scalar("SELECT SmartCriteria FROM SmartFolderAttr WHERE SmartID = 18"))
+        Assert.Equal("= '1'", Scalar("SELECT SmartCriteria FROM SmartFolderAttr WHERE SmartID = 18"))
     End Sub
 
     <Fact>
