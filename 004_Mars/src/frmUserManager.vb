@@ -235,7 +235,7 @@ Public Class frmUserManager
 
         If oItem.Parent Is Nothing Then Return
 
-        If oItem.Parent.Text.ToLower = "administrators" Then Return
+        If oItem.Parent.Text.ToLower = "administrator" Then Return
 
         Dim oFrm As New frmUserSchedules
 

@@ -46,9 +46,9 @@ Public Class frmUserSchedules
 
         If oRs IsNot Nothing Then
             Do While oRs.EOF = False
-                ' Each UserView row is classified by the first of reportid, packid and autoid
-                ' whose value is not "0", checked in that order. A row with all three at "0" adds
-                ' nothing, and only these three kinds are turned back into list items here.
+                ' Each UserView row is classified by the first of reportid, packid, autoid,
+                ' folderid, smartid and eventid whose value is not "0", checked in that order. A
+                ' row with all of them at "0" adds nothing.
                 If RemoveNull(oRs("reportid").Value) <> "0" Then
                     Dim lsv As ListViewItem
                     nID = oRs("reportid").Value
@@ -113,6 +113,57 @@ Public Class frmUserSchedules
 
                         oRsItem.Close()
                     End If
+                ElseIf RemoveNull(oRs("folderid").Value) <> "0" Then
+                    Dim lsv As ListViewItem
+                    nID = oRs("folderid").Value
+
+                    oRsItem = Lookup("SELECT FolderName FROM Folders WHERE FolderID = ?", nID)
+
+                    If oRsItem.EOF = False Then
+                        lsv = New ListViewItem
+
+                        lsv.Text = oRsItem(0).Value
+                        lsv.Tag = "Folder:" & nID
+                        lsv.ImageIndex = 1
+
+                        Me.lsvSelected.Items.Add(lsv)
+                    End If
+
+                    oRsItem.Close()
+                ElseIf RemoveNull(oRs("smartid").Value) <> "0" Then
+                    Dim lsv As ListViewItem
+                    nID = oRs("smartid").Value
+
+                    oRsItem = Lookup("SELECT SmartName FROM SmartFolders WHERE SmartID = ?", nID)
+
+                    If oRsItem.EOF = False Then
+                        lsv = New ListViewItem
+
+                        lsv.Text = oRsItem(0).Value
+                        lsv.Tag = "SmartFolder:" & nID
+                        lsv.ImageIndex = 5
+
+                        Me.lsvSelected.Items.Add(lsv)
+                    End If
+
+                    oRsItem.Close()
+                ElseIf RemoveNull(oRs("eventid").Value) <> "0" Then
+                    Dim lsv As ListViewItem
+                    nID = oRs("eventid").Value
+
+                    oRsItem = Lookup("SELECT EventName FROM EventAttr WHERE EventID = ?", nID)
+
+                    If oRsItem.EOF = False Then
+                        lsv = New ListViewItem
+
+                        lsv.Text = oRsItem(0).Value
+                        lsv.Tag = "Event:" & nID
+                        lsv.ImageIndex = 9
+
+                        Me.lsvSelected.Items.Add(lsv)
+                    End If
+
+                    oRsItem.Close()
                 End If
 
                 oRs.MoveNext()
@@ -164,6 +215,19 @@ Public Class frmUserSchedules
         Next
 
     End Sub
+
+    ''' <summary>
+    ''' Runs a lookup on the repository with the ID bound to its ? mark.
+    ''' </summary>
+    Private Function Lookup(ByVal sSQL As String, ByVal nID As Integer) As ADODB.Recordset
+        Dim cmd As New ADODB.Command
+
+        cmd.ActiveConnection = gCon
+        cmd.CommandText = sSQL
+        cmd.Parameters.Append(cmd.CreateParameter(, , , , nID))
+
+        Return cmd.Execute()
+    End Function
 
     ''' <summary>
     ''' Copies the selected tree node into lsvSelected, keeping its Tag unchanged so the save loop

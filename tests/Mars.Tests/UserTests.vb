@@ -189,18 +189,35 @@ Public Class UserTests
         Dim oData As New clsMarsData
         oData._WriteData("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (11, 'Sales', 0)")
         oData._WriteData("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (12, 'Payroll', 0)")
+        oData._WriteData("INSERT INTO SmartFolders (SmartID, SmartName, SmartType) VALUES (13, 'Daily', 'Any')")
+        oData._WriteData("INSERT INTO EventAttr (EventID, EventName, Parent, EventType, Status) VALUES (14, 'On File', 11, 'File Exists', 1)")
         Call New clsMarsUsers()._AddUser("ann", "secret", "Ann", "Lee", "User")
+        Call New clsMarsUsers()._AddUser("boss", "secret", "B", "Oss", "Administrator")
+        Call New clsMarsUsers()._AssignView(13, "ann", clsMarsUsers.enViewType.ViewSmartFolder)
+        Call New clsMarsUsers()._AssignView(14, "ann", clsMarsUsers.enViewType.ViewEvent)
         Dim oMgr As New frmUserManager
         oMgr.Show()
-        oUI._FindNode("ann", oMgr.tvUsers, oMgr.tvUsers.Nodes(0))
 
-        Dialogs(AddressOf oMgr.cmdPermit.PerformClick, Sub(f)
-                                                           Dim o As frmUserSchedules = f
-                                                           o.tvAll.SelectedNode = o.tvAll.Nodes(0).Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = "Sales")
-                                                           o.cmdNext.PerformClick()
-                                                           o.cmdOK.PerformClick()
-                                                       End Sub)
-        Assert.Equal(11, Scalar("SELECT FolderID FROM UserView WHERE UserID = 'ann'"))
+        ' An administrator sees everything: no permissions to give.
+        oUI._FindNode("boss", oMgr.tvUsers, oMgr.tvUsers.Nodes(0))
+        Assert.Empty(Dialogs(AddressOf oMgr.cmdPermit.PerformClick, Answer(DialogResult.Cancel)))
+
+        ' Opened twice, the permissions list and keep what the user was given before.
+        Dim sListed As New List(Of String)
+        oUI._FindNode("ann", oMgr.tvUsers, oMgr.tvUsers.Nodes(0))
+        For Each sPick As String In New String() {"Sales", ""}
+            Dialogs(AddressOf oMgr.cmdPermit.PerformClick, Sub(f)
+                                                               Dim o As frmUserSchedules = f
+                                                               If sPick <> "" Then
+                                                                   o.tvAll.SelectedNode = o.tvAll.Nodes(0).Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = sPick)
+                                                                   o.cmdNext.PerformClick()
+                                                               End If
+                                                               sListed = o.lsvSelected.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToList()
+                                                               o.cmdOK.PerformClick()
+                                                           End Sub)
+        Next
+        Assert.Equal({"Daily", "On File", "Sales"}, sListed)
+        Assert.Equal("11;13;14", Column("SELECT FolderID + SmartID + EventID FROM UserView WHERE UserID = 'ann' ORDER BY 1"))
 
         gUser = "ann"
         gRole = "User"
