@@ -386,10 +386,5 @@ CREATE TABLE EmailLog (
 --    folders have Parent = 0. A Folders row with FolderID 0 and Parent 0 would make
 --    clsMarsUI._AddChildren recurse for ever - do NOT add one.
 --  * No options rows: application options live in the registry (HKLM\Software\SelreTor\<product>).
--- The only row the code clearly expects in the template is the built-in, hidden
--- account 'MarsAdmin' (excluded by _CheckAdminExists, _ListUsers and frmUserManager).
--- Its password is unknown (the template is missing). The empty Password lets
--- 'MarsAdmin' log in with an empty password (Decrypt("") = Nothing = ""); the
--- program offers no way to change it (the user manager hides the account).
-INSERT INTO MarsUsers (UserID, Password, FirstName, LastName, UserRole, LastModBy, LastModDate)
-VALUES ('MarsAdmin', '', 'MARS', 'Administrator', 'Administrator', 'MarsAdmin', '2000-01-01 00:00:00');
+--  * No MarsUsers row: the code leaves an account 'MarsAdmin' out of _CheckAdminExists,
+--    _ListUsers and frmUserManager, but no job needs it.

@@ -7,10 +7,9 @@ Public Class DataTests
     Private ReadOnly oData As New clsMarsData
 
     <Fact>
-    Public Sub TemplateHoldsEveryTableAndTheBuiltInUser()
+    Public Sub TemplateHoldsEveryTable()
         NewRepository()
 
-        Assert.Equal("Administrator", Scalar("SELECT UserRole FROM MarsUsers WHERE UserID = 'MarsAdmin'"))
         For Each sTable As String In New String() {"Folders", "ReportAttr", "PackageAttr", "AutomationAttr", "ScheduleAttr", "Tasks", "EventAttr", "ContactAttr", "CalendarAttr", "SendWait", "EmailLog"}
             Assert.NotNull(oData._GetData("SELECT * FROM " & sTable))
         Next

@@ -123,7 +123,7 @@ Public Class UserTests
         NewRepository()
         Call New clsMarsUsers()._AddUser("ann", "secret", "Ann", "Lee", "User")
 
-        For Each sTry As String() In {New String() {"ann", "Secret"}, New String() {"bob", "secret"}}
+        For Each sTry As String() In {New String() {"ann", "Secret"}, New String() {"bob", "secret"}, New String() {"MarsAdmin", ""}}
             Dim oSplash As New frmSplash
 
             oSplash.Show()
