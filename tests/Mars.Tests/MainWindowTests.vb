@@ -263,8 +263,8 @@ Public Class MainWindowTests
         IO.File.WriteAllText(sBrowser, "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & sLog & "'" & vbLf)
         Process.Start("chmod", "+x " & sBrowser).WaitForExit()
         Environment.SetEnvironmentVariable("BROWSER", sBrowser)
-        IO.File.WriteAllText(sAppPath & "mars.chm", "")
-        IO.File.WriteAllText(sAppPath & "license.rtf", "")
+        ' The help file and the licence are the ones the build puts beside mars.exe.
+        sAppPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/"
         OpenMain()
 
         For Each sItem As String In New String() {"&Register MARS", "MARS on the &Web", "MARS &Help", "&License Agreement", "&Technical Support"}
@@ -276,8 +276,8 @@ Public Class MainWindowTests
             Threading.Thread.Sleep(100)
         Next
         Dim sOpened() As String = IO.File.ReadAllLines(sLog)
-        Assert.Contains(sOpened, Function(l) l.EndsWith("mars.chm"))
-        Assert.Contains(sOpened, Function(l) l.EndsWith("license.rtf"))
+        Assert.Contains(sOpened, Function(l) l.EndsWith("mars.chm") AndAlso IO.File.Exists(l))
+        Assert.Contains(sOpened, Function(l) l.EndsWith("license.rtf") AndAlso IO.File.Exists(l))
         Assert.Equal(3, sOpened.Count(Function(l) l.StartsWith("http")))
     End Sub
 
