@@ -80,22 +80,31 @@ Namespace Access
 
         ''' <summary>
         ''' The SQL the record source runs: a saved query's SQL, an SQL statement or all of a table;
-        ''' a Jet PARAMETERS clause is dropped.
+        ''' a Jet PARAMETERS clause is dropped (its declarations are given in declared).
         ''' </summary>
-        Function SourceSQL(app As Application, reportName As String) As String
+        Function SourceSQL(app As Application, reportName As String, Optional ByRef declared As String = "") As String
             Dim source = RecordSource(app, reportName)
             Using con = Connect(app)
                 Dim sql = Scalar(con, "SELECT SQL FROM MSysQueries WHERE Name = @n COLLATE NOCASE", source)
                 If sql Is Nothing Then sql = If(Regex.IsMatch(source, "^\s*(SELECT|PARAMETERS)\b", RegexOptions.IgnoreCase), source, "SELECT * FROM [" & source & "]")
+                declared = Regex.Match(CStr(sql), "^\s*PARAMETERS\s+((?:\[[^\]]*\]|[^;])*);", RegexOptions.IgnoreCase).Groups(1).Value
                 Return Regex.Replace(CStr(sql), "^\s*PARAMETERS\s+(?:\[[^\]]*\]|[^;])*;", "", RegexOptions.IgnoreCase).Trim().TrimEnd(";"c)
             End Using
         End Function
 
-        ''' <summary>Runs the record source: the column names first, then one array of text values a row.</summary>
+        ''' <summary>
+        ''' Runs the record source: the column names first, then one array of text values a row. As
+        ''' Access does, it asks for the value of each [parameter] the query declares.
+        ''' </summary>
         Function Rows(app As Application, reportName As String) As List(Of String())
-            Dim sql = SourceSQL(app, reportName)
+            Dim declared As String = ""
+            Dim sql = SourceSQL(app, reportName, declared)
             Dim result As New List(Of String())
             Using con = Connect(app), cmd = con.CreateCommand()
+                For Each m As Match In Regex.Matches(declared, "\[([^\]]*)\]")
+                    sql = sql.Replace(m.Value, "@p" & m.Index)
+                    cmd.Parameters.AddWithValue("@p" & m.Index, InputBox(m.Groups(1).Value, "Enter Parameter Value"))
+                Next
                 cmd.CommandText = sql
                 Using r = cmd.ExecuteReader()
                     result.Add(Enumerable.Range(0, r.FieldCount).Select(Function(i) r.GetName(i)).ToArray())

@@ -99,6 +99,7 @@ Public Class ReportTests
         Dim sDir As String = NewReportRepository()
 
         AddReport(50, SampleDatabase(sDir), "Sales", "Sales")
+        AddReport(52, Path.Combine(sDir, "sales.mdb"), "Regional Sales", "Regional")
 
         Call New clsMarsThreading With {.xReportID = 50}.PreviewReport()
 
@@ -106,5 +107,11 @@ Public Class ReportTests
         Assert.Equal(New String() {"Alpha", "Beta", "Alpha"}, CType(oPreview.Controls(0), ListView).Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
         oAcc.Quit(Access.AcQuitOption.acQuitSaveNone)
         Assert.False(oPreview.Visible)
+
+        ' A query with a parameter: Access asks for its value.
+        Driving(Sub() Call New clsMarsThreading With {.xReportID = 52}.PreviewReport(), Sub(f) Answer(f, "OK", "Beta"))
+        oPreview = Application.OpenForms.Cast(Of Form).Single(Function(f) f.Text = "Regional Sales - Print Preview")
+        Assert.Equal(New String() {"Pears"}, CType(oPreview.Controls(0), ListView).Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+        oAcc.Quit(Access.AcQuitOption.acQuitSaveNone)
     End Sub
 End Class
