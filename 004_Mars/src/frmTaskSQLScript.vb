@@ -41,13 +41,9 @@ Public Class frmTaskSQLScript
 
         Dim oData As New clsMarsData
         Dim oRecord As New clsMarsTask
-        Dim SQL As String
 
-        SQL = "INSERT INTO Tasks (TaskID,ScheduleID,TaskType,TaskName,ProgramPath,ProgramParameters,OrderID) VALUES (" & _
-        oData._CreateDataID & "," & ScheduleID & ",'SQLScript','" & SQLPrepare(txtName.Text) & "','" & _
-        SQLPrepare(txtPath.Text) & "','" & SQLPrepare(ConString) & "'," & oRecord.GetOrderID(ScheduleID) & ")"
-
-        oData._WriteData(SQL)
+        Execute("INSERT INTO Tasks (TaskID,ScheduleID,TaskType,TaskName,ProgramPath,ProgramParameters,OrderID) VALUES (?,?,'SQLScript',?,?,?,?)", _
+        oData._CreateDataID, ScheduleID, txtName.Text, txtPath.Text, ConString, oRecord.GetOrderID(ScheduleID))
 
         If ShowAfter = True Then
             Dim oTask As New frmTaskRunWhen
@@ -56,8 +52,7 @@ Public Class frmTaskSQLScript
     End Function
 
     Public Sub EditTask(ByVal nTaskID As Integer, Optional ByVal ShowAfter As Boolean = True)
-        Dim oData As New clsMarsData
-        Dim oRs As ADODB.Recordset = oData._GetData("SELECT * FROM Tasks WHERE TaskID = " & nTaskID)
+        Dim oRs As ADODB.Recordset = Execute("SELECT * FROM Tasks WHERE TaskID = ?", nTaskID)
         Dim sCon As String
 
         If Not oRs Is Nothing Then
@@ -76,14 +71,36 @@ Public Class frmTaskSQLScript
 
         If UserCancel = True Then Exit Sub
 
-        oData._WriteData("UPDATE Tasks SET TaskName = '" & SQLPrepare(txtName.Text) & "', ProgramPath = '" & _
-        SQLPrepare(txtPath.Text) & "', ProgramParameters = '" & SQLPrepare(ConString) & "' WHERE TaskID = " & nTaskID)
+        Execute("UPDATE Tasks SET TaskName = ?, ProgramPath = ?, ProgramParameters = ? WHERE TaskID = ?", _
+        txtName.Text, txtPath.Text, ConString, nTaskID)
 
         If ShowAfter = True Then
             Dim oTask As New frmTaskRunWhen
             oTask.SetTaskRunWhen(nTaskID)
         End If
     End Sub
+
+    ''' <summary>
+    ''' Runs one statement with the values bound to its ? marks in order; an error is logged and
+    ''' gives Nothing, as _GetData does.
+    ''' </summary>
+    Private Function Execute(ByVal sSQL As String, ByVal ParamArray oVals() As Object) As ADODB.Recordset
+        Dim cmd As New ADODB.Command
+
+        cmd.ActiveConnection = gCon
+        cmd.CommandText = sSQL
+
+        For Each oVal As Object In oVals
+            cmd.Parameters.Append(cmd.CreateParameter(, , , , oVal))
+        Next
+
+        Try
+            Return cmd.Execute()
+        Catch ex As Exception
+            _ErrorHandle(ex.Message, Err.Number, "frmTaskSQLScript.Execute", 0)
+            Return Nothing
+        End Try
+    End Function
 
     Private ReadOnly Property ConString() As String
         Get

@@ -129,6 +129,7 @@ Public Class TaskListTests
                                               Assert.Equal(sScript, f.txtPath.Text)
                                               Assert.Equal("mars", f.UcDSN.txtPassword.Text)
                                               f.txtName.Text = "Load"
+                                              f.txtPath.Text = Date.Today.ToShortDateString
                                               f.cmdOK.PerformClick()
                                           End Sub),
                 [On](Of frmTaskRunWhen)(Sub(f)
@@ -137,6 +138,8 @@ Public Class TaskListTests
                                             f.cmdOK.PerformClick()
                                         End Sub))
         Assert.Equal("Pause:Wait:BOTH:Production;SQLScript:Load:BEFORE:;", Rows())
+        ' A file name that reads as a date is kept as typed.
+        Assert.Equal(Date.Today.ToShortDateString, Scalar("SELECT ProgramPath FROM Tasks WHERE TaskName = 'Load'"))
 
         oTasks.lsvTasks.Items(1).Selected = True
         oTasks.cmdUp.PerformClick()
