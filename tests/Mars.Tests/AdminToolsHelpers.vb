@@ -98,8 +98,8 @@ Friend Module AdminTools
     ''' <summary>
     ''' The first column of every row a query on the repository returns, joined by ";".
     ''' </summary>
-    Public Function Column(ByVal sSQL As String) As String
-        Dim oRs As ADODB.Recordset = New clsMarsData()._GetData(sSQL)
+    Public Function Column(ByVal sSQL As String, ByVal ParamArray oVals() As Object) As String
+        Dim oRs As ADODB.Recordset = Exec(sSQL, oVals)
         Dim l As New List(Of String)
 
         Do While Not oRs.EOF

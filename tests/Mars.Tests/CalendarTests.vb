@@ -9,8 +9,8 @@ Public Class CalendarTests
     Private ReadOnly d2 As Date = Date.Today.AddDays(10)
 
     Private Sub SeedHolidays()
-        Seed("INSERT INTO CalendarAttr VALUES (1,'Holidays','" & ConDate(d1) & "')",
-             "INSERT INTO CalendarAttr VALUES (2,'Holidays','" & ConDate(d2) & "')")
+        Exec("INSERT INTO CalendarAttr VALUES (1,'Holidays',?)", ConDate(d1))
+        Exec("INSERT INTO CalendarAttr VALUES (2,'Holidays',?)", ConDate(d2))
     End Sub
 
     ''' <summary>
@@ -40,7 +40,7 @@ Public Class CalendarTests
     End Sub
 
     Private Function Dates(ByVal sName As String) As String
-        Return Column("SELECT CalendarDate FROM CalendarAttr WHERE CalendarName = '" & sName & "' ORDER BY CalendarDate")
+        Return Column("SELECT CalendarDate FROM CalendarAttr WHERE CalendarName = ? ORDER BY CalendarDate", sName)
     End Function
 
     <Fact>

@@ -88,7 +88,7 @@ Public Class DataTests
     Public Sub SmartFolderJoinsNameTheirDuplicateColumnsByTable()
         NewRepository()
         oData._WriteData("INSERT INTO ReportAttr (ReportID, ReportTitle, Parent, PackID, Dynamic, Owner) VALUES (21, 'Sales', 0, 0, 0, 'tester')")
-        oData._WriteData("INSERT INTO ScheduleAttr (ScheduleID, ReportID, PackID, AutoID, Frequency, Status, NextRun, StartDate, EndDate) VALUES (22, 21, 0, 0, 'Daily', 1, '" & Now & "', '" & Now & "', '" & Now.AddYears(1) & "')")
+        Exec("INSERT INTO ScheduleAttr (ScheduleID, ReportID, PackID, AutoID, Frequency, Status, NextRun, StartDate, EndDate) VALUES (22, 21, 0, 0, 'Daily', 1, ?, ?, ?)", Now, Now, Now.AddYears(1))
         oData._WriteData("INSERT INTO SmartFolders (SmartID, SmartName, SmartType) VALUES (23, 'Daily', 'Any')")
         oData._WriteData("INSERT INTO SmartFolderAttr (SmartDefID, SmartID, SmartColumn, SmartCriteria) VALUES (24, 23, 'Frequency', '= ''Daily''')")
         Dim oList As New ListView

@@ -49,7 +49,7 @@ Public Class EditionTests
         gsEdition = "Bronze"
         nMax = 15
         For i As Integer = 1 To 15
-            oData._WriteData("INSERT INTO ScheduleAttr (ScheduleID, Status, ReportID) VALUES (" & i & ", 1, " & i & ")")
+            Exec("INSERT INTO ScheduleAttr (ScheduleID, Status, ReportID) VALUES (?, 1, ?)", i, i)
         Next
         oData._WriteData("INSERT INTO ScheduleAttr (ScheduleID, Status, ReportID) VALUES (16, 0, 16)")
         Dim oMain As frmMain = UserTests.ShownMain()

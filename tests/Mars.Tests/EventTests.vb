@@ -19,17 +19,6 @@ Public Class EventTests
         Exec("INSERT INTO ScheduleAttr (ScheduleID,AutoID,Status) VALUES (?,?,0)", 22, AutoID)
     End Sub
 
-    Private Sub Exec(ByVal sSQL As String, ByVal ParamArray oVals() As Object)
-        Dim cmd As New ADODB.Command
-
-        cmd.ActiveConnection = gCon
-        cmd.CommandText = sSQL
-        For Each oVal As Object In oVals
-            cmd.Parameters.Append(cmd.CreateParameter(, , , , oVal))
-        Next
-        cmd.Execute()
-    End Sub
-
     ''' <summary>
     ''' An enabled event as the wizard writes it, with its condition columns, running the
     ''' automation schedule.
@@ -51,7 +40,7 @@ Public Class EventTests
     ''' How many successful firings each event has in EventHistory.
     ''' </summary>
     Private Function Fired(ByVal ParamArray nIDs() As Integer) As Integer()
-        Return nIDs.Select(Function(n) CInt(Scalar("SELECT COUNT(*) FROM EventHistory WHERE Status = 1 AND EventID = " & n))).ToArray
+        Return nIDs.Select(Function(n) CInt(Scalar("SELECT COUNT(*) FROM EventHistory WHERE Status = 1 AND EventID = ?", n))).ToArray
     End Function
 
     Private Sub RunEvents()
@@ -202,7 +191,7 @@ Public Class EventTests
         oScheduler._Schedule()
 
         Assert.True(File.Exists(sPackageNote))
-        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM ScheduleHistory WHERE Success = 1 AND AutoID = " & AutoID)))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM ScheduleHistory WHERE Success = 1 AND AutoID = ?", AutoID)))
         Assert.True(File.Exists(sEventNote))
         Assert.Equal({1}, Fired(nEvent))
     End Sub
@@ -233,8 +222,8 @@ Public Class EventTests
                                    End Sub)
         oMain.Close()
 
-        Dim nEvent As Integer = CInt(Scalar("SELECT EventID FROM EventAttr WHERE EventName = 'Watch the feed' AND Owner = 'tester' AND Parent = " & FolderID))
-        Assert.Equal(AutoID, CInt(Scalar("SELECT ScheduleID FROM EventSchedule WHERE ScheduleType = 'Automation' AND EventID = " & nEvent)))
+        Dim nEvent As Integer = CInt(Scalar("SELECT EventID FROM EventAttr WHERE EventName = 'Watch the feed' AND Owner = 'tester' AND Parent = ?", FolderID))
+        Assert.Equal(AutoID, CInt(Scalar("SELECT ScheduleID FROM EventSchedule WHERE ScheduleType = 'Automation' AND EventID = ?", nEvent)))
         Assert.Equal(nEvent, CInt(Scalar("SELECT ScheduleID FROM Tasks WHERE TaskID = 41")))
 
         RunEvents()
@@ -274,9 +263,9 @@ Public Class EventTests
         Assert.Equal("Process exists", oHistory.Text)
         Assert.Equal("Event " & nEvent, oHistory.Nodes(0).Text)
         Assert.EndsWith("[Success]", oHistory.Nodes(0).Nodes(0).Text)
-        Assert.Equal(0, CInt(Scalar("SELECT FireWhen FROM EventAttr WHERE EventID = " & nEvent)))
-        Assert.Equal(31, CInt(Scalar("SELECT ScheduleID FROM EventSchedule WHERE ScheduleType = 'Package' AND EventID = " & nEvent)))
-        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM EventSchedule WHERE EventID = " & nEvent)))
+        Assert.Equal(0, CInt(Scalar("SELECT FireWhen FROM EventAttr WHERE EventID = ?", nEvent)))
+        Assert.Equal(31, CInt(Scalar("SELECT ScheduleID FROM EventSchedule WHERE ScheduleType = 'Package' AND EventID = ?", nEvent)))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM EventSchedule WHERE EventID = ?", nEvent)))
     End Sub
 
     <Fact>
@@ -296,7 +285,7 @@ Public Class EventTests
 
         Dim nCopy As Integer = CInt(Scalar("SELECT EventID FROM EventAttr WHERE EventName = 'Orders copy' AND Owner = 'clerk' AND FilePath = '/srv/in/orders.csv'"))
         Assert.NotEqual(nEvent, nCopy)
-        Assert.Equal(AutoID, CInt(Scalar("SELECT ScheduleID FROM EventSchedule WHERE EventID = " & nCopy)))
+        Assert.Equal(AutoID, CInt(Scalar("SELECT ScheduleID FROM EventSchedule WHERE EventID = ?", nCopy)))
     End Sub
 
     <Fact>
@@ -306,8 +295,8 @@ Public Class EventTests
 
         oUI._DeleteEvent(nEvent)
 
-        Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM EventAttr WHERE EventID = " & nEvent)))
-        Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM EventSchedule WHERE EventID = " & nEvent)))
+        Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM EventAttr WHERE EventID = ?", nEvent)))
+        Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM EventSchedule WHERE EventID = ?", nEvent)))
     End Sub
 
     <Fact>

@@ -105,7 +105,7 @@ Public Class MailTests
     Public Sub EmailDestinationMailsTheReportEmbeddedAndAttached()
         Dim sDir As String = UseSmtp()
 
-        oData._WriteData("INSERT INTO ReportAttr (ReportID,DatabasePath,ReportName,DatabasePassword,ReportTitle,SelectionFormula) VALUES (1,'" & Report(sDir) & "','Sales Report','','Sales','')")
+        Exec("INSERT INTO ReportAttr (ReportID,DatabasePath,ReportName,DatabasePassword,ReportTitle,SelectionFormula) VALUES (1,?,'Sales Report','','Sales','')", Report(sDir))
         oData._WriteData("INSERT INTO DestinationAttr (DestinationID,DestinationType,SendTo,CC,BCC,Subject,Message,Extras,MailFormat,OutputFormat,CustomName,Embed,IncludeAttach,ReportID) VALUES " & _
             "(2,'Email','anna@example.com;','','','Sales figures','Figures below:','','TEXT','MS-DOS Text (*.txt)','',1,1,1)")
 
@@ -125,8 +125,8 @@ Public Class MailTests
         Dim sFile As String = Path.Combine(sDir, "figures.txt")
 
         File.WriteAllText(sFile, "42")
-        oData._WriteData("INSERT INTO Tasks (TaskID,ScheduleID,TaskType,SendTo,Cc,Bcc,Subject,Msg,FileList,ProgramPath,RunWhen,AfterType) VALUES " & _
-            "(1,5,'SendMail','anna@example.com;','carl@example.com;','bob@example.com;','Weekly figures','See <b>attached</b>','" & sFile & ";','HTML','AFTER','Delivery')")
+        Exec("INSERT INTO Tasks (TaskID,ScheduleID,TaskType,SendTo,Cc,Bcc,Subject,Msg,FileList,ProgramPath,RunWhen,AfterType) VALUES " & _
+            "(1,5,'SendMail','anna@example.com;','carl@example.com;','bob@example.com;','Weekly figures','See <b>attached</b>',?,'HTML','AFTER','Delivery')", sFile & ";")
 
         Call New clsMarsTask().ProcessTasks(5)
 
@@ -174,8 +174,8 @@ Public Class MailTests
             Setting("MAPIType", "Single")
             MailType = gMailType.MAPI
             File.WriteAllText(sFile, "42")
-            oData._WriteData("INSERT INTO Tasks (TaskID,ScheduleID,TaskType,SendTo,Cc,Bcc,Subject,Msg,FileList,ProgramPath,RunWhen,AfterType) VALUES " & _
-                "(1,5,'SendMail','Anna Smith;','bob@example.com;','','Weekly figures','See attached','" & sFile & ";','TEXT','AFTER','Delivery')")
+            Exec("INSERT INTO Tasks (TaskID,ScheduleID,TaskType,SendTo,Cc,Bcc,Subject,Msg,FileList,ProgramPath,RunWhen,AfterType) VALUES " & _
+                "(1,5,'SendMail','Anna Smith;','bob@example.com;','','Weekly figures','See attached',?,'TEXT','AFTER','Delivery')", sFile & ";")
 
             Call New clsMarsTask().ProcessTasks(5)
 

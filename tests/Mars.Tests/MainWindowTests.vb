@@ -59,15 +59,15 @@ Public Class MainWindowTests
     ''' A folder "Sales" holding a report, a package, an automation and an event schedule.
     ''' </summary>
     Private Sub AddItems()
-        Dim sDates As String = "'" & Now.Date & "','" & Now.AddYears(1) & "','" & Now.AddDays(1) & "','" & Now.ToShortTimeString & "',0,0,'" & Now.ToShortTimeString & "'"
+        Dim oDates() As Object = {Now.Date, Now.AddYears(1), Now.AddDays(1), Now.ToString("HH:mm:00"), Now.ToString("HH:mm:00")}
 
         oData._WriteData("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (10, 'Sales', 0)")
         oData._WriteData("INSERT INTO ReportAttr (ReportID, ReportTitle, Parent, PackID, Dynamic, DatabasePath, ReportName) VALUES (11, 'Daily Sales', 10, 0, 0, 'x.mdb', 'rptSales')")
-        oData._WriteData("INSERT INTO ScheduleAttr (ScheduleID, ReportID, PackID, AutoID, Frequency, StartDate, EndDate, NextRun, StartTime, Repeat, RepeatInterval, RepeatUntil, Status) VALUES (12, 11, 0, 0, 'Daily'," & sDates & ", 1)")
+        Exec("INSERT INTO ScheduleAttr (ScheduleID, ReportID, PackID, AutoID, Frequency, StartDate, EndDate, NextRun, StartTime, Repeat, RepeatInterval, RepeatUntil, Status) VALUES (12, 11, 0, 0, 'Daily', ?, ?, ?, ?, 0, 0, ?, 1)", oDates)
         oData._WriteData("INSERT INTO PackageAttr (PackID, PackageName, Parent) VALUES (13, 'Month End', 10)")
-        oData._WriteData("INSERT INTO ScheduleAttr (ScheduleID, ReportID, PackID, AutoID, Frequency, StartDate, EndDate, NextRun, StartTime, Repeat, RepeatInterval, RepeatUntil, Status) VALUES (14, 0, 13, 0, 'Daily'," & sDates & ", 1)")
+        Exec("INSERT INTO ScheduleAttr (ScheduleID, ReportID, PackID, AutoID, Frequency, StartDate, EndDate, NextRun, StartTime, Repeat, RepeatInterval, RepeatUntil, Status) VALUES (14, 0, 13, 0, 'Daily', ?, ?, ?, ?, 0, 0, ?, 1)", oDates)
         oData._WriteData("INSERT INTO AutomationAttr (AutoID, AutoName, Parent) VALUES (15, 'Clean Up', 10)")
-        oData._WriteData("INSERT INTO ScheduleAttr (ScheduleID, ReportID, PackID, AutoID, Frequency, StartDate, EndDate, NextRun, StartTime, Repeat, RepeatInterval, RepeatUntil, Status) VALUES (16, 0, 0, 15, 'Daily'," & sDates & ", 1)")
+        Exec("INSERT INTO ScheduleAttr (ScheduleID, ReportID, PackID, AutoID, Frequency, StartDate, EndDate, NextRun, StartTime, Repeat, RepeatInterval, RepeatUntil, Status) VALUES (16, 0, 0, 15, 'Daily', ?, ?, ?, ?, 0, 0, ?, 1)", oDates)
         oData._WriteData("INSERT INTO EventAttr (EventID, EventName, Parent, EventType, Status) VALUES (17, 'On File', 10, 'File Exists', 1)")
 
         ' The wizards leave text fields they don't fill empty, not Null.

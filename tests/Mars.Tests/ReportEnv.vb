@@ -56,44 +56,43 @@ Friend Module ReportEnv
     ''' reads it.
     ''' </summary>
     Public Sub AddReport(ByVal nReportID As Integer, ByVal sDatabase As String, ByVal sReport As String, ByVal sTitle As String, Optional ByVal sFormula As String = "", Optional ByVal nDynamic As Integer = 0)
-        oData._WriteData("INSERT INTO ReportAttr(ReportID,DatabasePath,ReportName,Parent,DatabasePassword,ReportTitle,Retry,AssumeFail,CheckBlank,SelectionFormula,Owner,Dynamic) VALUES (" &
-            nReportID & ",'" & SQLPrepare(sDatabase) & "','" & SQLPrepare(sReport) & "',0,'','" & SQLPrepare(sTitle) & "',0,0,0,'" & SQLPrepare(sFormula) & "','tester'," & nDynamic & ")")
+        Exec("INSERT INTO ReportAttr(ReportID,DatabasePath,ReportName,Parent,DatabasePassword,ReportTitle,Retry,AssumeFail,CheckBlank,SelectionFormula,Owner,Dynamic) VALUES (?,?,?,0,'',?,0,0,0,?,'tester',?)",
+            nReportID, sDatabase, sReport, sTitle, sFormula, nDynamic)
         AddSchedule(nReportID + 1, "ReportID", nReportID)
     End Sub
 
     ''' <summary>A schedule row due a minute ago for the report, package or automation named by sIDColumn.</summary>
     Public Sub AddSchedule(ByVal nScheduleID As Integer, ByVal sIDColumn As String, ByVal nID As Integer, Optional ByVal sFrequency As String = "Daily", Optional ByVal sCalendar As String = "", Optional ByVal dNextRun As Date = Nothing)
         If dNextRun = Nothing Then dNextRun = Now.AddMinutes(-1)
-        oData._WriteData("INSERT INTO ScheduleAttr(ScheduleID,Frequency,StartDate,EndDate,NextRun,StartTime,Repeat,RepeatInterval,RepeatUntil,Status," & sIDColumn & ",Description,KeyWord,CalendarName) VALUES(" &
-            nScheduleID & ",'" & sFrequency & "','" & Now.Date.AddDays(-7) & "','" & Now.AddYears(5) & "','" & ConDate(dNextRun.Date) & " " & ConTime(dNextRun) & "','" &
-            dNextRun.ToShortTimeString & "',0,0,'" & dNextRun.ToShortTimeString & "',1," & nID & ",'','','" & sCalendar & "')")
+        Exec("INSERT INTO ScheduleAttr(ScheduleID,Frequency,StartDate,EndDate,NextRun,StartTime,Repeat,RepeatInterval,RepeatUntil,Status," & sIDColumn & ",Description,KeyWord,CalendarName) VALUES(?,?,?,?,?,?,0,0,?,1,?,'','',?)",
+            nScheduleID, sFrequency, Now.Date.AddDays(-7), Now.AddYears(5), ConDate(dNextRun.Date) & " " & ConTime(dNextRun), dNextRun.ToString("HH:mm:00"), dNextRun.ToString("HH:mm:00"), nID, sCalendar)
     End Sub
 
     ''' <summary>A destination row as frmDestinationSelect.AddDestination writes it; sType Disk, FTP or Printer.</summary>
     Public Sub AddDestination(ByVal nReportID As Integer, ByVal nPackID As Integer, ByVal sType As String, ByVal sFormat As String, Optional ByVal sTarget As String = "", Optional ByVal bZip As Boolean = False, Optional ByVal sCustomName As String = "", Optional ByVal sCustomExt As String = "", Optional ByVal sDateFormat As String = "", Optional ByVal bSplit As Boolean = False)
         Dim sFields As String = "destinationid,destinationtype,destinationname,"
-        Dim sValues As String = oData._CreateDataID & ",'" & sType & "','" & sType & " destination',"
+        Dim oValues As New List(Of Object) From {oData._CreateDataID, sType, sType & " destination"}
 
         Select Case sType
             Case "Disk"
                 sFields &= "OutputPath,"
-                sValues &= "'" & SQLPrepare(sTarget) & "',"
+                oValues.Add(sTarget)
             Case "FTP"
                 sFields &= "FTPServer,FTPUserName,FTPPassword,FTPPath,"
-                sValues &= "'127.0.0.1','mars','mars','" & SQLPrepare(sTarget) & "',"
+                oValues.AddRange({"127.0.0.1", "mars", "mars", sTarget})
             Case "Printer"
                 sFields &= "Printername,Copies,"
-                sValues &= "'Printer',1,"
+                oValues.AddRange({"Printer", 1})
         End Select
 
-        oData._WriteData("INSERT INTO DestinationAttr (" & sFields & "ReportID,PackID,OutputFormat,Customext,AppendDateTime,DateTimeFormat,CustomName,IncludeAttach,Compress,Embed,HTMLSplit) VALUES(" &
-            sValues & nReportID & "," & nPackID & ",'" & sFormat & "','" & sCustomExt & "'," & Convert.ToInt32(sDateFormat <> "") & ",'" & sDateFormat & "','" & sCustomName & "',0," &
-            Convert.ToInt32(bZip) & ",0," & Convert.ToInt32(bSplit) & ")")
+        oValues.AddRange({nReportID, nPackID, sFormat, sCustomExt, Convert.ToInt32(sDateFormat <> ""), sDateFormat, sCustomName, 0, Convert.ToInt32(bZip), 0, Convert.ToInt32(bSplit)})
+        Exec("INSERT INTO DestinationAttr (" & sFields & "ReportID,PackID,OutputFormat,Customext,AppendDateTime,DateTimeFormat,CustomName,IncludeAttach,Compress,Embed,HTMLSplit) VALUES(" &
+            String.Join(",", Enumerable.Repeat("?", oValues.Count)) & ")", oValues.ToArray)
     End Sub
 
     ''' <summary>A printer of a printer destination, as the dialog's printer list saves it.</summary>
     Public Sub AddPrinter(ByVal nReportID As Integer, ByVal nPackID As Integer, ByVal sPrinter As String, ByVal nCopies As Integer)
-        oData._WriteData("INSERT INTO PrinterAttr (printerid,reportid,packid,printername,copies,destinationid) VALUES(" & oData._CreateDataID & "," & nReportID & "," & nPackID & ",'" & sPrinter & "'," & nCopies & ",0)")
+        Exec("INSERT INTO PrinterAttr (printerid,reportid,packid,printername,copies,destinationid) VALUES(?,?,?,?,?,0)", oData._CreateDataID, nReportID, nPackID, sPrinter, nCopies)
     End Sub
 
     ''' <summary>Installs a printer of the printer stand-in (an empty spool folder) and returns its folder.</summary>

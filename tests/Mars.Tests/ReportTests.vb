@@ -67,7 +67,7 @@ Public Class ReportTests
         AddReport(10, sDatabase, "Sales", "Single")
         AddDestination(10, 0, "Disk", "MS-DOS Text (*.txt)", sOut)
         oData._WriteData("INSERT INTO PackageAttr (PackID, PackageName, Parent, Retry, AssumeFail, CheckBlank, Owner, FailOnOne) VALUES (20, 'Pack', 0, 0, 0, 0, 'tester', 0)")
-        oData._WriteData("INSERT INTO ReportAttr (ReportID, PackID, DatabasePath, ReportName, Parent, DatabasePassword, ReportTitle, Retry, SelectionFormula, Owner) VALUES (22, 20, '" & sDatabase & "', 'Sales', 0, '', '1:Packed', 0, '', 'tester')")
+        Exec("INSERT INTO ReportAttr (ReportID, PackID, DatabasePath, ReportName, Parent, DatabasePassword, ReportTitle, Retry, SelectionFormula, Owner) VALUES (22, 20, ?, 'Sales', 0, '', '1:Packed', 0, '', 'tester')", sDatabase)
         oData._WriteData("INSERT INTO PackagedReportAttr (AttrID, PackID, ReportID, OutputFormat, CustomExt, AppendDateTime, DateTimeFormat, CustomName) VALUES (23, 20, 22, 'Rich Text Format (*.rtf)', '', 0, '', '')")
         AddDestination(0, 20, "Disk", "Package", sOut)
         AddReport(30, sDatabase, "Regional Sales", "Keyed", "PARAMETERS [Which Region] Text(255); SELECT Product, Amount FROM Sales WHERE Region = [Which Region]", nDynamic:=1)
@@ -78,7 +78,7 @@ Public Class ReportTests
         Directory.CreateDirectory(Path.Combine(sDir, "out", "Beta"))
         oData._WriteData("INSERT INTO AutomationAttr (AutoID, AutoName, Parent, Owner) VALUES (40, 'Tidy', 0, 'tester')")
         AddSchedule(41, "AutoID", 40)
-        oData._WriteData("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, ProgramPath, OrderID, RunWhen, AfterType) VALUES (42, 41, 'CreateFolder', 'Make', '" & Path.Combine(sDir, "made") & "', 1, NULL, NULL)")
+        Exec("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, ProgramPath, OrderID, RunWhen, AfterType) VALUES (42, 41, 'CreateFolder', 'Make', ?, 1, NULL, NULL)", Path.Combine(sDir, "made"))
 
         Answering(Sub()
                       Call New clsMarsThreading With {.xReportID = 10}.SingleScheduleThread()

@@ -221,8 +221,8 @@ Friend Module ScheduleEnv
         Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\ODBC\ODBC.INI\ODBC Data Sources").SetValue("MarsTest", "PostgreSQL Unicode")
 
         oData._WriteData("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (7, 'Reports', 0)")
-        oData._WriteData("INSERT INTO ReportAttr (ReportID, DatabasePath, ReportName, PackID, Parent, DatabasePassword, ReportTitle, Retry, AssumeFail, CheckBlank, SelectionFormula, Owner, Dynamic) " &
-                         "VALUES (100, '" & sMdb & "', 'Sales by Region', 0, 7, '', 'Daily sales', 0, 0, 0, 'SELECT * FROM Sales', 'tester', 0)")
+        Exec("INSERT INTO ReportAttr (ReportID, DatabasePath, ReportName, PackID, Parent, DatabasePassword, ReportTitle, Retry, AssumeFail, CheckBlank, SelectionFormula, Owner, Dynamic) " &
+                         "VALUES (100, ?, 'Sales by Region', 0, 7, '', 'Daily sales', 0, 0, 0, 'SELECT * FROM Sales', 'tester', 0)", sMdb)
         oData._WriteData("INSERT INTO ScheduleAttr (ScheduleID, Frequency, StartDate, EndDate, NextRun, StartTime, Repeat, RepeatInterval, RepeatUntil, Status, ReportID, Description, KeyWord, CalendarName) " &
                          "VALUES (200, 'Daily', '2026-01-01 00:00:00', '2126-01-01 00:00:00', '2026-01-02 09:00:00', '09:00:00', 0, 0, '17:00:00', 1, 100, '', '', '')")
         oData._WriteData("INSERT INTO DestinationAttr (DestinationID, DestinationType, DestinationName, OutputPath, ReportID, PackID, OutputFormat, CustomExt, AppendDateTime, DateTimeFormat, CustomName, IncludeAttach, Compress, Embed, HTMLSplit) " &
@@ -243,8 +243,8 @@ Friend Module ScheduleEnv
                          "VALUES (210, 'Monthly', '2026-01-01 00:00:00', '2126-01-01 00:00:00', '2026-02-01 09:00:00', '09:00:00', 0, 0, '17:00:00', 1, 110, '', '', '')")
         oData._WriteData("INSERT INTO DestinationAttr (DestinationID, DestinationType, DestinationName, OutputPath, ReportID, PackID, OutputFormat, CustomExt, AppendDateTime, DateTimeFormat, CustomName, IncludeAttach, Compress, Embed, HTMLSplit) " &
                          "VALUES (310, 'Disk', 'Share', '/tmp/out/', 0, 110, 'Package', '', 0, '', '', 0, 0, 0, 0)")
-        oData._WriteData("INSERT INTO ReportAttr (ReportID, DatabasePath, ReportName, PackID, Parent, DatabasePassword, ReportTitle, Retry, SelectionFormula, Owner) " &
-                         "VALUES (120, '" & sMdb & "', 'Sales by Region', 110, 0, '', '1:North', 0, 'SELECT * FROM Sales', 'tester')")
+        Exec("INSERT INTO ReportAttr (ReportID, DatabasePath, ReportName, PackID, Parent, DatabasePassword, ReportTitle, Retry, SelectionFormula, Owner) " &
+                         "VALUES (120, ?, 'Sales by Region', 110, 0, '', '1:North', 0, 'SELECT * FROM Sales', 'tester')", sMdb)
         oData._WriteData("INSERT INTO PackagedReportAttr (AttrID, PackID, ReportID, OutputFormat, CustomExt, AppendDateTime, DateTimeFormat, CustomName) VALUES (700, 110, 120, 'MS-DOS Text (*.txt)', '', 0, '', '')")
         oData._WriteData("INSERT INTO ReportParameter (ParID, ReportID, ParName, ParValue, ParType) VALUES (410, 120, '[Which Region]', 'North', 10)")
     End Sub

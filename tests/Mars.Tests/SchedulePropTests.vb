@@ -102,8 +102,8 @@ Public Class SchedulePropTests
         Assert.Equal("Quarter end", Scalar("SELECT PackageName FROM PackageAttr WHERE PackID = 110"))
         Assert.Equal("Yearly", Scalar("SELECT Frequency FROM ScheduleAttr WHERE Status = 1 AND PackID = 110"))
         Dim nReportID As Integer = Scalar("SELECT ReportID FROM ReportAttr WHERE ReportTitle = '2:South' AND PackID = 110")
-        Assert.Equal("HTML (*.htm)", Scalar("SELECT OutputFormat FROM PackagedReportAttr WHERE PackID = 110 AND ReportID = " & nReportID))
-        Assert.Equal("South", Scalar("SELECT ParValue FROM ReportParameter WHERE ReportID = " & nReportID))
+        Assert.Equal("HTML (*.htm)", Scalar("SELECT OutputFormat FROM PackagedReportAttr WHERE PackID = 110 AND ReportID = ?", nReportID))
+        Assert.Equal("South", Scalar("SELECT ParValue FROM ReportParameter WHERE ReportID = ?", nReportID))
     End Sub
 
     <Fact>

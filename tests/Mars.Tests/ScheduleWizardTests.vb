@@ -40,10 +40,10 @@ Public Class ScheduleWizardTests
         Assert.Empty(oExtra)
         Dim nReportID As Integer = Scalar("SELECT ReportID FROM ReportAttr WHERE ReportTitle = 'Daily sales' AND Parent = 7 AND ReportName = 'Sales by Region'")
         Assert.Contains("[Which Region]", CStr(Scalar("SELECT SelectionFormula FROM ReportAttr")))
-        Assert.Equal(1, Scalar("SELECT Status FROM ScheduleAttr WHERE Frequency = 'Daily' AND ReportID = " & nReportID))
-        Assert.Equal("Share", Scalar("SELECT DestinationName FROM DestinationAttr WHERE PackID = 0 AND ReportID = " & nReportID))
-        Assert.Equal("North", Scalar("SELECT ParValue FROM ReportParameter WHERE ParName = '[Which Region]' AND ReportID = " & nReportID))
-        Assert.Equal("boss@example.com", Scalar("SELECT [To] FROM BlankReportAlert WHERE Type = 'Alert' AND ReportID = " & nReportID))
+        Assert.Equal(1, Scalar("SELECT Status FROM ScheduleAttr WHERE Frequency = 'Daily' AND ReportID = ?", nReportID))
+        Assert.Equal("Share", Scalar("SELECT DestinationName FROM DestinationAttr WHERE PackID = 0 AND ReportID = ?", nReportID))
+        Assert.Equal("North", Scalar("SELECT ParValue FROM ReportParameter WHERE ParName = '[Which Region]' AND ReportID = ?", nReportID))
+        Assert.Equal("boss@example.com", Scalar("SELECT [To] FROM BlankReportAlert WHERE Type = 'Alert' AND ReportID = ?", nReportID))
     End Sub
 
     <Fact>
@@ -77,10 +77,10 @@ Public Class ScheduleWizardTests
 
         Assert.Empty(oExtra)
         Dim nPackID As Integer = Scalar("SELECT PackID FROM PackageAttr WHERE PackageName = 'Month end' AND Parent = 7")
-        Assert.Equal(1, Scalar("SELECT Status FROM ScheduleAttr WHERE PackID = " & nPackID))
-        Assert.Equal("Package", Scalar("SELECT OutputFormat FROM DestinationAttr WHERE ReportID = 0 AND PackID = " & nPackID))
-        Assert.Equal(2, Scalar("SELECT COUNT(*) FROM ReportAttr WHERE PackID = " & nPackID))
-        Assert.Equal("HTML (*.htm)", Scalar("SELECT OutputFormat FROM PackagedReportAttr p, ReportAttr r WHERE p.ReportID = r.ReportID AND r.ReportTitle = '2:South' AND p.PackID = " & nPackID))
+        Assert.Equal(1, Scalar("SELECT Status FROM ScheduleAttr WHERE PackID = ?", nPackID))
+        Assert.Equal("Package", Scalar("SELECT OutputFormat FROM DestinationAttr WHERE ReportID = 0 AND PackID = ?", nPackID))
+        Assert.Equal(2, Scalar("SELECT COUNT(*) FROM ReportAttr WHERE PackID = ?", nPackID))
+        Assert.Equal("HTML (*.htm)", Scalar("SELECT OutputFormat FROM PackagedReportAttr p, ReportAttr r WHERE p.ReportID = r.ReportID AND r.ReportTitle = '2:South' AND p.PackID = ?", nPackID))
         Assert.Equal("South", Scalar("SELECT ParValue FROM ReportParameter p, ReportAttr r WHERE p.ReportID = r.ReportID AND r.ReportTitle = '2:South'"))
     End Sub
 
@@ -136,13 +136,13 @@ Public Class ScheduleWizardTests
 
         Assert.Empty(oExtra)
         Dim nReportID As Integer = Scalar("SELECT ReportID FROM ReportAttr WHERE Dynamic = 1 AND ReportTitle = 'Sales per customer' AND Parent = 7")
-        Assert.Equal(1, Scalar("SELECT Status FROM ScheduleAttr WHERE Frequency = 'Custom' AND CalendarName = 'Month ends' AND StartDate = NextRun AND ReportID = " & nReportID))
+        Assert.Equal(1, Scalar("SELECT Status FROM ScheduleAttr WHERE Frequency = 'Custom' AND CalendarName = 'Month ends' AND StartDate = NextRun AND ReportID = ?", nReportID))
         Assert.Equal(#1/31/2099#, CDate(Scalar("SELECT StartDate FROM ScheduleAttr")).Date)
         Assert.Equal(#2/28/2099#, CDate(Scalar("SELECT EndDate FROM ScheduleAttr")).Date)
-        Assert.Equal("Email", Scalar("SELECT DestinationType FROM DestinationAttr WHERE PackID = 0 AND ReportID = " & nReportID))
-        Assert.Equal("North", Scalar("SELECT KeyColumn FROM DynamicAttr WHERE KeyParameter = '[Which Region]' AND ReportID = " & nReportID))
-        Assert.Equal("customers.email", Scalar("SELECT ValueColumn FROM DynamicLink WHERE KeyColumn = 'customers.custname' AND ReportID = " & nReportID))
-        Assert.Equal("North", Scalar("SELECT ParValue FROM ReportParameter WHERE ReportID = " & nReportID))
+        Assert.Equal("Email", Scalar("SELECT DestinationType FROM DestinationAttr WHERE PackID = 0 AND ReportID = ?", nReportID))
+        Assert.Equal("North", Scalar("SELECT KeyColumn FROM DynamicAttr WHERE KeyParameter = '[Which Region]' AND ReportID = ?", nReportID))
+        Assert.Equal("customers.email", Scalar("SELECT ValueColumn FROM DynamicLink WHERE KeyColumn = 'customers.custname' AND ReportID = ?", nReportID))
+        Assert.Equal("North", Scalar("SELECT ParValue FROM ReportParameter WHERE ReportID = ?", nReportID))
     End Sub
 
     <Fact>
@@ -181,9 +181,9 @@ Public Class ScheduleWizardTests
 
         Assert.Empty(oExtra)
         Dim nAutoID As Integer = Scalar("SELECT AutoID FROM AutomationAttr WHERE AutoName = 'Nightly pause' AND Parent = 7")
-        Dim nScheduleID As Integer = Scalar("SELECT ScheduleID FROM ScheduleAttr WHERE Frequency = 'Weekly' AND Status = 1 AND AutoID = " & nAutoID)
-        Assert.Equal(2, Scalar("SELECT COUNT(*) FROM Tasks WHERE TaskType = 'Pause' AND ScheduleID = " & nScheduleID))
-        Assert.Equal("1|4|", Scalar("SELECT MonthsIn FROM ScheduleOptions WHERE ScheduleType = 'Weekly' AND nCount = 2 AND ScheduleID = " & nScheduleID))
+        Dim nScheduleID As Integer = Scalar("SELECT ScheduleID FROM ScheduleAttr WHERE Frequency = 'Weekly' AND Status = 1 AND AutoID = ?", nAutoID)
+        Assert.Equal(2, Scalar("SELECT COUNT(*) FROM Tasks WHERE TaskType = 'Pause' AND ScheduleID = ?", nScheduleID))
+        Assert.Equal("1|4|", Scalar("SELECT MonthsIn FROM ScheduleOptions WHERE ScheduleType = 'Weekly' AND nCount = 2 AND ScheduleID = ?", nScheduleID))
     End Sub
 
     <Fact>
@@ -211,9 +211,9 @@ Public Class ScheduleWizardTests
 
         Assert.Empty(oExtra)
         Dim nSmartID As Integer = Scalar("SELECT SmartID FROM SmartFolders WHERE SmartName = 'Daily sales' AND SmartType = 'All'")
-        Assert.Equal("= 'Daily'", Scalar("SELECT SmartCriteria FROM SmartFolderAttr WHERE SmartColumn = 'Frequency' AND SmartID = " & nSmartID))
-        Assert.Equal("LIKE '%Sales%'", Scalar("SELECT SmartCriteria FROM SmartFolderAttr WHERE SmartColumn = 'ReportTitle' AND SmartID = " & nSmartID))
-        Assert.Equal("tester", Scalar("SELECT UserID FROM UserView WHERE SmartID = " & nSmartID))
+        Assert.Equal("= 'Daily'", Scalar("SELECT SmartCriteria FROM SmartFolderAttr WHERE SmartColumn = 'Frequency' AND SmartID = ?", nSmartID))
+        Assert.Equal("LIKE '%Sales%'", Scalar("SELECT SmartCriteria FROM SmartFolderAttr WHERE SmartColumn = 'ReportTitle' AND SmartID = ?", nSmartID))
+        Assert.Equal("tester", Scalar("SELECT UserID FROM UserView WHERE SmartID = ?", nSmartID))
     End Sub
 
     <Fact>

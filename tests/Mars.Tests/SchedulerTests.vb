@@ -58,7 +58,7 @@ Public Class SchedulerTests
         Dim sDir As String = NewReportRepository()
 
         For Each nDays As Integer In New Integer() {-2, 5, 9}
-            oData._WriteData("INSERT INTO CalendarAttr (CalendarID, CalendarName, CalendarDate) VALUES (" & oData._CreateDataID & ",'Paydays','" & ConDate(Now.AddDays(nDays)) & "')")
+            Exec("INSERT INTO CalendarAttr (CalendarID, CalendarName, CalendarDate) VALUES (?,'Paydays',?)", oData._CreateDataID, ConDate(Now.AddDays(nDays)))
         Next
         oData._WriteData("INSERT INTO AutomationAttr (AutoID, AutoName, Parent, Owner) VALUES (300, 'Payday', 0, 'tester')")
         AddSchedule(301, "AutoID", 300, "Custom", "Paydays")
@@ -76,10 +76,10 @@ Public Class SchedulerTests
         oData._WriteData("INSERT INTO PackageAttr (PackID, PackageName, Parent, Retry, AssumeFail, CheckBlank, Owner, FailOnOne) VALUES (200, 'Month End', 0, 0, 0, 0, 'tester', 0)")
         AddSchedule(201, "PackID", 200)
         For Each oReport As String() In New String()() {New String() {"202", "Sales", "1:Sales", "Rich Text Format (*.rtf)"}, New String() {"203", "Sales", "2:Sales Sheet", "Microsoft Excel (*.xls)"}}
-            oData._WriteData("INSERT INTO ReportAttr (ReportID, PackID, DatabasePath, ReportName, Parent, DatabasePassword, ReportTitle, Retry, SelectionFormula, Owner) VALUES (" &
-                oReport(0) & ", 200, '" & sDatabase & "', '" & oReport(1) & "', 0, '', '" & oReport(2) & "', 0, '', 'tester')")
-            oData._WriteData("INSERT INTO PackagedReportAttr (AttrID, PackID, ReportID, OutputFormat, CustomExt, AppendDateTime, DateTimeFormat, CustomName) VALUES (" &
-                oData._CreateDataID & ", 200, " & oReport(0) & ", '" & oReport(3) & "', '', 0, '', '')")
+            Exec("INSERT INTO ReportAttr (ReportID, PackID, DatabasePath, ReportName, Parent, DatabasePassword, ReportTitle, Retry, SelectionFormula, Owner) VALUES (" &
+                "?, 200, ?, ?, 0, '', ?, 0, '', 'tester')", CInt(oReport(0)), sDatabase, oReport(1), oReport(2))
+            Exec("INSERT INTO PackagedReportAttr (AttrID, PackID, ReportID, OutputFormat, CustomExt, AppendDateTime, DateTimeFormat, CustomName) VALUES (" &
+                "?, 200, ?, ?, '', 0, '', '')", oData._CreateDataID, CInt(oReport(0)), oReport(3))
         Next
         AddDestination(0, 200, "Disk", "Package", OutFolder(sDir, "out"), bZip:=True)
 
@@ -121,7 +121,7 @@ Public Class SchedulerTests
         oData._WriteData("INSERT INTO AutomationAttr (AutoID, AutoName, Parent, Owner) VALUES (510, 'Later', 0, 'tester')")
         AddSchedule(501, "AutoID", 500)
         AddSchedule(511, "AutoID", 510, dNextRun:=dLater)
-        oData._WriteData("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, ProgramPath, OrderID, RunWhen, AfterType) VALUES (502, 501, 'CreateFolder', 'Make', '" & Path.Combine(sDir, "made") & "', 1, 'AFTER', 'Delivery')")
+        Exec("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, ProgramPath, OrderID, RunWhen, AfterType) VALUES (502, 501, 'CreateFolder', 'Make', ?, 1, 'AFTER', 'Delivery')", Path.Combine(sDir, "made"))
 
         Call New clsMarsScheduler()._Schedule()
 

@@ -13,8 +13,6 @@ Public Class SystemMonitorTests
              "INSERT INTO ReportAttr (ReportID, PackID, ReportTitle) VALUES (11,0,'Stock')",
              "INSERT INTO PackageAttr (PackID, PackageName) VALUES (20,'Month end')",
              "INSERT INTO AutomationAttr (AutoID, AutoName) VALUES (30,'Cleanup')",
-             "INSERT INTO ScheduleAttr (ScheduleID, Frequency, StartDate, EndDate, NextRun, StartTime, RepeatUntil, Status, ReportID) " &
-             "VALUES (1,'Daily','2020-01-01','3020-01-01','" & dToday.ToString("yyyy-MM-dd HH:mm:ss") & "','09:00:00','17:00:00',1,10)",
              "INSERT INTO ScheduleAttr (ScheduleID, Frequency, StartDate, EndDate, NextRun, StartTime, RepeatUntil, Status, PackID) " &
              "VALUES (2,'Weekly','2020-01-01','3020-01-01','3000-01-01 09:00:00','09:00:00','17:00:00',1,20)",
              "INSERT INTO ScheduleAttr (ScheduleID, Frequency, StartDate, EndDate, NextRun, StartTime, RepeatUntil, Status, AutoID) " &
@@ -26,6 +24,8 @@ Public Class SystemMonitorTests
              "INSERT INTO EventAttr (EventID, EventName, EventType) VALUES (40,'Invoice file','File Exists')",
              "INSERT INTO EventHistory VALUES (401,40,'2024-04-01 10:00:00',1,'')",
              "INSERT INTO TaskManager VALUES (501,11,0,'2024-05-01 10:00:00','PC1','Executing...')")
+        Exec("INSERT INTO ScheduleAttr (ScheduleID, Frequency, StartDate, EndDate, NextRun, StartTime, RepeatUntil, Status, ReportID) " &
+             "VALUES (1,'Daily','2020-01-01','3020-01-01',?,'09:00:00','17:00:00',1,10)", dToday)
     End Sub
 
     Private Function OpenMonitor() As frmSystemMonitor

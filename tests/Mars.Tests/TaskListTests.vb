@@ -84,7 +84,7 @@ Public Class TaskListTests
     End Function
 
     Private Function Rows(Optional ByVal nSchedule As Integer = 5) As String
-        Dim oRs As ADODB.Recordset = New clsMarsData()._GetData("SELECT * FROM Tasks WHERE ScheduleID = " & nSchedule & " ORDER BY OrderID")
+        Dim oRs As ADODB.Recordset = Exec("SELECT * FROM Tasks WHERE ScheduleID = ? ORDER BY OrderID", nSchedule)
         Dim s As String = ""
 
         Do While Not oRs.EOF

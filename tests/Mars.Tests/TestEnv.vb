@@ -41,12 +41,24 @@ Friend Module TestEnv
     End Function
 
     ''' <summary>
+    ''' Runs a statement on the repository with the values bound to its ? marks in order.
+    ''' </summary>
+    Public Function Exec(ByVal sSQL As String, ByVal ParamArray oVals() As Object) As ADODB.Recordset
+        Dim cmd As New ADODB.Command With {.ActiveConnection = gCon, .CommandText = sSQL}
+
+        For Each oVal As Object In oVals
+            cmd.Parameters.Append(cmd.CreateParameter(, , , , oVal))
+        Next
+        Return cmd.Execute()
+    End Function
+
+    ''' <summary>
     ''' The first column of the first row a query on the repository returns, or Nothing.
     ''' </summary>
-    Public Function Scalar(ByVal sSQL As String) As Object
-        Dim oRs As ADODB.Recordset = New clsMarsData()._GetData(sSQL)
+    Public Function Scalar(ByVal sSQL As String, ByVal ParamArray oVals() As Object) As Object
+        Dim oRs As ADODB.Recordset = Exec(sSQL, oVals)
 
-        If oRs Is Nothing OrElse oRs.EOF Then Return Nothing
+        If oRs.EOF Then Return Nothing
         Scalar = oRs(0).Value
         oRs.Close()
     End Function
