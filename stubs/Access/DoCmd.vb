@@ -94,16 +94,17 @@ Namespace Access
 
         ''' <summary>
         ''' Runs the record source: the column names first, then one array of text values a row. As
-        ''' Access does, it asks for the value of each [parameter] the query declares.
+        ''' Access does, it asks for the value of each parameter the query declares.
         ''' </summary>
         Function Rows(app As Application, reportName As String) As List(Of String())
             Dim declared As String = ""
             Dim sql = SourceSQL(app, reportName, declared)
             Dim result As New List(Of String())
             Using con = Connect(app), cmd = con.CreateCommand()
-                For Each m As Match In Regex.Matches(declared, "\[([^\]]*)\]")
-                    sql = sql.Replace(m.Value, "@p" & m.Index)
-                    cmd.Parameters.AddWithValue("@p" & m.Index, InputBox(m.Groups(1).Value, "Enter Parameter Value"))
+                For Each m As Match In Regex.Matches(declared, "(\[[^\]]*\]|[^\s,\[]+)\s+\w+\s*(?:\([^)]*\))?")
+                    Dim name = m.Groups(1).Value
+                    sql = Regex.Replace(sql, "(?<![\w\[.])" & Regex.Escape(name) & "(?![\w\]])", "@p" & m.Index, RegexOptions.IgnoreCase)
+                    cmd.Parameters.AddWithValue("@p" & m.Index, InputBox(name.Trim("["c, "]"c), "Enter Parameter Value"))
                 Next
                 cmd.CommandText = sql
                 Using r = cmd.ExecuteReader()
