@@ -67,7 +67,7 @@ Public Class ReportTests
         AddReport(10, sDatabase, "Sales", "Single")
         AddDestination(10, 0, "Disk", "MS-DOS Text (*.txt)", sOut)
         oData._WriteData("INSERT INTO PackageAttr (PackID, PackageName, Parent, Retry, AssumeFail, CheckBlank, Owner, FailOnOne) VALUES (20, 'Pack', 0, 0, 0, 0, 'tester', 0)")
-        oData._WriteData("INSERT INTO ReportAttr (ReportID, PackID, DatabasePath, ReportName, Parent, DatabasePassword, ReportTitle, Retry, SelectionFormula, Owner) VALUES (22, 20, '" & sDatabase & "', 'Sales', 0, '', '1:Packed', 0, '', 'tester')")
+        Exec("INSERT INTO ReportAttr (ReportID, PackID, DatabasePath, ReportName, Parent, DatabasePassword, ReportTitle, Retry, SelectionFormula, Owner) VALUES (22, 20, ?, 'Sales', 0, '', '1:Packed', 0, '', 'tester')", sDatabase)
         oData._WriteData("INSERT INTO PackagedReportAttr (AttrID, PackID, ReportID, OutputFormat, CustomExt, AppendDateTime, DateTimeFormat, CustomName) VALUES (23, 20, 22, 'Rich Text Format (*.rtf)', '', 0, '', '')")
         AddDestination(0, 20, "Disk", "Package", sOut)
         AddReport(30, sDatabase, "Regional Sales", "Keyed", "PARAMETERS [Which Region] Text(255); SELECT Product, Amount FROM Sales WHERE Region = [Which Region]", nDynamic:=1)
@@ -77,7 +77,7 @@ Public Class ReportTests
         AddDestination(30, 0, "Disk", "MS-DOS Text (*.txt)", sOut)
         oData._WriteData("INSERT INTO AutomationAttr (AutoID, AutoName, Parent, Owner) VALUES (40, 'Tidy', 0, 'tester')")
         AddSchedule(41, "AutoID", 40)
-        oData._WriteData("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, ProgramPath, OrderID, RunWhen, AfterType) VALUES (42, 41, 'CreateFolder', 'Make', '" & Path.Combine(sDir, "made") & "', 1, NULL, NULL)")
+        Exec("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, ProgramPath, OrderID, RunWhen, AfterType) VALUES (42, 41, 'CreateFolder', 'Make', ?, 1, NULL, NULL)", Path.Combine(sDir, "made"))
 
         Answering(Sub()
                       Call New clsMarsThreading With {.xReportID = 10}.SingleScheduleThread()
@@ -98,6 +98,7 @@ Public Class ReportTests
         Dim sDir As String = NewReportRepository()
 
         AddReport(50, SampleDatabase(sDir), "Sales", "Sales")
+        AddReport(52, Path.Combine(sDir, "sales.mdb"), "Regional Sales", "Regional")
 
         Call New clsMarsThreading With {.xReportID = 50}.PreviewReport()
 
@@ -105,5 +106,11 @@ Public Class ReportTests
         Assert.Equal(New String() {"Alpha", "Beta", "Alpha"}, CType(oPreview.Controls(0), ListView).Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
         oAcc.Quit(Access.AcQuitOption.acQuitSaveNone)
         Assert.False(oPreview.Visible)
+
+        ' A query with a parameter: Access asks for its value.
+        Driving(Sub() Call New clsMarsThreading With {.xReportID = 52}.PreviewReport(), Sub(f) Answer(f, "OK", "Beta"))
+        oPreview = Application.OpenForms.Cast(Of Form).Single(Function(f) f.Text = "Regional Sales - Print Preview")
+        Assert.Equal(New String() {"Pears"}, CType(oPreview.Controls(0), ListView).Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+        oAcc.Quit(Access.AcQuitOption.acQuitSaveNone)
     End Sub
 End Class
