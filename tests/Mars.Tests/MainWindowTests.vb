@@ -206,7 +206,7 @@ Public Class MainWindowTests
         oData._WriteData("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (50, 'Copies', 0)")
         ' The report runs to disk and to a printer and has a dynamic link; the automation has two tasks.
         Dim sPrinter As String = NewPrinter("Copy Desk")
-        oData._WriteData("UPDATE ReportAttr SET DatabasePath = '" & SampleDatabase(sAppPath) & "', ReportName = 'Sales' WHERE ReportID = 11")
+        Exec("UPDATE ReportAttr SET DatabasePath = ?, ReportName = 'Sales' WHERE ReportID = 11", SampleDatabase(sAppPath))
         AddDestination(11, 0, "Disk", "MS-DOS Text (*.txt)", OutFolder(sAppPath, "out"))
         AddDestination(11, 0, "Printer", "Printer Format")
         oData._WriteData("INSERT INTO PrinterAttr (PrinterID, ReportID, PackID, PrinterName, Copies, DestinationID) SELECT 70, 11, 0, 'Copy Desk', 1, DestinationID FROM DestinationAttr WHERE DestinationType = 'Printer'")
@@ -230,9 +230,9 @@ Public Class MainWindowTests
         Answering(Sub() Call New clsMarsThreading With {.xReportID = nCopy}.SingleScheduleThread())
         Assert.True(IO.File.Exists(sAppPath & "out/Copy of Daily Sales.log"))
         Assert.Single(IO.Directory.GetFiles(sPrinter))
-        Assert.Equal(2, Scalar("SELECT COUNT(DISTINCT DestinationID) FROM DestinationAttr WHERE ReportID = " & nCopy))
-        Assert.Equal(Scalar("SELECT DestinationID FROM DestinationAttr WHERE DestinationType = 'Printer' AND ReportID = " & nCopy), Scalar("SELECT DestinationID FROM PrinterAttr WHERE ReportID = " & nCopy))
-        Assert.Equal(1, Scalar("SELECT COUNT(*) FROM DynamicLink WHERE ReportID = " & nCopy))
+        Assert.Equal(2, Scalar("SELECT COUNT(DISTINCT DestinationID) FROM DestinationAttr WHERE ReportID = ?", nCopy))
+        Assert.Equal(Scalar("SELECT DestinationID FROM DestinationAttr WHERE DestinationType = 'Printer' AND ReportID = ?", nCopy), Scalar("SELECT DestinationID FROM PrinterAttr WHERE ReportID = ?", nCopy))
+        Assert.Equal(1, Scalar("SELECT COUNT(*) FROM DynamicLink WHERE ReportID = ?", nCopy))
 
         Assert.Equal(50, Scalar("SELECT Parent FROM AutomationAttr WHERE AutoName = 'Copy of Clean Up'"))
         Assert.Equal(2, Scalar("SELECT COUNT(DISTINCT TaskID) FROM Tasks INNER JOIN ScheduleAttr ON Tasks.ScheduleID = ScheduleAttr.ScheduleID INNER JOIN AutomationAttr ON ScheduleAttr.AutoID = AutomationAttr.AutoID WHERE AutoName = 'Copy of Clean Up'"))

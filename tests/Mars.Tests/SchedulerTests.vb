@@ -70,7 +70,7 @@ Public Class SchedulerTests
 
         Assert.Equal({dDays.First(Function(d) d.DayOfWeek <> DayOfWeek.Saturday AndAlso d.DayOfWeek <> DayOfWeek.Sunday), dDays.First(Function(d) d.DayOfWeek = DayOfWeek.Saturday OrElse d.DayOfWeek = DayOfWeek.Sunday),
                       dDays.First(), dDays.First(Function(d) d.DayOfWeek = DayOfWeek.Sunday)},
-                     {21, 22, 23, 24}.Select(Function(n) CDate(Scalar("SELECT NextRun FROM ScheduleAttr WHERE ScheduleID = " & n)).Date))
+                     {21, 22, 23, 24}.Select(Function(n) CDate(Scalar("SELECT NextRun FROM ScheduleAttr WHERE ScheduleID = ?", n)).Date))
         Assert.Equal(4, Scalar("SELECT COUNT(*) FROM ScheduleHistory WHERE Success = 1"))
     End Sub
 
