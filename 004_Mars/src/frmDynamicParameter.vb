@@ -331,7 +331,7 @@ Public Class frmDynamicParameter
     Private Sub cmdAdvanced_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdvanced.Click
         ' Switching to advanced seeds txtQuery from the simple builder, which overwrites any
         ' earlier hand-written text. Switching back leaves txtQuery as it is.
-        If cmdAdvanced.Text.ToLower = "advanced" Then
+        If cmdAdvanced.Text.ToLower.Replace("&", "") = "advanced" Then
             Me.grpAdvanced.BringToFront()
             cmdAdvanced.Text = "Simple"
 

@@ -60,6 +60,12 @@ Public Class DataSourceTests
             .cmbColumn.Text = "nosuchcolumn"
             Answering(Sub() .cmdParse.PerformClick(), DialogResult.No)
             Assert.False(.cmdOK.Enabled)
+
+            ' The first click on Advanced takes the query as written.
+            .cmdAdvanced.PerformClick()
+            .txtQuery.Text = "SELECT custname FROM customers WHERE custid = 2"
+            Answering(Sub() .cmdParse.PerformClick(), DialogResult.No)
+            Assert.True(.cmdOK.Enabled)
         End With
     End Sub
 End Class
