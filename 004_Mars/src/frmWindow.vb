@@ -117,7 +117,7 @@ Public Class frmWindow
         Dim sTag As String = oTarget.Tag
         Dim sType As String = GetDelimitedWord(sTag, 1, ":").ToLower
         Dim nID As Integer = GetDelimitedWord(sTag, 2, ":")
-        Dim nParent As Integer = GetDelimitedWord(tvFolders.SelectedNode.Tag, 2, ":")
+        Dim nParent As Integer
         Dim sCommand As String = CType(sender, DevComponents.DotNetBar.BaseItem).Text.ToLower.Replace("&", "")
 
         Select Case sCommand
@@ -169,7 +169,7 @@ Public Class frmWindow
                 gClipboard(1) = nID
                 Return
             Case "paste"
-                If sType = "folder" Or sType = "desktop" Then nParent = nID
+                If sType = "folder" Or sType = "desktop" Then nParent = nID Else nParent = GetDelimitedWord(tvFolders.SelectedNode.Tag, 2, ":")
 
                 Select Case gClipboard(0)
                     Case "report" : Call New clsMarsReport()._CopyReport(gClipboard(1), nParent)

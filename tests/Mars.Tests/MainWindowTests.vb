@@ -241,6 +241,19 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub ExitAfterAContextMenuClosesTheProgram()
+        AddItems()
+        Dim oWin As frmWindow = OpenMain()
+        oWin.tvFolders.SelectedNode = Node(oWin.tvFolders, "Sales")
+        ContextCommand(oWin, ListItem(oWin, "Daily Sales"), "ctxCopy")
+
+        Dim oExit As Object = oMain.DotNetBarManager1.GetItem("mnuExit", True)
+        oExit.GetType().GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(oExit, Nothing)
+
+        Assert.False(oMain.Visible)
+    End Sub
+
+    <Fact>
     Public Sub EditsASmartFolder()
         oData._WriteData("INSERT INTO SmartFolders (SmartID, SmartName, SmartDesc, SmartType) VALUES (18, 'Everything', '', 'Any')")
         oData._WriteData("INSERT INTO SmartFolderAttr (SmartDefID, SmartID, SmartColumn, SmartCriteria) VALUES (19, 18, 'Frequency', '= ''Daily''')")
