@@ -153,7 +153,8 @@ Public Class clsMarsTask
     Public Function ProcessTasks(ByVal nScheduleID As Integer, Optional ByVal sRunTime As String = "AFTER", _
     Optional ByVal oAfterType As enAfterType = enAfterType.DELIVERY) As Boolean
         ' Any error raised by a single action jumps to L14. There it is logged, and Resume L11
-        ' moves to the next record, so one failing task does not stop the tasks after it.
+        ' moves to the next record, so one failing task does not stop the tasks after it. The
+        ' abort of Cancel goes on up and ends the run.
         On Error GoTo L14
 
         Dim SQL As String
@@ -350,6 +351,7 @@ L11:
 
         Return True
 L14:
+        If TypeOf Err.GetException() Is Threading.ThreadAbortException Then Throw Err.GetException()
         _ErrorHandle(Err.Description, Err.Number, "clsMarsTask.ProcessTasks", 0, "")
         Resume L11
     End Function

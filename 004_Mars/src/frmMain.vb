@@ -625,7 +625,7 @@ Partial Class frmMain
             Case "cancel"
                 Dim echo As New clsMarsReport
                 Try
-                    If gThread Is Nothing = False Then
+                    If gThread Is Nothing = False AndAlso gThread.IsAlive Then
                         gThread.Abort()
 
                         Dim ui As clsMarsUI = New clsMarsUI

@@ -221,23 +221,31 @@ Public Class MainWindowTests
     <Fact>
     Public Sub RunsAnAutomationNowAndCancelStopsIt()
         AddItems()
-        oData._WriteData("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, PauseInt, OrderID, RunWhen, AfterType) VALUES (60, 16, 'Pause', 'Wait', 5, 1, NULL, NULL)")
+        oData._WriteData("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, PauseInt, OrderID, RunWhen, AfterType) VALUES (60, 16, 'Pause', 'Wait', 3, 1, NULL, NULL)")
         Dim oWin As frmWindow = OpenMain()
         oWin.tvFolders.SelectedNode = Node(oWin.tvFolders, "Sales")
+        Dim sShown As New List(Of String)
+        Dim RunEnds As Action = Sub() Answering(Sub()
+                                                    Do While gThread.IsAlive
+                                                        Application.DoEvents()
+                                                        Threading.Thread.Sleep(100)
+                                                    Loop
+                                                End Sub, Sub(f As Form) sShown.Add(BoxText(f)))
+
+        ' Cancel after the run has ended records nothing.
+        ContextCommand(oWin, ListItem(oWin, "Clean Up"), "ctxExecute")
+        RunEnds()
+        MainCommand(oMain, "Cancel")
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM ScheduleHistory WHERE ErrMsg = 'User Cancelled'"))
 
         ContextCommand(oWin, ListItem(oWin, "Clean Up"), "ctxExecute")
-        Threading.Thread.Sleep(1500)
+        Threading.Thread.Sleep(1000)
         Assert.True(gThread.IsAlive)
         MainCommand(oMain, "Cancel")
+        RunEnds()
 
         Assert.Equal(1, Scalar("SELECT COUNT(*) FROM ScheduleHistory WHERE AutoID = 15 AND ErrMsg = 'User Cancelled'"))
-        ' Mono lets a task that catches the abort (On Error in ProcessTasks) run to its end.
-        Answering(Sub()
-                      Do While gThread.IsAlive
-                          Application.DoEvents()
-                          Threading.Thread.Sleep(100)
-                      Loop
-                  End Sub)
+        Assert.Equal({"Schedule executed successfully!"}, sShown)
     End Sub
 
     <Fact>
