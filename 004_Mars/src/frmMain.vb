@@ -435,6 +435,7 @@ Partial Class frmMain
                 oOpt.ShowDialog(Me)
             Case "system monitor"
                 Dim sys As New frmSystemMonitor
+                sys.MdiParent = Me
                 sys.Show()
             Case "properties"
                 frm = oWindow(nWindowCurrent)

@@ -79,6 +79,16 @@ Public Class SystemMonitorTests
                      "  " & Stamp("2024-03-01 10:00") & " - No disk", Tree(sys.tvAutoHistory))
         Click(sys, "Event-Based Schedule History")
         Assert.Equal("File Exists" & vbLf & " Invoice file" & vbLf & "  Last Fired: " & Stamp("2024-04-01 10:00") & "[Success]", Tree(sys.tvHistory))
+
+        ' Closed, it leaves no window behind that fails to paint.
+        Dim h As Threading.ThreadExceptionEventHandler = Sub(s, e) Throw e.Exception
+        AddHandler Application.ThreadException, h
+        sys.Close()
+        For i = 1 To 10
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Next
+        RemoveHandler Application.ThreadException, h
         oMain.Close()
     End Sub
 
