@@ -524,7 +524,7 @@ Partial Class frmMain
                 With ofd
                     .Description = "Please select the folder to backup to"
                     .ShowNewFolderButton = True
-                    .ShowDialog()
+                    If .ShowDialog() <> Windows.Forms.DialogResult.OK Then Return
                 End With
 
                 sPath = ofd.SelectedPath
@@ -538,7 +538,7 @@ Partial Class frmMain
                 End If
 
 
-                File.Copy(sAppPath & "marslive.dat", sPath & "marslive.bak")
+                File.Copy(sAppPath & "marslive.dat", sPath & "marslive.bak", True)
 
                 MessageBox.Show("System backed up successfully", Application.ProductName, MessageBoxButtons.OK, _
                 MessageBoxIcon.Information)
@@ -548,7 +548,9 @@ Partial Class frmMain
             ' marslive.dat.
             Case "compact system"
                 Dim dbengine As New DAO.DBEngine
+                Dim oData As New clsMarsData
 
+                oData._CloseMainDataConnection()
                 If File.Exists(sAppPath & "marslive.bak") = True Then
                     File.Delete(sAppPath & "marslive.bak")
                 End If
@@ -564,6 +566,7 @@ Partial Class frmMain
                 File.Delete(sAppPath & "marslive.dat")
 
                 File.Move(sAppPath & "temp1.tmp", sAppPath & "marslive.dat")
+                oData._OpenMainDataConnection()
             Case "icons"
 
                 ' Only the chosen item is checked, so the three view items act as a radio group.

@@ -25,8 +25,12 @@ Public Class DataTests
         Directory.CreateDirectory(sTarget)
         oMain.ofd.SelectedPath = sTarget
         Answering(Sub() MainCommand(oMain, "Backup System"))
+        Answering(Sub() MainCommand(oMain, "Backup System"))
 
         Assert.True(File.Exists(Path.Combine(sTarget, "marslive.bak")))
+        File.Delete(Path.Combine(sTarget, "marslive.bak"))
+        Answering(Sub() MainCommand(oMain, "Backup System"), DialogResult.Cancel)
+        Assert.False(File.Exists(Path.Combine(sTarget, "marslive.bak")))
     End Sub
 
     <Fact>
@@ -36,14 +40,13 @@ Public Class DataTests
         oData._WriteData("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (5, 'Reports', 0)")
         oData._WriteData("DELETE FROM Folders")
         oData._WriteData("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (6, 'Kept', 0)")
-        oData._CloseMainDataConnection()
 
         MainCommand(New frmMain, "Compact System")
-        oData._OpenMainDataConnection()
 
         Assert.True(File.Exists(Path.Combine(sDir, "marslive.bak")))
         Assert.False(File.Exists(Path.Combine(sDir, "temp.tmp")))
         Assert.Equal("Kept", Scalar("SELECT FolderName FROM Folders"))
+        Assert.True(oData._WriteData("INSERT INTO Folders (FolderID, FolderName, Parent) VALUES (7, 'After', 0)"))
     End Sub
 
     <Fact>
