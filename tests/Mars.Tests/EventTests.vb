@@ -309,7 +309,8 @@ Public Class EventTests
     <Fact>
     Public Sub TheSystemMonitorShowsEachEventsFiringsInTheChosenOrder()
         Dim nEvent As Integer = NewEvent("File exists", True, "FilePath", Path.Combine(sDir, "marslive.dat"))
-        Dim oMain As New frmMain
+        ' The program's main window, which the monitor joins as an MDI child.
+        oMain = New frmMain
 
         RunEvents()
         Exec("DELETE FROM EventSchedule WHERE EventID = ?", nEvent)
