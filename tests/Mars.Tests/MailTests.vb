@@ -346,7 +346,7 @@ Public Class MailTests
 
     ''' <summary>Opens the system monitor as frmMain does and shows one of its panels (twice, as a user may).</summary>
     Private Shared Function Monitor(ByVal sPanel As String) As frmSystemMonitor
-        MainCommand(New frmMain, "System Monitor")
+        MainCommand(OpenMain(), "System Monitor")
         Monitor = Application.OpenForms.OfType(Of frmSystemMonitor).Last()
         Monitor.NavBarControl1.Controls.OfType(Of Button).Single(Function(b) b.Text = sPanel).PerformClick()
         Monitor.NavBarControl1.Controls.OfType(Of Button).Single(Function(b) b.Text = sPanel).PerformClick()
