@@ -335,4 +335,26 @@ ErrorHandler:
         End Try
 
     End Function
+
+    ''' <summary>
+    ''' Runs one statement on the repository with the values bound to its ? marks in order; an
+    ''' error is logged and gives Nothing, as _GetData does.
+    ''' </summary>
+    Public Function Execute(ByVal sSQL As String, ByVal ParamArray oVals() As Object) As ADODB.Recordset
+        Dim cmd As New ADODB.Command
+
+        cmd.ActiveConnection = gCon
+        cmd.CommandText = sSQL
+
+        For Each oVal As Object In oVals
+            cmd.Parameters.Append(cmd.CreateParameter(, , , , oVal))
+        Next
+
+        Try
+            Return cmd.Execute()
+        Catch ex As Exception
+            _ErrorHandle(ex.Message, Err.Number, "MarsCommon.Execute", 0)
+            Return Nothing
+        End Try
+    End Function
 End Module

@@ -229,7 +229,7 @@ Public Class frmEventWizard
             End Select
         End With
 
-        If Execute("INSERT INTO EventAttr (" & sCols & ") VALUES (" & String.Join(",", Enumerable.Repeat("?", oVals.Count)) & ")", oVals.ToArray) = False Then Exit Sub
+        If Execute("INSERT INTO EventAttr (" & sCols & ") VALUES (" & String.Join(",", Enumerable.Repeat("?", oVals.Count)) & ")", oVals.ToArray) Is Nothing Then Exit Sub
 
         For Each oItem As ListViewItem In lsvSchedules.Items
             Execute("INSERT INTO EventSchedule (ID,EventID,ScheduleID,ScheduleType) VALUES (?,?,?,?)", _
@@ -250,28 +250,6 @@ Public Class frmEventWizard
         oUI._RefreshView(oWindow(nWindowCurrent))
     End Sub
 
-    ''' <summary>
-    ''' Runs one statement with the values bound to its ? marks in order; an error is logged as
-    ''' _WriteData does and gives False.
-    ''' </summary>
-    Private Function Execute(ByVal sSQL As String, ByVal ParamArray oVals() As Object) As Boolean
-        Dim cmd As New ADODB.Command
-
-        cmd.ActiveConnection = gCon
-        cmd.CommandText = sSQL
-
-        For Each oVal As Object In oVals
-            cmd.Parameters.Append(cmd.CreateParameter(, , , , oVal))
-        Next
-
-        Try
-            cmd.Execute()
-            Return True
-        Catch ex As Exception
-            _ErrorHandle(ex.Message, Err.Number, "frmEventWizard.Execute", 0)
-            Return False
-        End Try
-    End Function
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         oData._CleanDB()

@@ -114,56 +114,11 @@ Public Class frmUserSchedules
                         oRsItem.Close()
                     End If
                 ElseIf RemoveNull(oRs("folderid").Value) <> "0" Then
-                    Dim lsv As ListViewItem
-                    nID = oRs("folderid").Value
-
-                    oRsItem = Lookup("SELECT FolderName FROM Folders WHERE FolderID = ?", nID)
-
-                    If oRsItem.EOF = False Then
-                        lsv = New ListViewItem
-
-                        lsv.Text = oRsItem(0).Value
-                        lsv.Tag = "Folder:" & nID
-                        lsv.ImageIndex = 1
-
-                        Me.lsvSelected.Items.Add(lsv)
-                    End If
-
-                    oRsItem.Close()
+                    AddGranted("SELECT FolderName FROM Folders WHERE FolderID = ?", oRs("folderid").Value, "Folder", 1)
                 ElseIf RemoveNull(oRs("smartid").Value) <> "0" Then
-                    Dim lsv As ListViewItem
-                    nID = oRs("smartid").Value
-
-                    oRsItem = Lookup("SELECT SmartName FROM SmartFolders WHERE SmartID = ?", nID)
-
-                    If oRsItem.EOF = False Then
-                        lsv = New ListViewItem
-
-                        lsv.Text = oRsItem(0).Value
-                        lsv.Tag = "SmartFolder:" & nID
-                        lsv.ImageIndex = 5
-
-                        Me.lsvSelected.Items.Add(lsv)
-                    End If
-
-                    oRsItem.Close()
+                    AddGranted("SELECT SmartName FROM SmartFolders WHERE SmartID = ?", oRs("smartid").Value, "SmartFolder", 5)
                 ElseIf RemoveNull(oRs("eventid").Value) <> "0" Then
-                    Dim lsv As ListViewItem
-                    nID = oRs("eventid").Value
-
-                    oRsItem = Lookup("SELECT EventName FROM EventAttr WHERE EventID = ?", nID)
-
-                    If oRsItem.EOF = False Then
-                        lsv = New ListViewItem
-
-                        lsv.Text = oRsItem(0).Value
-                        lsv.Tag = "Event:" & nID
-                        lsv.ImageIndex = 9
-
-                        Me.lsvSelected.Items.Add(lsv)
-                    End If
-
-                    oRsItem.Close()
+                    AddGranted("SELECT EventName FROM EventAttr WHERE EventID = ?", oRs("eventid").Value, "Event", 9)
                 End If
 
                 oRs.MoveNext()
@@ -217,17 +172,19 @@ Public Class frmUserSchedules
     End Sub
 
     ''' <summary>
-    ''' Runs a lookup on the repository with the ID bound to its ? mark.
+    ''' Lists a granted folder, smart folder or event as the branches above list a report: its name,
+    ''' looked up with the ID bound to the ? mark, and a Tag of the kind and the ID. An ID with no
+    ''' row adds nothing.
     ''' </summary>
-    Private Function Lookup(ByVal sSQL As String, ByVal nID As Integer) As ADODB.Recordset
-        Dim cmd As New ADODB.Command
+    Private Sub AddGranted(ByVal sSQL As String, ByVal nID As Integer, ByVal sKind As String, ByVal nImage As Integer)
+        Dim oRsItem As ADODB.Recordset = Execute(sSQL, nID)
 
-        cmd.ActiveConnection = gCon
-        cmd.CommandText = sSQL
-        cmd.Parameters.Append(cmd.CreateParameter(, , , , nID))
+        If oRsItem.EOF = False Then
+            Me.lsvSelected.Items.Add(New ListViewItem With {.Text = oRsItem(0).Value, .Tag = sKind & ":" & nID, .ImageIndex = nImage})
+        End If
 
-        Return cmd.Execute()
-    End Function
+        oRsItem.Close()
+    End Sub
 
     ''' <summary>
     ''' Copies the selected tree node into lsvSelected, keeping its Tag unchanged so the save loop

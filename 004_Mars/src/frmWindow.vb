@@ -145,14 +145,11 @@ Public Class frmWindow
                 oThread.xPackID = nID
                 oThread.xAutoID = nID
 
-                Dim oCmd As New ADODB.Command With {.ActiveConnection = gCon, .CommandText = "SELECT ReportID FROM ReportAttr WHERE Dynamic = 1 AND ReportID = ?"}
-                oCmd.Parameters.Append(oCmd.CreateParameter("ReportID", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, , nID))
-
                 If sCommand = "preview" And sType = "report" Then
                     gThread = New Threading.Thread(AddressOf oThread.PreviewReport)
                 ElseIf sCommand = "preview" Then
                     Return
-                ElseIf sType = "report" And oCmd.Execute().EOF = False Then
+                ElseIf sType = "report" And Execute("SELECT ReportID FROM ReportAttr WHERE Dynamic = 1 AND ReportID = ?", nID).EOF = False Then
                     gThread = New Threading.Thread(AddressOf oThread.DynamicScheduleThread)
                 ElseIf sType = "report" Then
                     gThread = New Threading.Thread(AddressOf oThread.SingleScheduleThread)
