@@ -889,6 +889,8 @@ NextPrinter:
                 sPrinterName = oPrinters("printername").Value
                 GoTo NextPrinter
             End If
+
+            oPrinters.Close()
         End If
 
         ' Errors are ignored from here so that restoring the printer cannot turn a finished print

@@ -250,7 +250,6 @@ Public Class frmEventWizard
         oUI._RefreshView(oWindow(nWindowCurrent))
     End Sub
 
-
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         oData._CleanDB()
         Me.Close()

@@ -80,7 +80,6 @@ Public Class frmTaskSQLScript
         End If
     End Sub
 
-
     Private ReadOnly Property ConString() As String
         Get
             Return UcDSN.cmbDSN.Text & "|" & UcDSN.txtUserID.Text & "|" & UcDSN.txtPassword.Text & "|"
