@@ -437,7 +437,7 @@ ErrHandler:
     ''' later. The shared rptFileNames array is flattened with "|" after each name, so
     ''' {"a.pdf","b.pdf"} becomes "a.pdf|b.pdf|". sError becomes LastResult, and the attempt time
     ''' comes from the database's Now(). Text values pass through SQLPrepare; Numattach is written
-    ''' unquoted and InBody as the quoted text of the Boolean.
+    ''' unquoted and InBody as the quoted 1 or 0 that ProcessEmailQueue reads.
     ''' </summary>
     Public Sub AddToMailQueue(ByVal Addresses As String, _
                             ByVal Subject As String, _
@@ -468,7 +468,7 @@ ErrHandler:
 
         vals = oData._CreateDataID() & ",'" & SQLPrepare(Addresses) & "','" & SQLPrepare(Subject) & "','" & SQLPrepare(Body) & "','" & SQLPrepare(SendType) & "','" & _
         SQLPrepare(Attach) & "'," & Numattach & ",'" & SQLPrepare(Extras) & "','" & SQLPrepare(SendCC) & "','" & SQLPrepare(SendBCC) & "','" & _
-        SQLPrepare(sName) & "','" & InBody & "','" & SQLPrepare(sFormat) & "','" & SQLPrepare(sFileList) & "','" & SQLPrepare(sError) & "',Now()"
+        SQLPrepare(sName) & "','" & Convert.ToInt32(InBody) & "','" & SQLPrepare(sFormat) & "','" & SQLPrepare(sFileList) & "','" & SQLPrepare(sError) & "',Now()"
 
         Sql = "INSERT INTO SendWait (" & Cols & ") VALUES(" & vals & ")"
 

@@ -739,16 +739,15 @@ ErrHandler:
 
                                 bOK = oParse._ParseDirectory(sPath)
 
-                                ' Single mode copies with overwrite. Package mode copies each page
-                                ' of the HTML folder without overwrite, so a page name that
-                                ' already exists makes File.Copy throw.
+                                ' Single mode copies the file and package mode each page of the
+                                ' HTML folder, both overwriting what a previous run left.
                                 If sReportType = "Single" Then
                                     IO.File.Copy(sFile, sPath & sOutput, True)
                                 Else
                                     For Each s As String In IO.Directory.GetFiles(HTMLPath)
                                         sOutput = ExtractFileName(s)
 
-                                        IO.File.Copy(s, sPath & sOutput)
+                                        IO.File.Copy(s, sPath & sOutput, True)
                                     Next
                                 End If
                             End If

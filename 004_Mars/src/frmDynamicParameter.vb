@@ -189,10 +189,11 @@ Public Class frmDynamicParameter
 
         If sQuery.Length > 0 Then
             ' A supplied query is shown in the hand-written SQL panel, with the toggle button
-            ' relabelled to match.
+            ' relabelled and the mode set to match.
             Me.txtQuery.Text = sQuery
             Me.grpAdvanced.BringToFront()
             cmdAdvanced.Text = "Simple"
+            sMode = "advanced"
         End If
 
         ' Blocks until the form is closed by OK or Cancel. The fields below are read afterwards
@@ -239,6 +240,7 @@ Public Class frmDynamicParameter
 
                 grpAdvanced.BringToFront()
                 cmdAdvanced.Text = "Simple"
+                sMode = "advanced"
             End If
         Catch : End Try
 

@@ -668,15 +668,13 @@ ErrHandler:
             ' SMTP and MARSMAIL share the SendSMTP path. Any other MailType value sends nothing.
             Select Case MarsGlobal.MailType
                 Case MarsGlobal.gMailType.MAPI
-                    ' The inbody column passes through Convert.ToBoolean, so it must hold a value
-                    ' that converts to Boolean, such as "True" or "False"; otherwise the call
-                    ' throws.
+                    ' The inbody column holds the 1 or 0 that AddToMailQueue writes; CBool takes it.
                     sOK = oMessages.SendMAPI(sTo, sSubject, sBody, sSendType, sAttach, _
-                    nAttach, sExtras, sCC, sBCC, Convert.ToBoolean(sSigFile), sFormat, sSendAsType, False)
+                    nAttach, sExtras, sCC, sBCC, CBool(sSigFile), sFormat, sSendAsType, False)
                 Case MarsGlobal.gMailType.SMTP, MarsGlobal.gMailType.MARSMAIL
                     sOK = oMessages.SendSMTP(sTo, sSubject, sBody, sSendType, _
                          sAttach, nAttach, sExtras, sCC, sBCC, sSendAsType, _
-                         Convert.ToBoolean(sSigFile), sFormat, False, True, "TEXT")
+                         CBool(sSigFile), sFormat, False, True, "TEXT")
             End Select
 
             If sOK = True Then

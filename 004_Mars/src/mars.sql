@@ -366,7 +366,7 @@ CREATE TABLE SendWait (                           -- outgoing mail retry queue
     SendCC          TEXT COLLATE NOCASE,
     SendBcc         TEXT COLLATE NOCASE,
     sName           TEXT COLLATE NOCASE,
-    InBody          TEXT COLLATE NOCASE,          -- written as 'True'/'False' text (reader expects 0/1; see schema.md)
+    InBody          TEXT COLLATE NOCASE,          -- written as '1'/'0' text, as the queue reader takes it
     sFormat         TEXT COLLATE NOCASE,
     FileList        TEXT COLLATE NOCASE,          -- memo, 'a|b|'
     LastResult      TEXT COLLATE NOCASE,          -- memo

@@ -8,7 +8,8 @@
 ' Literals already in that ISO form ('yyyy-MM-dd', 'yyyy-MM-dd HH:mm:ss', 'HH:mm:ss') and all
 ' other text are left alone. So dates are stored as ISO text and compare and sort as dates.
 ' Now() returns the same 'yyyy-MM-dd HH:mm:ss' text (local time); DATEDIFF(interval, d1, d2) is
-' VB's DateDiff on the parsed values. When read back, DATETIME/TIME/DATE columns come back as Date
+' VB's DateDiff on the parsed values, for 'd' on their dates alone, so that it counts calendar days
+' as Jet did, not whole 24-hour periods. When read back, DATETIME/TIME/DATE columns come back as Date
 ' (a time of day on 1899-12-30, Jet's zero date); text that does not parse comes back as text.
 ' SELECT [DISTINCT] TOP n ... becomes SELECT [DISTINCT] ... LIMIT n.
 ' Case-insensitive text comparison is left to the schema (TEXT COLLATE NOCASE columns).
@@ -89,7 +90,9 @@ Namespace ADODB
     Friend Class JetDateDiff : Inherits SqliteFunction
         Public Overrides Function Invoke(args As Object()) As Object
             If args.Any(Function(a) a Is Nothing OrElse TypeOf a Is DBNull) Then Return DBNull.Value
-            Return DateAndTime.DateDiff(CStr(args(0)), Jet.StoredDate(CStr(args(1))), Jet.StoredDate(CStr(args(2))))
+            Dim d1 As Object = Jet.StoredDate(CStr(args(1))), d2 As Object = Jet.StoredDate(CStr(args(2)))
+            If CStr(args(0)).ToLowerInvariant() = "d" Then d1 = CDate(d1).Date : d2 = CDate(d2).Date
+            Return DateAndTime.DateDiff(CStr(args(0)), d1, d2)
         End Function
     End Class
 

@@ -140,7 +140,7 @@ Public Class MailTests
 
     <Fact>
     Public Sub RefusedMailIsQueuedAndTheBackgroundPollRetriesIt()
-        UseSmtp()
+        Dim sReport As String = Path.Combine(UseSmtp(), "Sales.txt")
         oData._WriteData("INSERT INTO Tasks (TaskID,ScheduleID,TaskType,SendTo,Cc,Bcc,Subject,Msg,FileList,ProgramPath,RunWhen,AfterType) VALUES " & _
             "(1,5,'SendMail','anna@example.com;','','','Queued','Body','','TEXT','AFTER','Delivery')")
 
@@ -154,11 +154,16 @@ Public Class MailTests
         Assert.Equal("anna@example.com;", Scalar("SELECT Addresses FROM SendWait WHERE Subject = 'Queued'"))
         Assert.NotEqual("", Scalar("SELECT LastResult FROM SendWait"))
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM EmailLog"))
+        ' A second queued mail had its report embedded in the body, and is retried so.
+        File.WriteAllText(sReport, "Beta Pears 20")
+        Call New clsMarsMessaging().AddToMailQueue("bob@example.com;", "Embedded", "Body", "Single", sReport, 1, , , , "Weekly", True)
 
         Setting("EmailRetry", "1")
         GetType(frmBgApp).GetMethod("RunSchedule", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(New frmBgApp, Nothing)
 
-        Assert.Contains("Subject: Queued", oServers.Received().Single())
+        Dim sMails As String() = oServers.Received()
+        Assert.Contains(sMails, Function(m) m.Contains("Subject: Queued"))
+        Assert.Contains(sMails, Function(m) m.Contains("Subject: Embedded") AndAlso m.Contains("Body" & vbCrLf & "Beta Pears 20"))
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM SendWait"))
     End Sub
 
@@ -376,15 +381,19 @@ Public Class MailTests
 
     <Fact>
     Public Sub SendNowResendsTheSelectedQueuedMail()
-        UseSmtp()
-        Call New clsMarsMessaging().AddToMailQueue("anna@example.com;", "Resent", "Body", "", , , , "bob@example.com;", , "Weekly")
+        Dim sReport As String = Path.Combine(UseSmtp(), "Sales.txt")
+        File.WriteAllText(sReport, "Beta Pears 20")
+        ' Queued with the report embedded in the body.
+        Call New clsMarsMessaging().AddToMailQueue("anna@example.com;", "Resent", "Body", "Single", sReport, 1, , "bob@example.com;", , "Weekly", True)
 
         Dim oMon As frmSystemMonitor = Monitor("Email Queue")
 
         oMon.lsvEmailQueue.Items(0).Selected = True
         oMon.cmdSendNow.PerformClick()
 
-        Assert.StartsWith("X-Envelope-To: anna@example.com;bob@example.com;", oServers.Received().Single())
+        Dim sMail As String = oServers.Received().Single()
+        Assert.StartsWith("X-Envelope-To: anna@example.com;bob@example.com;", sMail)
+        Assert.Contains("Body" & vbCrLf & "Beta Pears 20", sMail)
         Assert.Equal(0, oMon.lsvEmailQueue.Items.Count)
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM SendWait"))
         Assert.Equal("Weekly", Scalar("SELECT ScheduleName FROM EmailLog"))

@@ -39,11 +39,13 @@ Public Class ScheduleTextTests
 
         NewRepository()
         Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\ODBC\ODBC.INI\ODBC Data Sources").SetValue("MarsTest", "PostgreSQL Unicode")
-        Dialogs(Sub() sToken = New frmDataItems()._GetDataItem(),
+        Assert.Empty(Dialogs(Sub() sToken = New frmDataItems()._GetDataItem(),
             Sub(f)
                 Dim d As frmDataItems = DirectCast(f, frmDataItems)
 
                 d.cmdAdd.PerformClick()
+                d.lsvItems.Items(0).Selected = True
+                d.cmdEdit.PerformClick()
                 d.lsvItems.Items(0).Selected = True
                 d.cmdAddWhere.PerformClick()
                 d.cmdOK.PerformClick()
@@ -65,7 +67,14 @@ Public Class ScheduleTextTests
                 q.cmdParse.PerformClick()
                 q.cmdOK.PerformClick()
             End Sub,
-            Reply(DialogResult.No))
+            Reply(DialogResult.No),
+            Sub(f)
+                ' Edited: the saved query parses as it is.
+                DirectCast(f, frmDynamicParameter).cmdParse.PerformClick()
+                DirectCast(f, frmDynamicParameter).cmdOK.PerformClick()
+            End Sub,
+            Reply(DialogResult.No),
+            Typing("Second customer")))
 
         Assert.Equal("<[d]Second customer>", sToken)
         Assert.Equal("MarsTest|mars|mars|", Scalar("SELECT ConString FROM DataItems WHERE ItemName = 'Second customer'"))

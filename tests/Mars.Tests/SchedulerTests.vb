@@ -30,6 +30,11 @@ Public Class SchedulerTests
         Assert.Equal(1, Scalar("SELECT Success FROM ScheduleHistory WHERE ReportID = 100"))
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM TaskManager"))
         Assert.True(CDate(Scalar("SELECT NextRun FROM ScheduleAttr WHERE ReportID = 100")) > Now)
+
+        ' Run again, the split pages replace those of the first run.
+        Exec("UPDATE ScheduleAttr SET NextRun = ? WHERE ReportID = 90", Now.AddMinutes(-1))
+        Call New clsMarsScheduler()._Schedule()
+        Assert.Equal(2, Scalar("SELECT COUNT(*) FROM ScheduleHistory WHERE ReportID = 90 AND Success = 1"))
     End Sub
 
     <Fact>

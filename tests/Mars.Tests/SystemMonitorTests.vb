@@ -96,6 +96,8 @@ Public Class SystemMonitorTests
     Public Sub ScheduleManagerListsRunningAndDueSchedulesAndRemovesOneFromTodaysQueue()
         NewRepository()
         SeedSchedules()
+        ' Due tomorrow at an earlier time of day than now: not in today's queue.
+        Exec("UPDATE ScheduleAttr SET NextRun = ? WHERE ScheduleID = 2", Date.Today.AddDays(1))
         Dim sys = OpenMonitor()
 
         Click(sys, "Schedule Manager")
