@@ -233,9 +233,11 @@ error1:
             sSMTPErr = ""
             oSMTP = CreateObject("vbSendMail.clsSendMail")
 
-            ' InBody embeds the report's text (HTML or plain-text output) in the body; the report
-            ' is then attached only when IncludeGraphs ("include attachment") is set.
-            If InBody = True And SendType = "Single" Then Body &= vbCrLf & ReadTextFromFile(Attach)
+            ' InBody embeds the report's text (HTML or plain-text output) in the message sent; the
+            ' report is then attached only when IncludeGraphs ("include attachment") is set. Body
+            ' stays as given, so a queued retry embeds the report once.
+            Dim sMessage As String = Body
+            If InBody = True And SendType = "Single" Then sMessage &= vbCrLf & ReadTextFromFile(Attach)
 
             ' Same attachments as SendMAPI: the one report for "Single", every report file for
             ' "Package", then the extra paths.
@@ -259,7 +261,7 @@ error1:
                 .CcRecipient = SendCC
                 .BccRecipient = SendBCC
                 .Subject = Subject
-                .Message = Body
+                .Message = sMessage
                 .AsHTML = (MailFormat.ToUpper = "HTML")
                 .Attachment = sFiles
 

@@ -144,9 +144,12 @@ Public Class MailTests
         oData._WriteData("INSERT INTO Tasks (TaskID,ScheduleID,TaskType,SendTo,Cc,Bcc,Subject,Msg,FileList,ProgramPath,RunWhen,AfterType) VALUES " & _
             "(1,5,'SendMail','anna@example.com;','','','Queued','Body','','TEXT','AFTER','Delivery')")
 
+        ' A second refused mail embeds its report in the body, and is retried so.
+        File.WriteAllText(sReport, "Beta Pears 20")
         oServers.RefuseSmtp = True
         Try
             Call New clsMarsTask().ProcessTasks(5)
+            Call New clsMarsMessaging().SendSMTP("bob@example.com;", "Embedded", "Body", "Single", sReport, 1, , , , "Weekly", True)
         Finally
             oServers.RefuseSmtp = False
         End Try
@@ -154,16 +157,13 @@ Public Class MailTests
         Assert.Equal("anna@example.com;", Scalar("SELECT Addresses FROM SendWait WHERE Subject = 'Queued'"))
         Assert.NotEqual("", Scalar("SELECT LastResult FROM SendWait"))
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM EmailLog"))
-        ' A second queued mail had its report embedded in the body, and is retried so.
-        File.WriteAllText(sReport, "Beta Pears 20")
-        Call New clsMarsMessaging().AddToMailQueue("bob@example.com;", "Embedded", "Body", "Single", sReport, 1, , , , "Weekly", True)
 
         Setting("EmailRetry", "1")
         GetType(frmBgApp).GetMethod("RunSchedule", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(New frmBgApp, Nothing)
 
         Dim sMails As String() = oServers.Received()
         Assert.Contains(sMails, Function(m) m.Contains("Subject: Queued"))
-        Assert.Contains(sMails, Function(m) m.Contains("Subject: Embedded") AndAlso m.Contains("Body" & vbCrLf & "Beta Pears 20"))
+        Assert.Contains(sMails, Function(m) m.Contains("Subject: Embedded") AndAlso m.Contains("Body" & vbCrLf & "Beta Pears 20") AndAlso Not m.Contains("Beta Pears 20" & vbCrLf & "Beta Pears 20"))
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM SendWait"))
     End Sub
 
