@@ -40,7 +40,7 @@ ErrorHandler:
 
         Dim sWap As String = ExtractFileName(sIn)
 
-        Return sIn.Replace(sWap, String.Empty)
+        Return sIn.Substring(0, sIn.Length - sWap.Length)
     End Function
 
     Public Sub AppStatus(ByVal Busy As Boolean)
@@ -182,7 +182,7 @@ ErrorHandler:
                 If IO.File.Exists(FullPath) = True Then
                     Dim sTemp As String
 
-                    sTemp = ReadTextFromFile(FullPath)
+                    sTemp = IO.File.ReadAllText(FullPath)
 
                     oWrite = New IO.StreamWriter(FullPath)
 
@@ -250,6 +250,8 @@ ErrorHandler:
 
             'get the position of the subject line from the current file
             I = sFileData.ToLower.IndexOf(">first</a> <", 0)
+
+            If I < 0 Then Continue For
 
             'take everything from the beginning to the subject line
             sFileData = sFileData.Substring(0, I)

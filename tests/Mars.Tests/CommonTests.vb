@@ -14,6 +14,11 @@ Public Class CommonTests
     End Sub
 
     <Fact>
+    Public Sub GetDirectoryKeepsAFolderNamedLikeTheFile()
+        Assert.Equal("/data/sales/", GetDirectory("/data/sales/sales"))
+    End Sub
+
+    <Fact>
     Public Sub SQLPrepareDoublesQuotes()
         Assert.Equal("O''Brien''s", SQLPrepare("O'Brien's"))
     End Sub
