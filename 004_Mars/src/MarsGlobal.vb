@@ -215,6 +215,7 @@ Module MarsGlobal
 
                 oSet.ShowDialog()
             End If
+            oRs.Close()
         Else
             Dim oSet As New frmSetupAdmin
 
@@ -250,7 +251,7 @@ Module MarsGlobal
         ' The executable path is wrapped in double quotes, so a path with spaces survives. At
         ' logon "-hide" is passed, which matches none of Main's named switches and so takes the
         ' background branch.
-        oUI._SaveRegistry(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Run", "MARS", sCons & sAppPath & "mars.exe -hide" & sCons)
+        oUI._SaveRegistry(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Run", "MARS", sCons & sAppPath & "mars.exe" & sCons & " -hide")
 
 
         If Not oService Is Nothing Then

@@ -66,7 +66,7 @@ Public Class UserTests
 
         _FirstRun()
 
-        Assert.Equal("""" & sAppPath & "mars.exe -hide""", oUI._ReadRegistry(Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Run", "MARS", ""))
+        Assert.Equal("""" & sAppPath & "mars.exe"" -hide", oUI._ReadRegistry(Registry.LocalMachine, "Software\Microsoft\Windows\CurrentVersion\Run", "MARS", ""))
         Assert.Equal("0", oUI._ReadRegistry(Registry.LocalMachine, sKey, "FirstRun", "1").ToString)
         Assert.Equal("WindowsApp", oUI._ReadRegistry(Registry.LocalMachine, sKey, "MarsService", ""))
 
