@@ -24,6 +24,7 @@ Public Class ProgressStatus : Inherits StatusBar
             Return _progressBar
         End Get
         Set(ByVal i As Integer)
+            If _progressBar >= 0 AndAlso _progressBar < Me.Panels.Count Then Me.Panels(_progressBar).Style = StatusBarPanelStyle.Text
             _progressBar = i
             Me.Panels(_progressBar).Style = StatusBarPanelStyle.OwnerDraw
         End Set
@@ -34,6 +35,7 @@ Public Class ProgressStatus : Inherits StatusBar
     ''' resizes, and it is shown on the first draw.
     ''' </summary>
     Private Sub Reposition(ByVal sender As Object, ByVal sbdevent As StatusBarDrawItemEventArgs) Handles MyBase.DrawItem
+        If Me.Panels.IndexOf(sbdevent.Panel) <> _progressBar Then Exit Sub
         progressBar.Location = New Point(sbdevent.Bounds.X, sbdevent.Bounds.Y)
         progressBar.Size = New Size(sbdevent.Bounds.Width, sbdevent.Bounds.Height)
         progressBar.Show()
