@@ -81,6 +81,10 @@ Public Class clsMarsAutoSchedule
             " FROM ScheduleAttr " & l_sCriteria
 
             ok = oData._WriteData(SQL)
+
+            If ok = False Then
+                MarsCommon.Execute("DELETE FROM AutomationAttr WHERE AutoID = ?", l_nNewID)
+            End If
         End If
 
         If ok Then
@@ -122,6 +126,12 @@ Public Class clsMarsAutoSchedule
             "SELECT " & oVals & " FROM Tasks WHERE ScheduleID = " & nID
 
             ok = oData._WriteData(SQL)
+
+            If ok = False Then
+                MarsCommon.Execute("DELETE FROM Tasks WHERE ScheduleID = ?", l_nNewScheduleID)
+                MarsCommon.Execute("DELETE FROM ScheduleAttr WHERE ScheduleID = ?", l_nNewScheduleID)
+                MarsCommon.Execute("DELETE FROM AutomationAttr WHERE AutoID = ?", l_nNewID)
+            End If
 
         End If
 
