@@ -39,6 +39,7 @@ Public Class clsMarsData
     Public Function _DisposeRecordset(ByVal oRs As ADODB.Recordset)
         On Error Resume Next
 
+        oRs.Close()
         oRs = Nothing
     End Function
 
@@ -121,11 +122,14 @@ Public Class clsMarsData
 
         oCombo.Items.Clear()
 
+        If Ky Is Nothing Then Exit Sub
+
         For Each DsnName In Ky.GetValueNames
 
             oCombo.Items.Add(DsnName)
 
         Next
+        Ky.Close()
     End Sub
 
     ''' <summary>
@@ -156,9 +160,11 @@ Public Class clsMarsData
             oCombo.Items.Add(sProcName)
         Next
 
+        oCon.Close()
         Exit Sub
 NoSP:
         _ErrorHandle(Err.Description, Err.Number, "clsMarsData._GetStoredProcedures")
+        If oCon.State = ADODB.ObjectStateEnum.adStateOpen Then oCon.Close()
     End Sub
 
     ''' <summary>
@@ -196,10 +202,12 @@ NoSP:
         oTable = Nothing
         oColumn = Nothing
         oCat = Nothing
+        oCon.Close()
         oCon = Nothing
         Exit Sub
 NoTables:
         _ErrorHandle(Err.Description, Err.Number, "clsMarsData_GetTables")
+        If oCon.State = ADODB.ObjectStateEnum.adStateOpen Then oCon.Close()
     End Sub
 
     ''' <summary>
@@ -251,11 +259,13 @@ NoTables:
         oTable = Nothing
         oColumn = Nothing
         oCat = Nothing
+        oCon.Close()
         oCon = Nothing
 
         Exit Sub
 NoColumns:
         _ErrorHandle(Err.Description, Err.Number, "clsMarsData_GetColumns")
+        If oCon.State = ADODB.ObjectStateEnum.adStateOpen Then oCon.Close()
         Exit Sub
     End Sub
 
@@ -286,9 +296,11 @@ NoColumns:
         Loop
 
         _DisposeRecordset(oRs)
+        oCon.Close()
         Exit Sub
 eEx:
-
+        _DisposeRecordset(oRs)
+        If oCon.State = ADODB.ObjectStateEnum.adStateOpen Then oCon.Close()
     End Sub
 
     ''' <summary>
@@ -398,8 +410,10 @@ eEx:
             Dim oData As ADODB.Recordset = _GetData(sSQL)
 
             If oData.EOF = False Then
+                oData.Close()
                 Return True
             Else
+                oData.Close()
                 Return False
             End If
 

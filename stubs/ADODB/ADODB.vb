@@ -39,6 +39,11 @@ Namespace ADODB
         adParamInput = 1
     End Enum
 
+    Public Enum ObjectStateEnum
+        adStateClosed = 0
+        adStateOpen = 1
+    End Enum
+
     ''' <summary>ADO type codes: the string types the program tests, and those ADOX reports for other columns.</summary>
     Public Enum DataTypeEnum
         adSmallInt = 2
@@ -46,6 +51,7 @@ Namespace ADODB
         adSingle = 4
         adDouble = 5
         adBSTR = 8
+        adDate = 7
         adBoolean = 11
         adTinyInt = 16
         adBigInt = 20
@@ -119,6 +125,12 @@ Namespace ADODB
             db.Close()
         End Sub
 
+        Public ReadOnly Property State As ObjectStateEnum
+            Get
+                Return If(db IsNot Nothing AndAlso db.State = ConnectionState.Open, ObjectStateEnum.adStateOpen, ObjectStateEnum.adStateClosed)
+            End Get
+        End Property
+
         ''' <summary>A command on this connection; values bind to the ? marks in order.</summary>
         Friend Function NewCommand(sql As String, values As IEnumerable(Of Parameter)) As DbCommand
             Dim cmd = db.CreateCommand()
@@ -137,6 +149,7 @@ Namespace ADODB
         Private names As New List(Of String)
         Private rows As New List(Of Object())
         Private pos As Integer
+        Private isOpen As Boolean
 
         Public Property CursorType As CursorTypeEnum = CursorTypeEnum.adOpenForwardOnly
         Public Property CursorLocation As CursorLocationEnum
@@ -180,7 +193,21 @@ Namespace ADODB
             names = fieldNames.ToList()
             rows = data.ToList()
             pos = 0
+            isOpen = True
         End Sub
+
+        Public ReadOnly Property State As ObjectStateEnum
+            Get
+                Return If(isOpen, ObjectStateEnum.adStateOpen, ObjectStateEnum.adStateClosed)
+            End Get
+        End Property
+
+        ''' <summary>No move goes before the first row here, so BOF is True only on an empty recordset.</summary>
+        Public ReadOnly Property BOF As Boolean
+            Get
+                Return rows.Count = 0
+            End Get
+        End Property
 
         Public ReadOnly Property EOF As Boolean
             Get
@@ -205,6 +232,7 @@ Namespace ADODB
 
         Public Sub Close()
             Fill({}, {})
+            isOpen = False
         End Sub
 
         Default Public ReadOnly Property Item(Index As Object) As Field
