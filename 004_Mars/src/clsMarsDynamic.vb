@@ -1,4 +1,5 @@
 Imports System.Data.OleDb
+Imports System.Text.RegularExpressions
 Public Class clsMarsDynamic
     Dim oData As New clsMarsData
 
@@ -44,8 +45,8 @@ Public Class clsMarsDynamic
 
                 '//assemble the link sql
                 '//does the sql have a Where clause
-                If sLinkSQL.ToLower.IndexOf("where") < 0 Then
-                    ' The test is a case-insensitive substring search for "where". When it
+                If Not Regex.IsMatch(sLinkSQL, "\bwhere\b", RegexOptions.IgnoreCase) Then
+                    ' The test is a case-insensitive whole-word search for "where". When it
                     ' finds none the key filter starts a new WHERE clause, otherwise the
                     ' filter is ANDed onto the existing conditions.
                     sLinkSQL &= " WHERE " & oData.Fields("keycolumn").Value & " = " & sValue
@@ -54,7 +55,7 @@ Public Class clsMarsDynamic
                 End If
 
                 '//alter the link sql so that we can guarantee that it runs and will have fields we need to query
-                Left = sLinkSQL.ToLower.IndexOf("from")
+                Left = Regex.Match(sLinkSQL, "\bfrom\b", RegexOptions.IgnoreCase).Index
                 ' Everything before the first "from" is replaced by SELECT *, so placeholders
                 ' can name any column of the linked source whatever the stored select list
                 ' was. For example, "SELECT Name FROM Cust WHERE Id = 5" becomes "SELECT *
@@ -69,6 +70,7 @@ Public Class clsMarsDynamic
                 sPassword = sConString.Split("|")(2)
 
                 oCon.Open(sServer, sUserID, sPassword)
+                Try
                 oRs.Open(sLinkSQL, oCon, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
                 ' Only the first returned row supplies placeholder values.
@@ -80,6 +82,7 @@ Public Class clsMarsDynamic
                         ' example, Left 10 with ">" at 23 gives Right 24, so v is the whole
                         ' 14-character token.
                         Right = sIn.IndexOf(">", Left) + 1
+                        If Right = 0 Then Exit While
 
                         v = sIn.Substring(Left, Right - Left)
 
@@ -109,9 +112,13 @@ Public Class clsMarsDynamic
                     End While
                 End If
 
-                oRs.Close()
+                Finally
+                    If oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
+                    oCon.Close()
+                End Try
 
             End If
+            oData.Close()
         End If
 
         Return sIn
@@ -152,7 +159,7 @@ Public Class clsMarsDynamic
 
                 '//assemble the link sql
                 '//does the sql have a Where clause
-                If sLinkSQL.ToLower.IndexOf("where") < 0 Then
+                If Not Regex.IsMatch(sLinkSQL, "\bwhere\b", RegexOptions.IgnoreCase) Then
                     sLinkSQL &= " WHERE " & oData.Fields("keycolumn").Value & " = " & sValue
                 Else
                     sLinkSQL &= " AND " & oData.Fields("keycolumn").Value & " = " & sValue
@@ -160,6 +167,7 @@ Public Class clsMarsDynamic
 
                 '//Open connection and execute the link sql
                 oCon.Open(sConString.Split("|")(0), sConString.Split("|")(1), sConString.Split("|")(2))
+                Try
                 ' The connection details come from the same pipe-delimited
                 ' server|user|password split used by _CreateDynamicString.
                 oRs.Open(sLinkSQL, oCon, ADODB.CursorTypeEnum.adOpenForwardOnly, _
@@ -174,8 +182,12 @@ Public Class clsMarsDynamic
                     ColCount += 1
                 End While
 
-                oRs.Close()
+                Finally
+                    If oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
+                    oCon.Close()
+                End Try
             End If
+            oData.Close()
         End If
 
         ' ColVal is still Nothing here when there is no link row or the query returns no rows.
