@@ -14,6 +14,7 @@ Public Class clsMarsSecurity
     Private Const LOGON32_PROVIDER_WINNT35 As Long = 1
 
     Declare Function LogonUserA Lib "advapi32.dll" (ByVal lpszUsername As String, ByVal lpszDomain As String, ByVal lpszPassword As String, ByVal dwLogonType As Integer, ByVal dwLogonProvider As Integer, ByRef phToken As IntPtr) As Integer
+    Declare Function CloseHandle Lib "kernel32.dll" (ByVal hObject As IntPtr) As Boolean
 
     Public Function _VerifyLogin(ByVal sUser As String, ByVal sPassword As String, ByVal sDomain As String) As Boolean
         Dim RetVal As Long
@@ -24,6 +25,7 @@ Public Class clsMarsSecurity
         If RetVal = 0 Then
             Return False
         Else
+            CloseHandle(phToken)
             Return True
         End If
 
@@ -101,6 +103,8 @@ Public Class clsMarsSecurity
         Else
             _ValidatePassword = False
         End If
+
+        If Not oRs Is Nothing Then oRs.Close()
 
         Return _ValidatePassword
     End Function
