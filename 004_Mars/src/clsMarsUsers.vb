@@ -87,6 +87,9 @@ Public Class clsMarsUsers
 
             End If
 
+            oRs.Close()
+            oData._DisposeRecordset(oRs)
+
             Return oData._WriteData(SQL)
         Else
             Return False
