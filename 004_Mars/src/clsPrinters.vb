@@ -36,6 +36,9 @@ Public Class clsPrinters
             "Device", sValue)
         Next
 
+        queryCollection.Dispose()
+        query.Dispose()
+
         _Delay(5)
     End Sub
 

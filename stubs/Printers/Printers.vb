@@ -89,6 +89,10 @@ Namespace Printers
             End If
             Return found
         End Function
+
+        ''' <summary>The query holds nothing open.</summary>
+        Public Sub Dispose()
+        End Sub
     End Class
 
     Public Class ManagementObjectCollection
@@ -99,6 +103,10 @@ Namespace Printers
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return Items.GetEnumerator()
         End Function
+
+        Public Sub Dispose()
+            Items.Clear()
+        End Sub
     End Class
 
     Public Class ManagementObject
