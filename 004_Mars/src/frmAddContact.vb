@@ -11,10 +11,10 @@ Imports DevComponents.DotNetBar
 ''' </summary>
 Public Class frmAddContact
     ''' <summary>
-    ''' Set only by cmdCancel_Click, and nothing in this class clears it; each entry point reads it
+    ''' Starts True, is set by cmdCancel_Click and is cleared only by cmdOK_Click after validation; each entry point reads it
     ''' after ShowDialog returns to decide whether to skip the database writes.
     ''' </summary>
-    Private UserCancel As Boolean
+    Private UserCancel As Boolean = True
     ''' <summary>
     ''' Holds "contact" or "group". It picks the validation branch in cmdOK_Click and is written as
     ''' ContactType on insert; the edit methods load it from the stored row.
@@ -59,6 +59,7 @@ Public Class frmAddContact
                 Else
                     ep.SetError(cmbAddress, "Could not find entry in the address book")
                     cmbAddress.Focus()
+                    oRs.Close()
                     ' Leaves the text in the box so the user can correct the name.
                     Exit Sub
                 End If
@@ -283,8 +284,9 @@ Public Class frmAddContact
 
             If bResult = False Then
                 ' Deletes the new header row so that no ContactAttr row is left without detail;
-                ' the name is still returned on this path.
+                ' an empty string is returned on this path.
                 oData._WriteData("DELETE FROM ContactAttr WHERE ContactID =" & ID)
+                Return String.Empty
             End If
 
             Return txtName.Text
@@ -368,7 +370,7 @@ Public Class frmAddContact
                 If bResult = False Then
                     oData._WriteData("DELETE FROM ContactAttr WHERE ContactID =" & ID)
                     oData._WriteData("DELETE FROM ContactDetail WHERE ContactID =" & ID)
-                    Exit For
+                    Return String.Empty
                 End If
             Next
 
@@ -414,6 +416,7 @@ Public Class frmAddContact
                 End If
         End Select
 
+        UserCancel = False
         Me.Close()
     End Sub
 
