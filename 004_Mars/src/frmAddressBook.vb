@@ -72,8 +72,8 @@ Public Class frmAddressBook
                 Try
                     If oRs2.EOF = False Then
                         sEmail = oRs2("emailaddress").Value
-                        sPhone = oRs2("phonenumber").Value
-                        sFax = oRs2("faxnumber").Value
+                        sPhone = RemoveNull(oRs2("phonenumber").Value)
+                        sFax = RemoveNull(oRs2("faxnumber").Value)
                     End If
 
                     oRs2.Close()
@@ -323,7 +323,7 @@ Public Class frmAddressBook
 
         ofg.Title = "Please select the file to import"
 
-        ofg.ShowDialog()
+        If ofg.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         If ofg.FileName.Length = 0 Then Exit Sub
 
@@ -360,7 +360,7 @@ Public Class frmAddressBook
                 '//check for duplicates
                 If oContactData._IsDuplicate("ContactAttr", "ContactName", Name, False) = True Then
                     ' Repeats until the name is settled. Yes deletes the existing ContactAttr row
-                    ' of that name and keeps the name. No asks for a new name and asks again if
+                    ' of that name and its detail rows and keeps the name. No asks for a new name and asks again if
                     ' that name is also taken. Cancel or an empty new name skips to the next row.
                     Do While True
                         Select Case MessageBox.Show("The name '" & Name & "' already exists in the address book." & Environment.NewLine & _
@@ -368,6 +368,7 @@ Public Class frmAddressBook
                         Application.ProductName, MessageBoxButtons.YesNoCancel, _
                         MessageBoxIcon.Warning)
                             Case Windows.Forms.DialogResult.Yes
+                                MarsCommon.Execute("DELETE FROM ContactDetail WHERE ContactID IN (SELECT ContactID FROM ContactAttr WHERE ContactName = ?)", Name)
                                 oContactData._WriteData("DELETE FROM ContactAttr WHERE ContactName ='" & SQLPrepare(Name) & "'")
                             Case Windows.Forms.DialogResult.No
                                 Name = InputBox("Please enter the new name", Application.ProductName)
@@ -431,7 +432,7 @@ Public Class frmAddressBook
 
         sfg.OverwritePrompt = True
         sfg.Title = "Save export file as..."
-        sfg.ShowDialog()
+        If sfg.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         sFile = sfg.FileName
 

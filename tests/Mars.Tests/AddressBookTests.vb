@@ -142,6 +142,21 @@ Public Class AddressBookTests
         Assert.Equal("555", Scalar("SELECT PhoneNumber FROM ContactDetail d INNER JOIN ContactAttr c ON c.ContactID = d.ContactID WHERE ContactName = 'Erin'"))
         Assert.Equal("alice2@example.org", Scalar("SELECT EmailAddress FROM ContactDetail d INNER JOIN ContactAttr c ON c.ContactID = d.ContactID WHERE ContactName = 'Alice Two'"))
         Assert.Equal("alice@example.org", Scalar("SELECT EmailAddress FROM ContactDetail WHERE ContactID = 1"))
+
+        ' Yes overwrites the entry of that name, its addresses with it.
+        File.WriteAllText(sFile, "Alice;alice3@example.org;;" & Environment.NewLine)
+        Driving(Sub() Click(book, "Import"),
+                Sub(f)
+                    If f.Text = "Please select the file to import" Then
+                        Answer(f, "Open")
+                    ElseIf DescendantsOf(f).OfType(Of TextBox).Any() Then
+                        Answer(f, "OK", ";")
+                    Else
+                        Answer(f, "Yes")
+                    End If
+                End Sub)
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM ContactDetail WHERE ContactID = 1"))
+        Assert.Equal("alice3@example.org", Scalar("SELECT EmailAddress FROM ContactDetail d INNER JOIN ContactAttr c ON c.ContactID = d.ContactID WHERE ContactName = 'Alice'"))
         oMain.Close()
     End Sub
 
@@ -156,6 +171,11 @@ Public Class AddressBookTests
         Driving(Sub() Click(book, "Export"), Sub(f) Answer(f, If(f.Text = "Save export file as...", "Save", "OK")))
 
         Assert.Equal({"Alice,alice@example.org,111,", "Bob,bob@example.org,,"}, File.ReadAllLines(sFile))
+
+        ' Cancel leaves the file as it is.
+        File.WriteAllText(sFile, "keep")
+        Driving(Sub() Click(book, "Export"), Sub(f) Answer(f, If(f.Text = "Save export file as...", "Cancel", "OK")))
+        Assert.Equal("keep", File.ReadAllText(sFile))
         oMain.Close()
     End Sub
 
