@@ -67,6 +67,8 @@ Public Class frmAdhocSend
             nCount = oRs(0).Value
         Catch ex As Exception
             nCount = 0
+        Finally
+            If oRs IsNot Nothing AndAlso oRs.State <> ADODB.ObjectStateEnum.adStateClosed Then oRs.Close()
         End Try
 
         If nCount = 0 Then
@@ -81,6 +83,7 @@ Public Class frmAdhocSend
     Private Sub cmdSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSend.Click
         Dim oData As New clsMarsData
         Dim bError As Boolean
+        Dim bAllSent As Boolean = True
         Dim oMsg As New clsMarsMessaging
         Dim oParse As New clsMarsParser
         Dim sBCC As String
@@ -115,6 +118,8 @@ Public Class frmAdhocSend
                     "Single", "", 0, sExtras, sCC, sBCC, "", False, "", True, False, cmbMailFormat.Text)
                 End If
 
+                bAllSent = bAllSent And bError
+
                 oRs.MoveNext()
             Loop
 
@@ -122,8 +127,8 @@ Public Class frmAdhocSend
 
             ' bError holds only the value returned by the last send in the loop, and it stays
             ' False if no row was read or the mail type is neither MAPI nor SMTP. True shows
-            ' success and closes the dialog.
-            If bError = True Then
+            ' success and closes the dialog only when every earlier send also succeeded.
+            If bError = True AndAlso bAllSent Then
                 MessageBox.Show("Emails sent successfully", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
             Else
@@ -134,6 +139,8 @@ Public Class frmAdhocSend
             ' dialog stays open.
             _ErrorHandle(ex.Message, Err.Number, "frmAdHoc.cmdSend_Click", 0, "")
 
+        Finally
+            If oRs IsNot Nothing AndAlso oRs.State <> ADODB.ObjectStateEnum.adStateClosed Then oRs.Close()
         End Try
     End Sub
 
