@@ -50,7 +50,7 @@ Public Class frmAutoProp
 
         ' If no row is found, txtFolder.Tag keeps its designer value "1", so the folder lookup
         ' below runs with that ID.
-        If oRs Is Nothing = False And oRs.EOF = False Then
+        If oRs Is Nothing = False AndAlso oRs.EOF = False Then
             ' Setting txtName.Text raises TextChanged, which enables cmdApply, so Apply is already
             ' enabled when the dialog opens.
             txtName.Text = oRs("autoname").Value
@@ -61,24 +61,25 @@ Public Class frmAutoProp
             txtFolder.Tag = oRs("parent").Value
 
             txtID.Text = oRs("autoid").Value
-            oRs.Close()
         End If
+
+        If oRs IsNot Nothing Then oRs.Close()
 
         SQL = "SELECT FolderName FROM Folders WHERE FolderID =" & txtFolder.Tag
 
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-        If Not oRs Is Nothing And oRs.EOF = False Then
+        If Not oRs Is Nothing AndAlso oRs.EOF = False Then
             txtFolder.Text = oRs(0).Value
         End If
 
-        oRs.Close()
+        If oRs IsNot Nothing Then oRs.Close()
 
         SQL = "SELECT * FROM ScheduleAttr WHERE AutoID = " & nAutoID
 
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-        If Not oRs Is Nothing And oRs.EOF = False Then
+        If Not oRs Is Nothing AndAlso oRs.EOF = False Then
 
             ' The comparison is case-insensitive because of ToLower. A value that matches no case
             ' leaves the frequency options as ucUpdate set them.
@@ -140,6 +141,8 @@ Public Class frmAutoProp
             ucUpdate.RepeatUntil.Value = oRs("repeatuntil").Value
 
         End If
+
+        If oRs IsNot Nothing Then oRs.Close()
 
 
         Me.ShowDialog()
@@ -246,11 +249,11 @@ Public Class frmAutoProp
                 ' NextRun joins the date of the NextRun picker with the time of RunAt. For
                 ' example, a NextRun date of 5 March with RunAt 14:00 stores 5 March 14:00.
                 ' StartTime stores the RunAt time on its own.
-                SQL = "UPDATE ScheduleAttr SET Frequency = '" & .sFrequency & "', EndDate = '" & .EndDate.Value & "', " & _
+                SQL = "UPDATE ScheduleAttr SET Frequency = '" & .sFrequency & "', EndDate = '" & ConDate(.EndDate.Value) & " " & ConTime(.EndDate.Value) & "', " & _
                    "NextRun = '" & ConDate(.NextRun.Value) & " " & ConTime(.RunAt.Value) & "', StartTime = '" & ConTime(.RunAt.Value) & "', Repeat = " & Convert.ToInt32(.chkRepeat.Checked) & "," & _
                    "RepeatInterval = '" & repeatint & "'," & _
                    "Status = " & Convert.ToInt32(.chkStatus.Checked) & "," & _
-                   "RepeatUntil = '" & .RepeatUntil.Value & "', " & _
+                   "RepeatUntil = '" & ConDate(.RepeatUntil.Value) & " " & ConTime(.RepeatUntil.Value) & "', " & _
                    "Description = '" & SQLPrepare(txtDesc.Text) & "'," & _
                    "KeyWord = '" & SQLPrepare(txtKeyWord.Text) & "'," & _
                    "CalendarName = '" & SQLPrepare(.cmbCustom.Text) & "' " & _
@@ -266,11 +269,12 @@ Public Class frmAutoProp
     End Sub
 
     ''' <summary>
-    ''' Calls the Apply handler directly, then closes the dialog and refreshes the view held in
-    ''' oWindow(nWindowCurrent).
+    ''' Calls the Apply handler directly, then, if it saved, closes the dialog and refreshes the
+    ''' view held in oWindow(nWindowCurrent).
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         cmdApply_Click(sender, e)
+        If cmdApply.Enabled Then Return
         Me.Close()
 
 
