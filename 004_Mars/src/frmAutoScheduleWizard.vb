@@ -96,7 +96,9 @@ Public Class frmAutoScheduleWizard
                         ep.SetError(ucSet.RunAt, "The execution time cannot be after the repeat until time")
                         Exit Sub
                     End If
-                ElseIf Me.ucSet.optCustom.Checked = True And (Me.ucSet.cmbCustom.Text.Length = 0 Or Me.ucSet.cmbCustom.Text = "[New]") Then
+                End If
+
+                If Me.ucSet.optCustom.Checked = True And (Me.ucSet.cmbCustom.Text.Length = 0 Or Me.ucSet.cmbCustom.Text = "[New]") Then
                     ep.SetError(Me.ucSet.cmbCustom, "Please select a valid calendar")
                     Me.ucSet.cmbCustom.Focus()
                     Exit Sub
