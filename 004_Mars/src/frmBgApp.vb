@@ -65,10 +65,11 @@ Partial Public Class frmBgApp
 
 
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
-        Dim oExec As New Process
+        Using oExec As New Process
         With oExec
             .StartInfo.FileName = sAppPath & "mars.exe"
             .Start()
         End With
+        End Using
     End Sub
 End Class
