@@ -24,7 +24,7 @@ Public Class frmDBResults
 
         Try
             ' A recordset already read to its end is rewound so every row is listed.
-            If oRs.EOF = True Then
+            If oRs.EOF = True AndAlso oRs.BOF = False Then
                 oRs.MoveFirst()
             End If
 
