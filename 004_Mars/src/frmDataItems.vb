@@ -35,10 +35,11 @@ Public Class frmDataItems
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
         Dim sValue As String
+        Dim oCon As ADODB.Connection = Nothing
 
         Try
             If oRs.EOF = False Then
-                Dim oCon As New ADODB.Connection
+                oCon = New ADODB.Connection
                 Dim sCon As String
                 Dim sSQL As String
                 Dim sServer As String
@@ -76,8 +77,13 @@ Public Class frmDataItems
                 oRs.Close()
 
                 Return sValue
+            Else
+                oRs.Close()
             End If
-        Catch : End Try
+        Catch
+        Finally
+            If oCon IsNot Nothing AndAlso oCon.State <> ADODB.ObjectStateEnum.adStateClosed Then oCon.Close()
+        End Try
     End Function
 
     ''' <summary>
@@ -184,7 +190,10 @@ Public Class frmDataItems
 
             End If
 
+            oRs.Close()
+
             If sItemValue Is Nothing Then Exit Sub
+
 
             Dim sNewName As String
 
