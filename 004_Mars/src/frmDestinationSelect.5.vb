@@ -380,7 +380,7 @@ Start:
         End If
 
         Me.ofg.Title = "Please select the file to read email addresses from"
-        Me.ofg.ShowDialog()
+        If Me.ofg.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         ' Stops when ofg holds no file name.
         If ofg.FileName.Length = 0 Then Exit Sub
@@ -398,7 +398,7 @@ Start:
     Private Sub cmdAttach_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAttach.Click
         ofg.Multiselect = True
         ofg.Title = "Select files to attach"
-        ofg.ShowDialog()
+        If ofg.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         ' GetLength(0) is the number of files in FileNames.
         If Me.ofg.FileNames.GetLength(0) = 0 Then Exit Sub
