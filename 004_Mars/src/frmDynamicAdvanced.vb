@@ -41,8 +41,8 @@ Public Class frmDynamicAdvanced
             cmbColumn.Text = oRs.Fields("valuecolumn").Value.Split(".")(1)
             lblTable1.Text = RemoveNull(oRs.Fields("table1").Value)
             lblTable2.Text = RemoveNull(oRs.Fields("table2").Value)
-            cmbColumn1.Text = RemoveNull(oRs.Fields("joincolumn1").Value)
-            cmbColumn2.Text = RemoveNull(oRs.Fields("joincolumn2").Value)
+            cmbColumn1.Text = StripTablePrefix(Convert.ToString(RemoveNull(oRs.Fields("joincolumn1").Value)), lblTable1.Text)
+            cmbColumn2.Text = StripTablePrefix(Convert.ToString(RemoveNull(oRs.Fields("joincolumn2").Value)), lblTable2.Text)
             oTable1 = lblTable1.Text
             txtQuery.Text = RemoveNull(oRs.Fields("linksql").Value)
 
@@ -59,6 +59,7 @@ Public Class frmDynamicAdvanced
         End If
 
 
+        UserCancel = True
         ShowDialog()
 
         If UserCancel = True Then Return String.Empty
@@ -76,8 +77,8 @@ Public Class frmDynamicAdvanced
         "',ValueColumn = '" & SQLPrepare(cmbTable.Text & "." & cmbColumn.Text) & _
         "',Table1 = '" & SQLPrepare(lblTable1.Text) & _
         "',Table2 = '" & SQLPrepare(lblTable2.Text) & _
-        "',JoinColumn1 = '" & SQLPrepare(cmbColumn1.Text) & _
-        "',JoinColumn2 = '" & SQLPrepare(cmbColumn2.Text) & _
+        "',JoinColumn1 = '" & SQLPrepare(lblTable1.Text & "." & cmbColumn1.Text) & _
+        "',JoinColumn2 = '" & SQLPrepare(lblTable2.Text & "." & cmbColumn2.Text) & _
         "',WhereList = '" & SQLPrepare(sWhere) & "'"
 
         SQL = "UPDATE DynamicLink SET " & sFinalWhere & " WHERE ReportID = " & nID
@@ -102,6 +103,7 @@ Public Class frmDynamicAdvanced
         oData._GetTables(cmbTable, sDSN, sUser, sPassword)
         oData._GetColumns(cmbColumn1, sDSN, sTable1, sUser, sPassword)
 
+        UserCancel = True
         ShowDialog()
 
         If UserCancel = True Then Return String.Empty
@@ -269,6 +271,9 @@ Public Class frmDynamicAdvanced
             _ErrorHandle(ex.Message, Err.Number, "frmDynamicParameter.cmdParse_Click", 0, "")
 
             cmdOK.Enabled = False
+        Finally
+            If oRs.State <> ADODB.ObjectStateEnum.adStateClosed Then oRs.Close()
+            If oCon.State <> ADODB.ObjectStateEnum.adStateClosed Then oCon.Close()
         End Try
     End Sub
 
@@ -304,14 +309,20 @@ Public Class frmDynamicAdvanced
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
+        UserCancel = False
         Me.Close()
     End Sub
+
+    Private Function StripTablePrefix(ByVal sColumn As String, ByVal sTable As String) As String
+        If sTable.Length > 0 AndAlso sColumn.StartsWith(sTable & ".") Then Return sColumn.Substring(sTable.Length + 1)
+        Return sColumn
+    End Function
 
     Private Sub cmbColumn1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbColumn1.SelectedIndexChanged
 
     End Sub
 
     Private Sub cmbOperator_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbOperator.SelectedIndexChanged
-
+        cmbValue.Enabled = True
     End Sub
 End Class
