@@ -143,9 +143,11 @@ Partial Public Class frmDynamicSchedule
                 Next
             End With
 
+            oDB.Close()
             oDB = Nothing
 
         Catch ex As Exception
+            If Not oDB Is Nothing Then oDB.Close()
             _ErrorHandle("Could not connect to the selected database. Please make sure that you have entered the correct path and that you have entered a valid password", Err.Number, "cmdDBLoc_Click", 0, "")
         End Try
     End Sub
@@ -166,6 +168,7 @@ Partial Public Class frmDynamicSchedule
         On Error Resume Next
 
         Me.lsvParameters.Items.Clear()
+        Me.cmbKey.Items.Clear()
 
         oErr._ResetError(sender, ep)
 
@@ -469,7 +472,10 @@ Partial Public Class frmDynamicSchedule
         sVal = InputBox("Please provide the static value for the parameter", Application.ProductName)
 
         ' An empty entry or a cancelled InputBox stops here, before any database write.
-        If sVal.Length = 0 Then Exit Sub
+        If sVal.Length = 0 Then
+            Me.optStatic.Checked = False
+            Exit Sub
+        End If
 
         For Each iParItem In Me.lsvParameters.Items()
             If iParItem.Text = Me.cmbKey.Text Then

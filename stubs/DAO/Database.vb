@@ -46,6 +46,10 @@ Namespace DAO
             End Using
         End Function
 
+        ''' <summary>Each call opens and closes its own connection, so nothing is held open to release here.</summary>
+        Public Sub Close()
+        End Sub
+
         ''' <summary>Only the "reports" container is used: its documents are the rows of MSysReports.</summary>
         Public ReadOnly Property Containers(Name As String) As Container
             Get
