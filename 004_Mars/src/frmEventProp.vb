@@ -144,7 +144,7 @@ Public Class frmEventProp
     ''' <summary>
     ''' Loads the event whose ID is nEventID into every page and then shows the dialog modally, so
     ''' the call returns only after the form closes. If no EventAttr row exists, or any step throws,
-    ''' the empty Catch ends the method and the dialog is never shown.
+    ''' the Catch ends the method and the dialog is never shown.
     ''' </summary>
     Public Sub EditSchedule(ByVal nEventID As Integer)
         Dim SQL As String
@@ -172,6 +172,7 @@ Public Class frmEventProp
 
 
             If oRs.EOF = True Then
+                oRs.Close()
                 Exit Sub
             Else
                 Me.txtName.Text = oRs("eventname").Value
@@ -318,7 +319,9 @@ Public Class frmEventProp
 
             ' Load runs here, after all the fields above are set.
             Me.ShowDialog()
-        Catch : End Try
+        Catch
+            If Not oRs Is Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Checks run in a fixed order: General, then Condition, then Schedules. Each failure shows the
@@ -580,11 +583,15 @@ Public Class frmEventProp
     End Sub
 
     ''' <summary>
-    ''' Runs the Apply handler directly, closes the form once it returns, and then refreshes the
-    ''' view of the current main window.
+    ''' Runs the Apply handler directly, closes the form once it returns with no failed check, and
+    ''' then refreshes the view of the current main window.
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
+        Me.cmdApply.Enabled = True
         Me.cmdApply_Click(sender, e)
+
+        ' A failed check leaves Apply enabled, so the form stays open for the input to be corrected.
+        If Me.cmdApply.Enabled Then Return
 
         Me.Close()
 
