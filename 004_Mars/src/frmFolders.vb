@@ -1,8 +1,8 @@
 Public Class frmFolders
     ''' <summary>
-    ''' Set only by the Cancel button, which Escape also triggers because it is the form's
-    ''' CancelButton; _GetFolder reads it after the dialog closes and then resets it so the same
-    ''' instance can be shown again.
+    ''' Set True by _GetFolder before showing the dialog and cleared only by OK, so Cancel, Escape
+    ''' (the form's CancelButton) and the title-bar close all leave it True; _GetFolder reads it
+    ''' after the dialog closes and then resets it so the same instance can be shown again.
     ''' </summary>
     Dim isCancel As Boolean
 	''' <summary>
@@ -47,6 +47,7 @@ Public Class frmFolders
 
         ' OK and Cancel both just close the form, so isCancel is the only thing that tells them
         ' apart here.
+        isCancel = True
         Me.ShowDialog()
 
         If isCancel = True Then
@@ -85,7 +86,7 @@ Public Class frmFolders
     End Sub
 
     Private Sub tvFolders_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvFolders.Click
-		If GetDelimitedWord(tvFolders.SelectedNode.Tag, 1, ":") = "Folder" Then
+		If GetDelimitedWord(tvFolders.SelectedNode.Tag, 1, ":") = "Folder" OrElse (Me.SelectDeskTop = True AndAlso GetDelimitedWord(tvFolders.SelectedNode.Tag, 1, ":") = "Desktop") Then
 			cmdOK.Enabled = True
 		Else
 			cmdOK.Enabled = False
@@ -93,6 +94,7 @@ Public Class frmFolders
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
+        isCancel = False
         Me.Close()
     End Sub
 

@@ -192,7 +192,10 @@ Public Class MainWindowTests
         Dim oWin As frmWindow = OpenMain()
 
         Answering(Sub() ContextCommand(oWin, Node(oWin.tvFolders, "Sales"), "ctxMoveFolder"), _
-                  Sub(f As Form) CType(f, frmFolders).tvFolders.SelectedNode = Node(CType(f, frmFolders).tvFolders, "Archive"))
+                  Sub(f As Form)
+                      CType(f, frmFolders).tvFolders.SelectedNode = Node(CType(f, frmFolders).tvFolders, "Archive")
+                      CType(f, frmFolders).cmdOK.PerformClick()
+                  End Sub)
         Assert.Equal(40, Scalar("SELECT Parent FROM Folders WHERE FolderID = 10"))
 
         ' Cancel leaves the folder where it is.
