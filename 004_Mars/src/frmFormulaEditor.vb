@@ -73,7 +73,7 @@ Public Class frmFormulaEditor
 		End If
 
 		' The name is added to the drop-down only when the write reports success.
-		If oData._WriteData(SQL) = True Then
+		If oData._WriteData(SQL) = True AndAlso Not Me.cmbName.Items.Contains(cmbName.Text) Then
 			Me.cmbName.Items.Add(cmbName.Text)
 		End If
 	End Sub
