@@ -125,7 +125,7 @@ Public Class frmInserter
                         Loop
                         oRs.Close()
                     Catch ex As Exception
-
+                        MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End Try
                 End With
             Case Else
@@ -147,6 +147,7 @@ Public Class frmInserter
         If Me.cmbName.Text = "[New...]" Then
             Dim oForm As New frmFormulaEditor
             oForm.ShowDialog()
+            oForm.Dispose()
             With Me.cmbName.Items
                 .Clear()
                 .Add("[New...]")
@@ -159,7 +160,7 @@ Public Class frmInserter
                     Loop
                     oRs.Close()
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             End With
         End If
