@@ -1,7 +1,7 @@
 Public Class frmMAPIType
 
     ''' <summary>
-    ''' Set only by the Cancel button and read by MAPISetup after the dialog closes; MAPISetup
+    ''' Set by the Cancel button, or by MAPISetup when the dialog closes without OK, and read by MAPISetup after the dialog closes; MAPISetup
     ''' clears it again, so a reused instance starts out not cancelled.
     ''' </summary>
     Private isCancel As Boolean
@@ -101,13 +101,15 @@ Public Class frmMAPIType
                 "Error Number: " & Err.Number, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.cmdOK.Enabled = False
             End If
+
+            .Logoff()
         End With
     End Sub
     Public Function MAPISetup() As Boolean
 
         ' Blocks until the form closes, through Close in cmdOK_Click or through the Cancel
         ' button's DialogResult.
-        Me.ShowDialog()
+        If Me.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then isCancel = True
 
         If isCancel = True Then
             isCancel = False
@@ -127,6 +129,7 @@ Public Class frmMAPIType
     End Sub
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         ' Closing ends ShowDialog, and MAPISetup then saves the settings.
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
 End Class

@@ -39,6 +39,10 @@ Namespace Global.MAPI
             profileDir = folder
         End Sub
 
+        Public Sub Logoff()
+            profileDir = Nothing
+        End Sub
+
         Public ReadOnly Property Outbox As Folder
             Get
                 Return New Folder(Me, Path.Combine(Store, "Outbox"))
