@@ -97,7 +97,9 @@ Partial Public Class frmOptions
             End If
 
 
-        ElseIf txtTempFolder.Text = "" Then
+        End If
+
+        If txtTempFolder.Text = "" Then
             grpHouseKeeping.Visible = True
             Me.Label1.Text = "House Keeping"
             grpHouseKeeping.BringToFront()
@@ -354,7 +356,7 @@ Partial Public Class frmOptions
             oUI._BusyProgress(50, "Installing application...", False)
 
             oUI._SaveRegistry(oReg, "Software\Microsoft\Windows\CurrentVersion\Run", _
-            "MARS", quote & sAppPath & "mars.exe -hide" & quote)
+            "MARS", quote & sAppPath & "mars.exe" & quote & " -hide")
 
             ' Any installed service is stopped and uninstalled so that only the Run entry starts
             ' the scheduler in this mode.
@@ -520,6 +522,7 @@ Partial Public Class frmOptions
     ''' </summary>
     Private Sub cmdPurge_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPurge.Click
         On Error Resume Next
+        Dim bPurged As Boolean = True
         If IO.Directory.Exists(txtTempFolder.Text) = True Then
             For Each s As Object In IO.Directory.GetFiles(txtTempFolder.Text)
                 IO.File.Delete(s)
@@ -528,9 +531,15 @@ Partial Public Class frmOptions
             For Each s As Object In IO.Directory.GetDirectories(txtTempFolder.Text)
                 IO.Directory.Delete(s)
             Next
+
+            bPurged = (Err.Number = 0)
         End If
 
-        MessageBox.Show("All temporary files have been purged", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If bPurged Then
+            MessageBox.Show("All temporary files have been purged", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Else
+            MessageBox.Show("Some temporary files could not be purged", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End If
     End Sub
 
     ''' <summary>
@@ -609,11 +618,12 @@ Partial Public Class frmOptions
     End Sub
 
     ''' <summary>
-    ''' OK reuses Apply's validation and save, then closes the form.
+    ''' OK reuses Apply's validation and save, then closes the form once the save has run.
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
+        Me.cmdApply.Enabled = True
         Me.cmdApply_Click(sender, e)
-        Me.Close()
+        If Me.cmdApply.Enabled = False Then Me.Close()
     End Sub
 
 

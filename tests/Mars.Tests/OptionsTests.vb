@@ -123,7 +123,7 @@ Public Class OptionsTests
                   End Sub)
 
         Assert.Equal("WindowsApp", Setting("MarsService"))
-        Assert.Equal("""" & sAppPath & "mars.exe -hide""", Setting("MARS", sRun))
+        Assert.Equal("""" & sAppPath & "mars.exe"" -hide", Setting("MARS", sRun))
         For i = 1 To 50
             If File.Exists(sStarted) AndAlso New FileInfo(sStarted).Length > 0 Then Exit For
             Threading.Thread.Sleep(100)
