@@ -150,9 +150,11 @@ Partial Public Class frmOptions
         Dim sPath As String = sAppPath
         Dim oRegister As New Process
 
-        ' Replace changes every "mars" in the lowercased path. For example, "c:\program
+        ' Only the last "mars" in the lowercased path is changed. For example, "c:\program
         ' files\mars\" becomes "c:\program files\common\", where the component DLLs are expected.
-        sPath = sPath.ToLower.Replace("mars", "common")
+        sPath = sPath.ToLower
+        Dim iMars As Integer = sPath.LastIndexOf("mars")
+        If iMars >= 0 Then sPath = sPath.Remove(iMars, 4).Insert(iMars, "common")
 
         If Me.lsvComponents.SelectedItems.Count = 0 Then Exit Sub
 
@@ -163,10 +165,10 @@ Partial Public Class frmOptions
                 Case "collaboration data objects"
                     ' CDO is only tested, not registered: if creating a session and reading
                     ' Version fails, installation steps are shown.
-                    Dim session As New MAPI.Session
                     Dim version As String
 
                     Try
+                        Dim session As New MAPI.Session
                         version = session.Version
 
                         MessageBox.Show("Collaboration Data Objects Test successful." _
