@@ -431,9 +431,8 @@ Partial Public Class frmOptions
 		'
 		'cmbSMTPTimeout
 		'
-		Me.cmbSMTPTimeout.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+		Me.cmbSMTPTimeout.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDown
 		Me.cmbSMTPTimeout.ForeColor = System.Drawing.Color.Blue
-		Me.cmbSMTPTimeout.Items.AddRange(New Object() {"MAPI", "SMTP", "NONE"})
 		Me.cmbSMTPTimeout.Location = New System.Drawing.Point(136, 184)
 		Me.cmbSMTPTimeout.Name = "cmbSMTPTimeout"
 		Me.cmbSMTPTimeout.Size = New System.Drawing.Size(104, 21)
