@@ -90,7 +90,7 @@ Public Class frmPackWizard
     ''' not stay after the input is fixed.
     ''' </summary>
     Private Sub txtFolder_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtFolder.TextChanged
-        oErr._ResetError(sender, ErrProv)
+        oErr._ResetError(cmdLoc, ErrProv)
     End Sub
 
     ''' <summary>
@@ -350,9 +350,8 @@ Public Class frmPackWizard
 
         bWritten = oData._WriteData(SQL)
 
-        ' This update is issued before bWritten is tested, so it runs whether or not the schedule
-        ' insert succeeded.
-        oData._WriteData("UPDATE ScheduleOptions SET ScheduleID = " & _
+        ' This update runs only when the schedule insert succeeded.
+        If bWritten = True Then oData._WriteData("UPDATE ScheduleOptions SET ScheduleID = " & _
         nScheduleID & " WHERE ScheduleID = 99999")
 
         ' Only the package row exists at this point, so that is the only row deleted.
@@ -373,6 +372,7 @@ Public Class frmPackWizard
         If bWritten = False Then
             oData._WriteData("DELETE FROM PackageAttr WHERE PackID = " & nTooked)
             oData._WriteData("DELETE FROM ScheduleAttr WHERE PackID = " & nTooked)
+            MarsCommon.Execute("UPDATE ScheduleOptions SET ScheduleID = 99999 WHERE ScheduleID = ?", nScheduleID)
             Exit Sub
         End If
 
@@ -451,13 +451,17 @@ Public Class frmPackWizard
             Me.Close()
         Else
             ' On failure, rows with this PackID are deleted from the package, schedule,
-            ' destination and blank-alert tables. The form stays open.
+            ' destination and blank-alert tables, and printers, tasks and schedule options are
+            ' moved back to 99999. The form stays open.
             oErr._BusyProgress(0, "Ready", True)
             'roll back any db queries
             oData._WriteData("DELETE FROM PackageAttr WHERE PackID = " & nTooked)
             oData._WriteData("DELETE FROM ScheduleAttr WHERE PackID = " & nTooked)
             oData._WriteData("DELETE FROM DestinationAttr WHERE PackID = " & nTooked)
             oData._WriteData("DELETE FROM BlankReportAlert WHERE PackID =" & nTooked)
+            MarsCommon.Execute("UPDATE PrinterAttr SET PackID = 99999 WHERE PackID = ?", nTooked)
+            MarsCommon.Execute("UPDATE Tasks SET ScheduleID = 99999 WHERE ScheduleID = ?", nScheduleID)
+            MarsCommon.Execute("UPDATE ScheduleOptions SET ScheduleID = 99999 WHERE ScheduleID = ?", nScheduleID)
         End If
 
     End Sub
