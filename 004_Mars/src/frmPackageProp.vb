@@ -125,7 +125,7 @@ Partial Class frmPackageProp
 
         oRs = oData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-        If Not oRs Is Nothing And oRs.EOF = False Then
+        If Not oRs Is Nothing AndAlso oRs.EOF = False Then
 
             ' txtID must be set first. UcDest, cmdApply, cmdAddReport, cmdRemoveReport and the
             ' history page all read the package ID back from this hidden box.
@@ -167,14 +167,14 @@ Partial Class frmPackageProp
 
         End If
 
-        oRs.Close()
+        If Not oRs Is Nothing Then oRs.Close()
 
 
         sSQL = "SELECT * FROM ScheduleAttr " & SQL
 
         oRs = oData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-        If Not oRs Is Nothing And oRs.EOF = False Then
+        If Not oRs Is Nothing AndAlso oRs.EOF = False Then
             With Me.ucUpdate
                 ' Frequency is matched case-insensitively, and only "custom" also restores a
                 ' calendar name. An unrecognised value leaves no option selected.
@@ -227,7 +227,7 @@ Partial Class frmPackageProp
         ' even when no ScheduleAttr row was found.
         If Me.ucUpdate.cmbRpt.Text = "" Then Me.ucUpdate.cmbRpt.Text = 0
 
-        oRs.Close()
+        If Not oRs Is Nothing Then oRs.Close()
 
 
         ' Each report in the package is joined to its PackagedReportAttr row to get its output
@@ -245,9 +245,9 @@ Partial Class frmPackageProp
                 oItem.SubItems.Add(oRs("outputformat").Value)
                 oRs.MoveNext()
             Loop
-        End If
 
-        oRs.Close()
+            oRs.Close()
+        End If
 
         ' Shown only after every query has filled the form.
         Me.ShowDialog()
@@ -274,14 +274,14 @@ Partial Class frmPackageProp
     End Sub
 
     ''' <summary>
-    ''' Validation is one ElseIf chain, so only the first branch whose condition holds is evaluated.
-    ''' When repeat is ticked, the assume-fail and blank-report checks are not reached. Each failed
+    ''' Validation runs as ElseIf chains, so within a chain only the first branch whose condition
+    ''' holds is evaluated. The assume-fail and blank-report checks are reached after the repeat checks. Each failed
     ''' check brings a page forward, marks the control with ep, focuses it and exits before anything
     ''' is written.
     ''' </summary>
     Private Sub cmdApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdApply.Click
 
-        On Error Resume Next
+        On Error GoTo ApplyError
 
         Dim dRepeatInterval As Double = 0
         Dim sch As ucScheduleUpdate
@@ -324,11 +324,13 @@ Partial Class frmPackageProp
                     Exit Sub
                 End If
             End With
-        ElseIf chkAssumeFail.Checked = True And cmbAssumeFail.Text = "" Then
-            With grpOutput
-                Me.grpOutput.Visible = True
-                Me.grpOutput.BringToFront()
-                Label1.Text = "Output"
+        End If
+
+        If chkAssumeFail.Checked = True And cmbAssumeFail.Text = "" Then
+            With grpErrHandle
+                Me.grpErrHandle.Visible = True
+                Me.grpErrHandle.BringToFront()
+                Label1.Text = "Error Handling"
                 ep.SetError(Me.cmbAssumeFail, "Please select the amount before a schedule is assumed as failed")
                 Me.cmbAssumeFail.Focus()
                 Exit Sub
@@ -339,11 +341,11 @@ Partial Class frmPackageProp
             If (Me.optAlert.Checked = True Or _
                    Me.optAlertandReport.Checked = True) And _
                    Me.txtAlertTo.Text = "" Then
-                Me.grpOutput.Visible = True
-                Me.grpOutput.BringToFront()
+                Me.grpErrHandle.Visible = True
+                Me.grpErrHandle.BringToFront()
                 ep.SetError(txtAlertTo, "Please specify the blank report alert recipients")
                 txtAlertTo.Focus()
-                Label1.Text = "Output"
+                Label1.Text = "Error Handling"
                 Exit Sub
             End If
         End If
@@ -376,12 +378,12 @@ Partial Class frmPackageProp
             ' NextRun joins the date from the NextRun picker with the time from RunAt. StartTime
             ' stores only the RunAt time, which EditPackage later pairs with the current date.
             sSQL = "UPDATE ScheduleAttr SET Frequency = '" & .sFrequency & _
-            "', EndDate = '" & .EndDate.Value & _
+            "', EndDate = '" & ConDate(.EndDate.Value) & " " & ConTime(.EndDate.Value) & _
             "', NextRun = '" & ConDate(.NextRun.Value) & " " & ConTime(.RunAt.Value) & _
             "', StartTime = '" & ConTime(.RunAt.Value) & "', Repeat = " & _
             Convert.ToInt32(.chkRepeat.Checked) & ",RepeatInterval = '" & dRepeatInterval & _
             "',Status = " & Convert.ToInt32(.chkStatus.Checked) & _
-            ",RepeatUntil = '" & .RepeatUntil.Value & "',Description = '" & _
+            ",RepeatUntil = '" & ConDate(.RepeatUntil.Value) & " " & ConTime(.RepeatUntil.Value) & "',Description = '" & _
             SQLPrepare(txtDesc.Text) & "',KeyWord = '" & SQLPrepare(txtKeyWord.Text) & "', CalendarName ='" & SQLPrepare(.cmbCustom.Text) & "' "
             sSQL = sSQL & SQL
         End With
@@ -391,6 +393,9 @@ Partial Class frmPackageProp
         ' A disabled Apply button marks the form as saved. Each change handler below enables it
         ' again.
         Me.cmdApply.Enabled = False
+        Exit Sub
+ApplyError:
+        MessageBox.Show(Err.Description, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
     End Sub
 
     ''' <summary>
@@ -403,6 +408,8 @@ Partial Class frmPackageProp
         Dim ok As Integer = 1
 
         Call cmdApply_Click(sender, e)
+
+        If Me.cmdApply.Enabled = True Then Exit Sub
 
         Me.Close()
 
@@ -487,11 +494,16 @@ Partial Class frmPackageProp
             nID = temp.Split(":")(0)
 
             nID += 1
+
+            oRs.Close()
         End If
 
         ' _AddReport returns the title, the report ID and the format, in that order; they become
         ' the list text, the Tag and the subitem.
         Ret = f._AddReport(nID, txtID.Text)
+
+        ' All three values are Nothing when the dialog was cancelled or the report was not stored.
+        If Ret(0) = "" Then Exit Sub
 
         oItem = Me.lsvReports.Items.Add(Ret(0))
         oItem.Tag = Ret(1)
