@@ -1,7 +1,7 @@
 Partial Public Class frmPackedReport
     ''' <summary>
-    ''' Only cmdCancel_Click sets this flag. Closing the dialog any other way, including through
-    ''' cmdOK_Click, leaves it False, so after ShowDialog returns the caller goes on to write the
+    ''' The callers set this flag before ShowDialog and only cmdOK_Click clears it. Closing the
+    ''' dialog any other way leaves it True, so only after OK does the caller go on to write the
     ''' settings to the database.
     ''' </summary>
     Dim UserCancel As Boolean
@@ -156,6 +156,7 @@ Partial Public Class frmPackedReport
 
         ' This blocks until cmdOK_Click or cmdCancel_Click closes the form. All validation happens
         ' inside those handlers.
+        Me.UserCancel = True
         Me.ShowDialog()
 
         If Me.UserCancel = True Then Return Nothing
@@ -243,6 +244,7 @@ Partial Public Class frmPackedReport
         ' use it even though ReportAttr has no row for it yet.
         Me.ReportID = CInt(oData._CreateDataID)
 
+        Me.UserCancel = True
         Me.ShowDialog()
 
         If Me.UserCancel = True Then
@@ -276,8 +278,8 @@ Partial Public Class frmPackedReport
         SQL = "INSERT INTO ReportAttr(" & Fields & ") VALUES (" & Values & ")"
 
         ' The PackagedReportAttr row uses a second, separate _CreateDataID for its AttrID. It is
-        ' inserted only when the ReportAttr insert reports success. The return values below are
-        ' filled in either way.
+        ' inserted only when the ReportAttr insert reports success. Otherwise all three return
+        ' values are Nothing.
         If oData._WriteData(SQL) = True Then
             Fields = "AttrID,PackID,ReportID,OutputFormat,CustomExt,AppendDateTime,DateTimeFormat,CustomName"
             Values = oData._CreateDataID & "," & _
@@ -292,6 +294,8 @@ Partial Public Class frmPackedReport
             SQL = "INSERT INTO PackagedReportAttr(" & Fields & ") VALUES (" & Values & ")"
 
             oData._WriteData(SQL)
+        Else
+            Return sVals
         End If
 
         sVals(0) = nCount & ":" & Me.txtReportName.Text
@@ -371,8 +375,9 @@ Partial Public Class frmPackedReport
             End Try
         Next
 
-        ' The form closes with UserCancel still False, so the calling _AddReport or _EditReport
+        ' The form closes with UserCancel False, so the calling _AddReport or _EditReport
         ' saves the settings.
+        Me.UserCancel = False
         Me.Close()
     End Sub
 
@@ -401,7 +406,7 @@ Partial Public Class frmPackedReport
     ''' its RecordSource as a saved query name, copies that query's SQL into the hidden txtFormula,
     ''' and lists the query's parameters. Under On Error Resume Next, any failing step, such as a
     ''' RecordSource that is not a saved query, is skipped and the method goes on to the next step.
-    ''' It ends by enabling OK regardless.
+    ''' It ends by enabling OK only if the database opened.
     ''' </summary>
     Private Sub cmbReport_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbReport.SelectedIndexChanged
         On Error Resume Next
@@ -411,6 +416,7 @@ Partial Public Class frmPackedReport
         ' The list is cleared first so parameters from a previously chosen report do not stay in
         ' the list.
         Me.lsvParameters.Items.Clear()
+        Me.txtFormula.Text = ""
 
         oErr._ResetError(sender, ErrProv)
 
@@ -422,7 +428,9 @@ Partial Public Class frmPackedReport
 
         oErr._BusyProgress(40, "Opening database...", False)
 
+        Err.Clear()
         oAcc.OpenCurrentDatabase(Me.txtDBLocation.Text, False, Me.txtDBPassword.Text)
+        Dim DBOpened As Boolean = (Err.Number = 0)
 
         oAcc.Visible = False
 
@@ -464,7 +472,7 @@ Partial Public Class frmPackedReport
 
         ' This event fires only when an item is selected from the list. Typing a name into the
         ' combo does not enable OK when adding a report.
-        Me.cmdOK.Enabled = True
+        Me.cmdOK.Enabled = DBOpened
     End Sub
 
     Private Sub cmbReport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbReport.Click
@@ -536,6 +544,7 @@ Partial Public Class frmPackedReport
                 Me.cmbReport.Items.Add(oDoc.Name)
             Next
 
+            DB.Close()
             DB = Nothing
         Catch ex As Exception
             _ErrorHandle("Could not connect to the selected database. Please make sure that you have entered the correct path and that you have entered a valid password", Err.Number, "cmdDBLoc_Click", 0, "")
