@@ -30,6 +30,7 @@ Public Class frmParameters
     ''' can use it while the dialog is open.
     ''' </summary>
     Dim nID As Integer
+    Dim oError As New ErrorProvider
 
     Public Sub New()
         MyBase.New()
@@ -155,6 +156,7 @@ Public Class frmParameters
 
             ' Passes the selected parameter's name and the stored report ID; an empty result
             ' leaves the current text alone.
+            If lsvParameters.SelectedItems.Count = 0 Then Exit Sub
             sParam = oDyn._AddParameterDynamicQuery(lsvParameters.SelectedItems(0).Text, nID)
 
             If sParam.Length > 0 Then
@@ -177,8 +179,11 @@ Public Class frmParameters
         Me.Close()
     End Sub
 
+    Private Sub frmParameters_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        oError.Dispose()
+    End Sub
+
     Private Sub txtValue_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtValue.Validating
-        Dim oError As New ErrorProvider
         Dim IsValid As Boolean
 
         ' Values wrapped in [ ] or < > skip the type check entirely.
@@ -222,9 +227,9 @@ Public Class frmParameters
                 DAO.DataTypeEnum.dbDouble, DAO.DataTypeEnum.dbInteger
 
                     ' Every numeric type, including dbDouble and dbCurrency, is checked with
-                    ' Int32.Parse, so "42" passes while "3.5" is flagged.
+                    ' Double.Parse, so "42" and "3.5" both pass.
                     Try
-                        Int32.Parse(txtValue.Text)
+                        Double.Parse(txtValue.Text)
                         IsValid = True
                     Catch ex As Exception
                         IsValid = False
