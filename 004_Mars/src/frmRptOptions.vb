@@ -47,6 +47,8 @@ Public Class frmRptOptions
             End If
         Catch ex As Exception
 
+        Finally
+            If rs IsNot Nothing Then rs.Close()
         End Try
 
         ' Blocks until cmdOK or cmdCancel closes the form.
