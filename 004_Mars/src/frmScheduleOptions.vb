@@ -148,7 +148,7 @@ Public Class frmScheduleOptions
         ' through its DialogResult.
         Me.ShowDialog()
 
-        If UserCancel = True Then
+        If UserCancel = True Or Me.DialogResult <> DialogResult.OK Then
             Return Now.Date
         End If
 
@@ -218,7 +218,7 @@ Public Class frmScheduleOptions
 
         Me.ShowDialog()
 
-        If UserCancel = True Then
+        If UserCancel = True Or Me.DialogResult <> DialogResult.OK Then
             Return String.Empty
         End If
 
@@ -328,7 +328,7 @@ Public Class frmScheduleOptions
 
         Me.ShowDialog()
 
-        If UserCancel = True Then
+        If UserCancel = True Or Me.DialogResult <> DialogResult.OK Then
             Return Now.Date
         End If
 
@@ -487,6 +487,7 @@ eh:
                 End If
         End Select
 
+        Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub
 
