@@ -177,8 +177,10 @@ Partial Public Class frmSingleProp
             ucUpdate.cmbRpt.Text = 0.25
         End If
 
-        txtDesc.Text = RemoveNull(oRs("description").Value)
-        txtKeyWord.Text = RemoveNull(oRs("keyword").Value)
+        If oRs.EOF = False Then
+            txtDesc.Text = RemoveNull(oRs("description").Value)
+            txtKeyWord.Text = RemoveNull(oRs("keyword").Value)
+        End If
 
         oRs.Close()
 
@@ -267,6 +269,7 @@ Partial Public Class frmSingleProp
                         ' blank and the removal below matches nothing.
                         cmbKey.Text = oRs("keyparameter").Value
                     End If
+                    oRs.Close()
                 End If
 
                 'remove the selected parameter from the list
@@ -380,15 +383,20 @@ Partial Public Class frmSingleProp
             odb = oEng.OpenDatabase(Path, False, False, ";PWD=" & txtDBPassword.Text)
             cmbReport.Enabled = True
 
+            cmbReport.Items.Clear()
+
             For Each oDoc In odb.Containers("reports").Documents
                 cmbReport.Items.Add(oDoc.Name)
             Next
 
+            odb.Close()
             odb = Nothing
 
             cmbReport.Text = oSelected
         Catch ex As Exception
             _ErrorHandle(Err.Description, Err.Number, "cmdDBLoc_Click", 0, "")
+        Finally
+            If odb IsNot Nothing Then odb.Close()
         End Try
     End Sub
 
