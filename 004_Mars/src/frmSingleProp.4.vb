@@ -16,8 +16,8 @@ Partial Public Class frmSingleProp
     ''' Checks the General, Schedule and Output settings in a fixed order and stops at the first
     ''' failure. On a failure it shows the matching group and sets an error-provider message. Only
     ''' when every check passes does it write two UPDATE statements, one to ReportAttr and one to
-    ''' ScheduleAttr, both with the same WHERE clause. Any runtime error jumps to L0 and leaves
-    ''' quietly, so Apply stays enabled and OkayToClose is not set here.
+    ''' ScheduleAttr, both with the same WHERE clause. Any runtime error jumps to L0, which reports
+    ''' it and leaves, so Apply stays enabled and OkayToClose is not set here.
     ''' </summary>
     Private Sub cmdApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdApply.Click
         On Error GoTo L0
@@ -29,8 +29,8 @@ Partial Public Class frmSingleProp
 
         Dim SQLVal As String
 
-        ' The checks form one ElseIf chain. When Repeat is checked and its two checks pass, the
-        ' chain ends there, so the assume-fail and blank-report checks below are not reached.
+        ' The General and Schedule checks form one ElseIf chain. The assume-fail and blank-report
+        ' checks below form a second chain that runs after it.
         If txtName.Text = "" Then
             Me.grpGeneral.Visible = True
             Me.grpGeneral.BringToFront()
@@ -74,10 +74,12 @@ Partial Public Class frmSingleProp
                 ucUpdate.RepeatUntil.Focus()
                 Exit Sub
             End If
-        ElseIf chkAssumeFail.Checked = True And cmbAssumeFail.Text = "" Then
-            Me.grpOutput.Visible = True
-            Me.grpOutput.BringToFront()
-            Me.Label1.Text = "Output"
+        End If
+
+        If chkAssumeFail.Checked = True And cmbAssumeFail.Text = "" Then
+            Me.grpErrHandle.Visible = True
+            Me.grpErrHandle.BringToFront()
+            Me.Label1.Text = "Error Handling"
             Me.ep.SetError(Me.cmbAssumeFail, "Please select the amount before a schedule is assumed as failed")
             Me.cmbAssumeFail.Focus()
             Exit Sub
@@ -86,9 +88,9 @@ Partial Public Class frmSingleProp
             ' report; the ignore option needs none.
             If (optAlert.Checked = True Or optAlertandReport.Checked = True) And _
             txtAlertTo.Text = "" Then
-                Me.grpOutput.Visible = True
-                Me.grpOutput.BringToFront()
-                Me.Label1.Text = "Output"
+                Me.grpErrHandle.Visible = True
+                Me.grpErrHandle.BringToFront()
+                Me.Label1.Text = "Error Handling"
                 Me.ep.SetError(Me.txtAlertTo, "Please specify the blank report alert recipients")
                 Me.txtAlertTo.Focus()
                 Exit Sub
@@ -165,6 +167,7 @@ Partial Public Class frmSingleProp
 
         Exit Sub
 L0:
+        _ErrorHandle(Err.Description, Err.Number, "frmSingleProp.cmdApply_Click", 0, "")
 
         Exit Sub
     End Sub
@@ -292,6 +295,7 @@ L0:
     ''' The parameters are saved before that flag is checked.
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
+        OkayToClose = False
         Me.cmdApply_Click(sender, e)
 
         Dim oRpt As New clsMarsReport
