@@ -114,8 +114,10 @@ Public Class frmSingleScheduleWizard
             oAcc = Nothing
 
         Catch ex As Exception
-            ' On any failure Access is closed without saving any of its objects.
-            oAcc.Quit(Access.AcQuitOption.acQuitSaveNone)
+            _ErrorHandle(Err.Description, Err.Number, "cmdTestRpt_Click", 0, "")
+            ' On any failure a started Access is closed without saving any of its objects.
+            If oAcc IsNot Nothing Then oAcc.Quit(Access.AcQuitOption.acQuitSaveNone)
+            oAcc = Nothing
         End Try
     End Sub
 
@@ -187,7 +189,9 @@ Public Class frmSingleScheduleWizard
                         ucSet.RepeatUntil.Focus()
                         Return
                     End If
-                ElseIf ucSet.optCustom.Checked = True And _
+                End If
+
+                If ucSet.optCustom.Checked = True And _
                     (ucSet.cmbCustom.Text.Length = 0 Or ucSet.cmbCustom.Text = "[New]") Then
                     ErrProv.SetError(ucSet.cmbCustom, "Please select a valid calendar")
                     ucSet.cmbCustom.Focus()
@@ -296,12 +300,13 @@ Public Class frmSingleScheduleWizard
 
     Private Sub cmbReport_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbReport.SelectedIndexChanged
         ' Every step below runs even if an earlier one fails, so a report whose record source is
-        ' not a saved query leaves lsvParameters empty and txtFormula holding its previous text.
+        ' not a saved query leaves lsvParameters and txtFormula empty.
         On Error Resume Next
 
         Dim I As Integer
 
         lsvParameters.Items.Clear()
+        txtFormula.Text = String.Empty
 
         oErr._ResetError(sender, ErrProv)
 
@@ -480,8 +485,10 @@ Public Class frmSingleScheduleWizard
                 cmbReport.Items.Add(oDoc.Name)
             Next
 
+            oDB.Close()
             oDB = Nothing
         Catch ex As Exception
+            If oDB IsNot Nothing Then oDB.Close()
             ' Any DAO failure, such as a wrong path or password, shows this message and leaves the
             ' report list as it was.
             _ErrorHandle("Could not connect to the selected database. Please make sure that you have entered the correct path and that you have entered a valid password", Err.Number, "cmdDBLoc_Click", 0, "")
@@ -490,8 +497,8 @@ Public Class frmSingleScheduleWizard
     End Sub
 
     Private Sub cmdFinish_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdFinish.Click
-        ' Any error before the Resume Next further down jumps to ErrorHandler and leaves silently,
-        ' keeping whatever rows were already written.
+        ' Any error before the Resume Next further down jumps to ErrorHandler, which reports it and
+        ' keeps whatever rows were already written.
         On Error GoTo ErrorHandler
         Dim lnID As Integer
         Dim clsMarsData As New clsMarsData
@@ -531,6 +538,8 @@ Public Class frmSingleScheduleWizard
         Dim rnk As Boolean = clsMarsData._WriteData(SQL)
 
         If rnk = False Then
+            oErr._BusyProgress(, , True)
+            MessageBox.Show("The schedule could not be saved.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         Else
             'then insert into the schedule table
@@ -548,7 +557,7 @@ Public Class frmSingleScheduleWizard
             With ucSet
                 SQL = "INSERT INTO ScheduleAttr(ScheduleID,Frequency,StartDate,EndDate,NextRun,StartTime,Repeat,RepeatInterval,RepeatUntil,Status,ReportID,Description,KeyWord,CalendarName) " & _
             "VALUES(" & _
-            nScheduleID & ",'" & .sFrequency & "','" & ucSet.StartDate.Value & "','" & ucSet.EndDate.Value & "','" & ConDate(.StartDate.Value.Date) & " " & ConTime(ucSet.RunAt.Value) & "','" & _
+            nScheduleID & ",'" & .sFrequency & "','" & ConDate(ucSet.StartDate.Value) & " " & ConTime(ucSet.StartDate.Value) & "','" & ConDate(ucSet.EndDate.Value) & " " & ConTime(ucSet.EndDate.Value) & "','" & ConDate(.StartDate.Value.Date) & " " & ConTime(ucSet.RunAt.Value) & "','" & _
             .RunAt.Value.ToShortTimeString & "'," & CInt(ucSet.chkRepeat.Checked) & "," & _
             .cmbRpt.Value & ",'" & _
             .RepeatUntil.Value.ToShortTimeString & "'," & Convert.ToInt32(ucSet.chkStatus.Checked) & "," & _
@@ -558,14 +567,12 @@ Public Class frmSingleScheduleWizard
 
             rnk = clsMarsData._WriteData(SQL)
 
-            ' Runs before rnk is checked, so schedule options under 99999 move to nScheduleID even
-            ' when the ScheduleAttr insert failed.
-            clsMarsData._WriteData("UPDATE ScheduleOptions SET ScheduleID = " & nScheduleID & " WHERE ScheduleID = 99999")
-
             If rnk = False Then
                 ' If the schedule row fails, the report row just inserted is removed so no report
                 ' is left without a schedule.
                 clsMarsData._WriteData("DELETE FROM ReportAttr WHERE ReportID = " & lnID & " AND PackID = 0")
+                oErr._BusyProgress(, , True)
+                MessageBox.Show("The schedule could not be saved.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             Else
                 'insert into the destination table
@@ -581,8 +588,13 @@ Public Class frmSingleScheduleWizard
                     ' task and printer updates below are not checked.
                     clsMarsData._WriteData("DELETE FROM ScheduleAttr WHERE ReportID = " & lnID & " AND PackID = 0")
                     clsMarsData._WriteData("DELETE FROM ReportAttr WHERE ReportID = " & lnID & " AND PackID = 0")
+                    oErr._BusyProgress(, , True)
+                    MessageBox.Show("The schedule could not be saved.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
                 End If
+
+                ' Schedule options under 99999 move to nScheduleID once the ScheduleAttr row is kept.
+                MarsCommon.Execute("UPDATE ScheduleOptions SET ScheduleID = ? WHERE ScheduleID = 99999", nScheduleID)
 
                 ' Parameter values saved by frmParameters under 99999, the ID Button1_Click passes
                 ' to _SetParameters, are moved to the new report.
@@ -660,6 +672,8 @@ Public Class frmSingleScheduleWizard
         Exit Sub
 
 ErrorHandler:
+        _ErrorHandle(Err.Description, Err.Number, "cmdFinish_Click", 0, "")
+        oErr._BusyProgress(, , True)
         Exit Sub
     End Sub
 
