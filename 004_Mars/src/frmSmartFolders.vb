@@ -311,9 +311,10 @@ Public Class frmSmartFolders
 
             SQL = "INSERT INTO SmartFolderAttr (" & sCols & ") VALUES (" & SQL & ")"
 
-            ' When a criterion insert fails, the SmartFolders row for nID is deleted so the folder
-            ' does not appear, and the dialog stays open.
+            ' When a criterion insert fails, the SmartFolderAttr and SmartFolders rows for nID are
+            ' deleted so the folder does not appear, and the dialog stays open.
             If oData._WriteData(SQL) = False Then
+                MarsCommon.Execute("DELETE FROM SmartFolderAttr WHERE SmartID = ?", nID)
                 oData._WriteData("DELETE FROM SmartFolders WHERE SmartID = " & nID)
                 Exit Sub
             End If
