@@ -182,13 +182,13 @@ Public Class frmSmartProp
         Dim oRs As ADODB.Recordset = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
         ' When no header row is found, name, description and match type stay empty.
-        If oRs IsNot Nothing = True And oRs.EOF = False Then
+        If oRs IsNot Nothing = True AndAlso oRs.EOF = False Then
             txtName.Text = oRs("smartname").Value
             txtDesc.Text = oRs("smartdesc").Value
             cmbAnyAll.Text = oRs("smarttype").Value
         End If
 
-        oRs.Close()
+        If oRs IsNot Nothing Then oRs.Close()
 
         SQL = "SELECT * FROM SmartFolderAttr WHERE SmartID =" & nID
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
