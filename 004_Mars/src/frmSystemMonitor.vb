@@ -542,11 +542,11 @@ ErrHandler:
         If Me.optPackageAsc.Checked = True Then
             Dim oSchedules As clsMarsScheduler = New clsMarsScheduler
 
-            Me.grpSingleSort.Enabled = False
+            Me.grpPackageSort.Enabled = False
 
             oSchedules._DrawScheduleHistory(Me.tvPackage, clsMarsScheduler.enScheduleType.PACKAGE, 0, " ASC ")
 
-            Me.grpSingleSort.Enabled = True
+            Me.grpPackageSort.Enabled = True
 
         End If
     End Sub
@@ -555,11 +555,11 @@ ErrHandler:
         If Me.optPackageDesc.Checked = True Then
             Dim oSchedules As clsMarsScheduler = New clsMarsScheduler
 
-            Me.grpSingleSort.Enabled = False
+            Me.grpPackageSort.Enabled = False
 
             oSchedules._DrawScheduleHistory(Me.tvPackage, clsMarsScheduler.enScheduleType.PACKAGE, 0, " DESC ")
 
-            Me.grpSingleSort.Enabled = True
+            Me.grpPackageSort.Enabled = True
         End If
     End Sub
 
@@ -612,9 +612,9 @@ ErrHandler:
         If Res = Windows.Forms.DialogResult.Yes Then
             Dim SQL As String = "DELETE FROM SendWait"
             oData._WriteData(SQL)
+            Me.lsvEmailQueue.Items.Clear()
         End If
 
-        Me.lsvEmailQueue.Items.Clear()
 
     End Sub
 
@@ -640,7 +640,7 @@ ErrHandler:
 
             oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-            If Not oRs Is Nothing And _
+            If Not oRs Is Nothing AndAlso _
             oRs.EOF = False Then
 
 
@@ -662,6 +662,10 @@ ErrHandler:
                 ' two-entry MarsGlobal.rptFileNames, set globally before the send call.
                 MarsGlobal.rptFileNames = sFiles.Split("|"c)
 
+                oRs.Close()
+            Else
+                If oRs IsNot Nothing Then oRs.Close()
+                Continue For
             End If
 
 
@@ -831,6 +835,7 @@ ErrHandler:
 
                             oTasks._SetScheduleHistory(True, "User remove schedule from queue", frequency, 0, 0)
                         End If
+                        oRS.Close()
                     End If
                 Case "package"
                     scheduleID = oTasks.GetScheduleID(0, frequency, 0)
@@ -849,6 +854,7 @@ ErrHandler:
 
                             oTasks._SetScheduleHistory(True, "User remove schedule from queue", 0, frequency, 0)
                         End If
+                        oRS.Close()
                     End If
             End Select
 

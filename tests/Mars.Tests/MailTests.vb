@@ -373,6 +373,10 @@ Public Class MailTests
         Assert.Equal(2, oMon.lsvEmailQueue.Items.Count)
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM SendWait WHERE Subject = 'First'"))
 
+        ' No keeps the queue, and the list shows it still.
+        Answering(Sub() oMon.cmdRemoveAll.PerformClick(), DialogResult.No)
+        Assert.Equal(2, oMon.lsvEmailQueue.Items.Count)
+
         Answering(Sub() oMon.cmdRemoveAll.PerformClick(), DialogResult.Yes)
         Assert.Equal(0, oMon.lsvEmailQueue.Items.Count)
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM SendWait"))
@@ -397,6 +401,26 @@ Public Class MailTests
         Assert.Equal(0, oMon.lsvEmailQueue.Items.Count)
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM SendWait"))
         Assert.Equal("Weekly", Scalar("SELECT ScheduleName FROM EmailLog"))
+        oMon.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SendNowSkipsAQueuedMailThatIsNoLongerQueued()
+        UseSmtp()
+        Dim oMsg As New clsMarsMessaging
+        oMsg.AddToMailQueue("anna@example.com;", "First", "Body", "")
+        oMsg.AddToMailQueue("bob@example.com;", "Second", "Body", "")
+
+        Dim oMon As frmSystemMonitor = Monitor("Email Queue")
+
+        ' The background retry has sent the second mail since the list was drawn.
+        Exec("DELETE FROM SendWait WHERE Subject = 'Second'")
+        oMon.lsvEmailQueue.Items(0).Selected = True
+        oMon.lsvEmailQueue.Items(1).Selected = True
+        oMon.cmdSendNow.PerformClick()
+
+        Assert.StartsWith("X-Envelope-To: anna@example.com;", oServers.Received().Single())
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM SendWait"))
         oMon.Close()
     End Sub
 
