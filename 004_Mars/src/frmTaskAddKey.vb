@@ -20,7 +20,7 @@ Public Class frmTaskAddKey
     ''' 99999 when not given.
     ''' </summary>
     Public Function AddTask(Optional ByVal ScheduleID As Int32 = 99999, Optional ByVal ShowAfter As Boolean = True)
-        Me.ShowDialog()
+        If Me.ShowDialog() <> DialogResult.OK Then Return Nothing
 
         If UserCancel = True Then Return Nothing
 
@@ -71,16 +71,16 @@ Public Class frmTaskAddKey
 
         ' When no row matches, the controls keep their current contents and the dialog still
         ' opens.
-        If odr Is Nothing = False And odr.EOF = False Then
+        If odr Is Nothing = False AndAlso odr.EOF = False Then
             txtName.Text = odr("taskname").Value
             txtKey.Text = odr("filelist").Value
             ucReg.lblPath.Text = odr("programpath").Value
         End If
 
-        odr.Close()
+        If odr IsNot Nothing Then odr.Close()
 
         ' Blocks until Cancel closes the dialog or cmdOK_Click calls Close after its checks pass.
-        Me.ShowDialog()
+        If Me.ShowDialog() <> DialogResult.OK Then Return
 
         If UserCancel = True Then Return
 
@@ -133,6 +133,7 @@ Public Class frmTaskAddKey
             Exit Sub
         End If
 
+        Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub
 

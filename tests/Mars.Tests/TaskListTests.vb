@@ -155,6 +155,18 @@ Public Class TaskListTests
     End Sub
 
     <Fact>
+    Public Sub ATaskEditorClosedWithoutOKAddsNoTask()
+        Driving(Sub() oTasks.cmdAdd.PerformClick(),
+                Picking("Create Key"),
+                [On](Of frmTaskAddKey)(Sub(f)
+                                           f.txtName.Text = "Half done"
+                                           f.Close()
+                                       End Sub))
+
+        Assert.Equal("", Rows())
+    End Sub
+
+    <Fact>
     Public Sub APrintTaskPrintsItsFilesOnAPrinterOfTheMachine()
         Dim sFile As String = Path.Combine(sDir, "notice.txt")
         Dim sSpool As String = MachinePrinterFolder()
