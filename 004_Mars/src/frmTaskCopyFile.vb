@@ -23,7 +23,7 @@ Public Class frmTaskCopyFile
     Private Sub cmdAddFiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddFiles.Click
         With ofd
             .Multiselect = True
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Return
         End With
 
         Dim sPath As String
@@ -163,7 +163,7 @@ Public Class frmTaskCopyFile
         Dim sFiles As String
         Dim s As String
 
-        If Not oRs Is Nothing And oRs.EOF = False Then
+        If Not oRs Is Nothing AndAlso oRs.EOF = False Then
             txtName.Text = oRs("taskname").Value
 
             sFiles = oRs("filelist").Value
@@ -177,7 +177,7 @@ Public Class frmTaskCopyFile
             chkReplace.Checked = oRs("replacefiles").Value
         End If
 
-        oRs.Close()
+        If Not oRs Is Nothing Then oRs.Close()
 
         Me.ShowDialog()
 
