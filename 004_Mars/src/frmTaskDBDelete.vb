@@ -19,10 +19,10 @@ Public Class frmTaskDBDelete
     ''' </summary>
     Dim nStep As Integer = 1
     ''' <summary>
-    ''' Set only by Cancel; AddTask and EditTask read it after ShowDialog returns and skip saving
-    ''' when it is True, while closing through OK leaves it False.
+    ''' Starts True and is cleared only by OK; AddTask and EditTask read it after ShowDialog returns
+    ''' and skip saving when it is True.
     ''' </summary>
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
 
     Public Sub New()
         MyBase.New()
@@ -90,17 +90,17 @@ Public Class frmTaskDBDelete
 
             Select Case Me.cmbOperator.Text.ToLower
                 Case "begins with"
-                    Me.lsvWhere.Items.Add(sLogic & Me.cmbTables.Text & "." & Me.cmbColumns.Text & " LIKE '" & Me.cmbWhereValue.Text & "%'")
+                    Me.lsvWhere.Items.Add(sLogic & Me.cmbTables.Text & "." & Me.cmbColumns.Text & " LIKE '" & SQLPrepare(Me.cmbWhereValue.Text) & "%'")
                 Case "ends with"
-                    Me.lsvWhere.Items.Add(sLogic & Me.cmbTables.Text & "." & Me.cmbColumns.Text & " LIKE '%" & Me.cmbWhereValue.Text & "'")
+                    Me.lsvWhere.Items.Add(sLogic & Me.cmbTables.Text & "." & Me.cmbColumns.Text & " LIKE '%" & SQLPrepare(Me.cmbWhereValue.Text) & "'")
                 Case "contains"
-                    Me.lsvWhere.Items.Add(sLogic & Me.cmbTables.Text & "." & Me.cmbColumns.Text & " LIKE '%" & Me.cmbWhereValue.Text & "%'")
+                    Me.lsvWhere.Items.Add(sLogic & Me.cmbTables.Text & "." & Me.cmbColumns.Text & " LIKE '%" & SQLPrepare(Me.cmbWhereValue.Text) & "%'")
                 Case "does not contain"
-                    Me.lsvWhere.Items.Add(sLogic & Me.cmbTables.Text & "." & Me.cmbColumns.Text & " NOT LIKE '%" & Me.cmbWhereValue.Text & "%'")
+                    Me.lsvWhere.Items.Add(sLogic & Me.cmbTables.Text & "." & Me.cmbColumns.Text & " NOT LIKE '%" & SQLPrepare(Me.cmbWhereValue.Text) & "%'")
                 Case "does not begin with"
-                    Me.lsvWhere.Items.Add(sLogic & Me.cmbTables.Text & "." & Me.cmbColumns.Text & " NOT LIKE '" & Me.cmbWhereValue.Text & "%'")
+                    Me.lsvWhere.Items.Add(sLogic & Me.cmbTables.Text & "." & Me.cmbColumns.Text & " NOT LIKE '" & SQLPrepare(Me.cmbWhereValue.Text) & "%'")
                 Case "does not end with"
-                    Me.lsvWhere.Items.Add(sLogic & Me.cmbTables.Text & "." & Me.cmbColumns.Text & " NOT LIKE '%" & Me.cmbWhereValue.Text & "'")
+                    Me.lsvWhere.Items.Add(sLogic & Me.cmbTables.Text & "." & Me.cmbColumns.Text & " NOT LIKE '%" & SQLPrepare(Me.cmbWhereValue.Text) & "'")
                 Case "is empty"
                     Me.lsvWhere.Items.Add(sLogic & "(" & Me.cmbTables.Text & "." & Me.cmbColumns.Text & " IS NULL OR " & Me.cmbTables.Text & "." & Me.cmbColumns.Text & " ='')")
                 Case "is not empty"
@@ -113,8 +113,9 @@ Public Class frmTaskDBDelete
                 Case Else
                     oData = CType(Me.cmbColumns.Items(Me.cmbColumns.SelectedIndex), clsMyList)
                     ColType = oData.ItemData
-                    If ColType = 8 Or ColType = 129 Or ColType = 201 Or ColType = 203 Or ColType = 200 Or ColType = 202 Or ColType = 130 Then
-                        Me.lsvWhere.Items.Add(sLogic & Me.cmbColumns.Text & Me.cmbOperator.Text & "'" & Me.cmbWhereValue.Text & "'")
+                    If ColType = 8 Or ColType = 129 Or ColType = 201 Or ColType = 203 Or ColType = 200 Or ColType = 202 Or ColType = 130 _
+                    Or ColType = ADODB.DataTypeEnum.adDate Or ColType = ADODB.DataTypeEnum.adDBDate Or ColType = ADODB.DataTypeEnum.adDBTime Or ColType = ADODB.DataTypeEnum.adDBTimeStamp Then
+                        Me.lsvWhere.Items.Add(sLogic & Me.cmbColumns.Text & Me.cmbOperator.Text & "'" & SQLPrepare(Me.cmbWhereValue.Text) & "'")
                     Else
                         Me.lsvWhere.Items.Add(sLogic & Me.cmbColumns.Text & Me.cmbOperator.Text & Me.cmbWhereValue.Text)
                     End If
@@ -278,6 +279,7 @@ Public Class frmTaskDBDelete
             Exit Sub
         End If
 
+        Me.UserCancel = False
         Me.Close()
     End Sub
 
@@ -358,6 +360,8 @@ Public Class frmTaskDBDelete
                 If ShowAfter = True Then
                     oData.SetTaskRunWhen(nTaskID)
                 End If
+            Else
+                oRs.Close()
             End If
         End If
     End Sub
