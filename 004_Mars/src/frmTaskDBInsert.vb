@@ -8,7 +8,7 @@ Imports System.ServiceProcess
 Public Class frmTaskDBInsert
 
     Dim nStep As Integer = 1
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
 
     Public Sub New()
         MyBase.New()
@@ -53,12 +53,13 @@ Public Class frmTaskDBInsert
         Dim oMylist As clsMyList = cmbColumn.Items(cmbColumn.SelectedIndex)
         Dim nItemData As Integer = oMylist.ItemData
 
-        If nItemData = 8 Or nItemData = 129 Or nItemData = 201 Or nItemData = 203 Or nItemData = 200 Or nItemData = 202 Or nItemData = 130 Then
+        If nItemData = 8 Or nItemData = 129 Or nItemData = 201 Or nItemData = 203 Or nItemData = 200 Or nItemData = 202 Or nItemData = 130 _
+        Or nItemData = ADODB.DataTypeEnum.adDate Or nItemData = ADODB.DataTypeEnum.adDBDate Or nItemData = ADODB.DataTypeEnum.adDBTime Or nItemData = ADODB.DataTypeEnum.adDBTimeStamp Then
 
             lsvItem = New ListViewItem
             lsvItem.Text = cmbColumn.Text
             lsvSub = New ListViewItem.ListViewSubItem
-            lsvSub.Text = "'" & cmbValue.Text & "'"
+            lsvSub.Text = "'" & cmbValue.Text.Replace("'", "''") & "'"
             lsvItem.SubItems.Add(lsvSub)
 
             lsvInsert.Items.Add(lsvItem)
@@ -218,8 +219,8 @@ Public Class frmTaskDBInsert
 
                 For Each s As String In SendTo.Split("|")
                     If s.Length > 0 Then
-                        lsv = lsvInsert.Items.Add(s.Split(";")(0))
-                        lsv.SubItems.Add(s.Split(";")(1))
+                        lsv = lsvInsert.Items.Add(s.Split(New Char() {";"c}, 2)(0))
+                        lsv.SubItems.Add(s.Split(New Char() {";"c}, 2)(1))
                     End If
                 Next
 
@@ -280,6 +281,7 @@ Public Class frmTaskDBInsert
             Return
         End If
 
+        UserCancel = False
         Me.Close()
     End Sub
 End Class
