@@ -12,7 +12,7 @@ Public Class frmTaskDBUpdate
 
     Dim nStep As Integer
     Dim sOp As String
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
 
     Private Sub frmTaskDBUpdate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         nStep = 1
@@ -102,7 +102,9 @@ Public Class frmTaskDBUpdate
         nType = oList.ItemData
 
         If nType = 8 Or nType = 129 Or nType = 201 Or nType = 203 Or _
-        nType = 200 Or nType = 202 Or nType = 130 Then
+        nType = 200 Or nType = 202 Or nType = 130 Or nType = ADODB.DataTypeEnum.adDate Or _
+        nType = ADODB.DataTypeEnum.adDBDate Or nType = ADODB.DataTypeEnum.adDBTime Or _
+        nType = ADODB.DataTypeEnum.adDBTimeStamp Then
             lsvUpdate.Items.Add(cmbUpdateColumn.Text & " = '" & SQLPrepare(cmbUpdateValue.Text) & "'")
         Else
             lsvUpdate.Items.Add(cmbUpdateColumn.Text & " = " & cmbUpdateValue.Text)
@@ -159,7 +161,9 @@ Public Class frmTaskDBUpdate
                 nType = oList.ItemData
 
                 If nType = 8 Or nType = 129 Or nType = 201 Or nType = 203 Or _
-                nType = 200 Or nType = 202 Or nType = 130 Then
+                nType = 200 Or nType = 202 Or nType = 130 Or nType = ADODB.DataTypeEnum.adDate Or _
+                nType = ADODB.DataTypeEnum.adDBDate Or nType = ADODB.DataTypeEnum.adDBTime Or _
+                nType = ADODB.DataTypeEnum.adDBTimeStamp Then
                     lsvWhere.Items.Add(sOperator & cmbWhere.Text & _
                     cmbOperator.Text & "'" & SQLPrepare(cmbWhereValue.Text) & "'")
                 Else
@@ -273,6 +277,7 @@ Public Class frmTaskDBUpdate
             Exit Sub
         End If
 
+        UserCancel = False
         Me.Close()
     End Sub
 
@@ -331,7 +336,7 @@ Public Class frmTaskDBUpdate
 
         oRs = oData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-        If oRs Is Nothing = False And oRs.EOF = False Then
+        If oRs Is Nothing = False AndAlso oRs.EOF = False Then
             txtName.Text = oRs("taskname").Value
             sParam = oRs("programparameters").Value
 
@@ -356,7 +361,7 @@ Public Class frmTaskDBUpdate
             txtFinal.Text = oRs("msg").Value
         End If
 
-        oRs.Close()
+        If oRs Is Nothing = False Then oRs.Close()
 
         Me.ShowDialog()
 
