@@ -1,10 +1,10 @@
 Partial Public Class frmTaskDeleteFile
 
     ''' <summary>
-    ''' Only the Cancel button sets this, and so does Escape because the form makes it the
-    ''' CancelButton; any other way of closing leaves it False, and AddTask and EditTask then save.
+    ''' Starts True and only a validated OK clears it; any other way of closing leaves it True,
+    ''' and AddTask and EditTask then save nothing.
     ''' </summary>
-    Private UserCancel As Boolean
+    Private UserCancel As Boolean = True
 
     Public Sub New()
         InitializeComponent()
@@ -21,7 +21,7 @@ Partial Public Class frmTaskDeleteFile
 
         With ofd
             .Multiselect = True
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Return
         End With
 
         Files = ofd.FileNames
@@ -44,7 +44,7 @@ Partial Public Class frmTaskDeleteFile
     End Sub
 
     ''' <summary>
-    ''' Closing here without setting UserCancel makes the caller's ShowDialog return and the task be
+    ''' Clearing UserCancel here makes the caller's ShowDialog return and the task be
     ''' saved.
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
@@ -57,6 +57,7 @@ Partial Public Class frmTaskDeleteFile
             cmdAddFiles.Focus()
             Exit Sub
         End If
+        UserCancel = False
         Me.Close()
     End Sub
 
@@ -86,8 +87,9 @@ Partial Public Class frmTaskDeleteFile
         oData = New clsMarsData
         oTask = New clsMarsTask
 
-        ' FileList starts as Nothing, which VB concatenates as an empty string. Two files a and b
+        ' FileList starts as an empty string. Two files a and b
         ' give "a|b|", with a trailing pipe.
+        FileList = ""
         For Each libItem In Me.lsvFiles.Items
             FileList = FileList & libItem.Text & "|"
         Next
@@ -129,19 +131,19 @@ Partial Public Class frmTaskDeleteFile
 
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-        If Not oRs Is Nothing And oRs.EOF = False Then
+        If Not oRs Is Nothing AndAlso oRs.EOF = False Then
             Me.txtName.Text = oRs("taskname").Value
             FileList = oRs("filelist").Value
 
-            ' A stored "a|b|" splits into a, b and an empty string, and each of the three becomes
-            ' a list item.
-            For Each sFile In FileList.Split("|"c)
+            ' A stored "a|b|" splits into a and b; empty entries are dropped, and each of the
+            ' two becomes a list item.
+            For Each sFile In FileList.Split(New Char() {"|"c}, StringSplitOptions.RemoveEmptyEntries)
                 Me.lsvFiles.Items.Add(sFile)
             Next
         End If
 
         ' Runs whether or not a row was found.
-        oRs.Close()
+        If Not oRs Is Nothing Then oRs.Close()
 
         Me.ShowDialog()
 
