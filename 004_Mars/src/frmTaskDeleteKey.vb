@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Collects a task name and a registry key, then stores a RegistryDeleteKey task in the Tasks
-''' table. AddTask and EditTask both show the form modally and rely on UserCancel, set by the Cancel
+''' table. AddTask and EditTask both show the form modally and rely on UserCancel, cleared only by the OK
 ''' button, to decide whether to write anything. OK only closes the form once validation passes.
 ''' After writing, either method can call SetTaskRunWhen on a new frmTaskRunWhen.
 ''' </summary>
@@ -19,7 +19,7 @@ Public Class frmTaskDeleteKey
     ''' <summary>
     ''' Read after ShowDialog returns; True skips the database write.
     ''' </summary>
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
 #End Region
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
@@ -41,6 +41,7 @@ Public Class frmTaskDeleteKey
             Exit Sub
         End If
 
+        UserCancel = False
         Me.Close()
 
 
@@ -97,12 +98,12 @@ Public Class frmTaskDeleteKey
 
         ' Fields are copied only when the row exists; otherwise the dialog opens with its designer
         ' defaults.
-        If Not oRs Is Nothing And oRs.EOF = False Then
+        If Not oRs Is Nothing AndAlso oRs.EOF = False Then
             txtName.Text = oRs.Fields("taskname").Value
             ucReg.lblPath.Text = oRs.Fields("programpath").Value
         End If
 
-        oRs.Close()
+        If Not oRs Is Nothing Then oRs.Close()
 
         ShowDialog()
 
