@@ -9,10 +9,10 @@ Imports Microsoft.Win32
 Public Class frmTaskEmail
 #Region "vars"
     ''' <summary>
-    ''' Set only by the Cancel button. AddTask and EditTask read it after ShowDialog returns to
-    ''' choose between saving and leaving the table untouched.
+    ''' Starts True and is cleared only by a validated OK. AddTask and EditTask read it after
+    ''' ShowDialog returns to choose between saving and leaving the table untouched.
     ''' </summary>
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
     ''' <summary>
     ''' Used only by the MAPI address-book menu item, which fills whichever box oField currently
     ''' points at.
@@ -52,7 +52,7 @@ Public Class frmTaskEmail
 
     ''' <summary>
     ''' Only the task name and the To list are required. Any error icon set here is cleared by the
-    ''' matching TextChanged handler once the user types. Closing without setting UserCancel makes
+    ''' matching TextChanged handler once the user types. Clearing UserCancel before closing makes
     ''' the caller go on to save.
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
@@ -66,7 +66,7 @@ Public Class frmTaskEmail
             Exit Sub
         End If
 
-
+        UserCancel = False
         Me.Close()
     End Sub
 
@@ -145,7 +145,7 @@ Public Class frmTaskEmail
             End If
         End If
 
-        oRs.Close()
+        If Not oRs Is Nothing Then oRs.Close()
 
         Me.ShowDialog()
 
