@@ -1,7 +1,7 @@
 Public Class frmTaskFTPCreateDirectory
     Inherits frmTaskMaster
     ''' <summary>
-    ''' Set only by the Cancel button, whose DialogResult closes the dialog; AddTask and EditTask
+    ''' Set before the dialog is shown and cleared only once the OK checks pass; AddTask and EditTask
     ''' read it after ShowDialog returns to decide whether to write anything.
     ''' </summary>
     Dim UserCancel As Boolean
@@ -59,7 +59,8 @@ Public Class frmTaskFTPCreateDirectory
                 End If
             Next
 
-            ' Closing here leaves UserCancel False, so the caller goes on to save.
+            ' Clearing UserCancel here lets the caller go on to save.
+            Me.UserCancel = False
             Me.Close()
         End If
     End Sub
@@ -71,6 +72,7 @@ Public Class frmTaskFTPCreateDirectory
     ''' and the browser's fields.
     ''' </summary>
     Public Function AddTask(Optional ByVal ScheduleID As Integer = 99999, Optional ByVal ShowAfter As Boolean = True)
+        UserCancel = True
         Me.ShowDialog()
 
         If UserCancel = True Then Exit Function
@@ -118,7 +120,7 @@ Public Class frmTaskFTPCreateDirectory
 
         ' Fields are filled only when the row exists; the browser then reconnects with the stored
         ' settings and lists the saved path, giving the duplicate check content to compare.
-        If Not oRs Is Nothing And Not oRs.EOF Then
+        If Not oRs Is Nothing AndAlso Not oRs.EOF Then
             txtName.Text = oRs("taskname").Value
             txtDirectory.Text = oRs("programpath").Value
 
@@ -150,8 +152,9 @@ Public Class frmTaskFTPCreateDirectory
 
         End If
 
-        oRs.Close()
+        If Not oRs Is Nothing Then oRs.Close()
 
+        UserCancel = True
         Me.ShowDialog()
 
         If UserCancel = True Then Exit Sub
