@@ -30,12 +30,14 @@ Public Class frmTaskFTPDeleteDirectory
             Return
         End If
 
+        UserCancel = False
         Me.Close()
     End Sub
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         UserCancel = True
     End Sub
     Public Function AddTask(Optional ByVal ScheduleID As Integer = 99999, Optional ByVal ShowAfter As Boolean = True)
+        UserCancel = True
         ShowDialog()
 
 
@@ -87,7 +89,7 @@ Public Class frmTaskFTPDeleteDirectory
 
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-        If oRs Is Nothing = False And Not oRs.EOF Then
+        If oRs Is Nothing = False AndAlso Not oRs.EOF Then
             txtName.Text = oRs.Fields("taskname").Value
 
             sFile = oRs.Fields("filelist").Value
@@ -127,8 +129,9 @@ Public Class frmTaskFTPDeleteDirectory
 
         End If
 
-        oRs.Close()
+        If oRs IsNot Nothing Then oRs.Close()
 
+        UserCancel = True
         ShowDialog()
 
 
