@@ -11,10 +11,10 @@ Public Class frmTaskFTPDeleteFile
     ''' </summary>
     Dim ftpBrowser As ucFTPBrowser
     ''' <summary>
-    ''' Only the Cancel handler sets this. AddTask and EditTask read it after ShowDialog returns and
-    ''' skip the database write when it is True.
+    ''' Starts True and only a successful OK clears it. AddTask and EditTask read it after ShowDialog
+    ''' returns and skip the database write when it is True.
     ''' </summary>
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
 
     Private Sub frmTaskFTPDeleteFile_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' EditTask may already have built and filled the browser before ShowDialog raises Load.
@@ -47,7 +47,8 @@ Public Class frmTaskFTPDeleteFile
             ftpBrowser.cmdConnect.Focus()
             Exit Sub
         End If
-        ' Closing without setting UserCancel is what lets the caller go on to save.
+        ' Clearing UserCancel before closing is what lets the caller go on to save.
+        UserCancel = False
         Me.Close()
     End Sub
 
@@ -123,7 +124,7 @@ Public Class frmTaskFTPDeleteFile
 
         ' The fields are filled only when a matching row exists. Otherwise the dialog opens with
         ' its empty defaults.
-        If oRecord Is Nothing = False And oRecord.EOF = False Then
+        If oRecord Is Nothing = False AndAlso oRecord.EOF = False Then
 
             txtName.Text = oRecord("taskname").Value
             sFile = oRecord("filelist").Value
@@ -170,7 +171,7 @@ Public Class frmTaskFTPDeleteFile
 
         End If
 
-        oRecord.Close()
+        If oRecord IsNot Nothing Then oRecord.Close()
 
         Me.ShowDialog()
 
