@@ -21,10 +21,10 @@ Public Class frmTaskFTPDownload
     ''' </summary>
     Dim nStep As Int32 = 0
     ''' <summary>
-    ''' Set only by Cancel; AddTask and EditTask read it after ShowDialog returns to decide whether
-    ''' to save.
+    ''' Starts True and is cleared only by OK; AddTask and EditTask read it after ShowDialog returns
+    ''' to decide whether to save.
     ''' </summary>
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
 
     Private Sub cmdBrowse_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
         Dim fPath As String = ""
@@ -115,7 +115,7 @@ Public Class frmTaskFTPDownload
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        ' OK is enabled only on Page2; closing without setting UserCancel lets the calling method
+        ' OK is enabled only on Page2; clearing UserCancel before closing lets the calling method
         ' go on to save.
         If txtName.Text.Length = 0 Then
             ep.SetError(txtName, "Please enter the task name")
@@ -127,6 +127,7 @@ Public Class frmTaskFTPDownload
             Exit Sub
         End If
 
+        UserCancel = False
         Me.Close()
     End Sub
 
@@ -201,7 +202,7 @@ Public Class frmTaskFTPDownload
 
         ' The form is filled from the stored row before it is shown, so the user sees the saved
         ' settings.
-        If oRs Is Nothing = False And oRs.EOF = False Then
+        If oRs Is Nothing = False AndAlso oRs.EOF = False Then
             txtName.Text = oRs("taskname").Value
             txtDirectory.Text = oRs("programpath").Value
             FTPFileList = oRs("filelist").Value
@@ -246,7 +247,7 @@ Public Class frmTaskFTPDownload
 
         End If
 
-        oRs.Close()
+        If oRs Is Nothing = False Then oRs.Close()
 
         Me.ShowDialog()
 
@@ -261,7 +262,7 @@ Public Class frmTaskFTPDownload
             "FTPPort = " & PortValue(.txtPort.Text) & "," & _
             "FTPuser = '" & SQLPrepare(.txtUserName.Text) & "'," & _
             "FTPPassword = '" & SQLPrepare(.txtPassword.Text) & "'," & _
-            "FTPDirectory = '" & SQLPrepare(.lblPath.Text) & "'," & _
+            "FTPDirectory = '" & SQLPrepare("/" & .lblPath.Text.TrimStart("/"c)) & "'," & _
             "ProgramPath = '" & SQLPrepare(txtDirectory.Text) & "'," & _
             "ReplaceFiles = " & Convert.ToInt32(Me.chkOverwrite.Checked) & "," & _
             "FileList = '" & SQLPrepare(FTPFileList) & "'"
