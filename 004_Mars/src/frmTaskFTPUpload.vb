@@ -8,7 +8,7 @@ Partial Public Class frmTaskFTPUpload
     ''' buttons. After a write, frmTaskRunWhen sets the timing when ShowAfter is True.
     ''' </summary>
     Dim nStep As Int32 = 0
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
     ''' <summary>
     ''' Created once, in Load or earlier by EditTask, so a pre-filled browser is not replaced when
     ''' the form loads.
@@ -49,7 +49,7 @@ Partial Public Class frmTaskFTPUpload
         With ofd
             .Multiselect = True
 
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Exit Sub
         End With
 
         ' Every chosen path is appended, even one already listed, so duplicates are saved as they
@@ -117,8 +117,8 @@ Partial Public Class frmTaskFTPUpload
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
 
-        ' Checks stop at the first failure, so one error shows per click, and the form closes with
-        ' UserCancel still False only when both pass.
+        ' Checks stop at the first failure, so one error shows per click, and UserCancel is set
+        ' False only when both pass.
         If txtName.Text.Length = 0 Then
             ep.SetError(txtName, "Please enter a name for this task")
             txtName.Focus()
@@ -126,6 +126,7 @@ Partial Public Class frmTaskFTPUpload
             ep.SetError(lsvFiles, "Please select the files to upload")
             cmdAddFiles.Focus()
         Else
+            UserCancel = False
             Me.Close()
         End If
 
@@ -197,7 +198,7 @@ Partial Public Class frmTaskFTPUpload
 
         ' A missing row leaves the fields empty, but the form still opens and the UPDATE below
         ' still targets nTaskID.
-        If oRs Is Nothing = False And oRs.EOF = False Then
+        If oRs Is Nothing = False AndAlso oRs.EOF = False Then
             txtName.Text = oRs("taskname").Value
             sFiles = oRs("filelist").Value
 
@@ -242,7 +243,7 @@ Partial Public Class frmTaskFTPUpload
 
         End If
 
-        oRs.Close()
+        If oRs Is Nothing = False Then oRs.Close()
 
         Me.ShowDialog()
 
