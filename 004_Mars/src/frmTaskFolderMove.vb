@@ -1,9 +1,9 @@
 Partial Public Class frmTaskFolderMove
     ''' <summary>
-    ''' Only the Cancel button sets this to True. AddTask and EditTask read it after ShowDialog
+    ''' It starts True, and only the OK button sets it to False. AddTask and EditTask read it after ShowDialog
     ''' returns, and skip every database write when it is set.
     ''' </summary>
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
 
     Public Sub New()
         MyBase.New()
@@ -25,7 +25,7 @@ Partial Public Class frmTaskFolderMove
 
         fbd.Description = "Select the folder to move"
 
-        fbd.ShowDialog()
+        If fbd.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Return
 
         sPath = fbd.SelectedPath
 
@@ -46,7 +46,7 @@ Partial Public Class frmTaskFolderMove
 
         fbd.Description = "Select the destination folder"
 
-        fbd.ShowDialog()
+        If fbd.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Return
 
         sPath = fbd.SelectedPath
 
@@ -61,7 +61,7 @@ Partial Public Class frmTaskFolderMove
     ''' <summary>
     ''' The fields are checked in this order: name, source, then destination. Only the first empty
     ''' one gets an error icon and focus. The form closes only when all three are filled, so AddTask
-    ''' and EditTask then go on with UserCancel still False.
+    ''' and EditTask then go on with UserCancel set to False.
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         If txtName.Text = "" Then
@@ -77,6 +77,7 @@ Partial Public Class frmTaskFolderMove
             txtNew.Focus()
             Exit Sub
         Else
+            Me.UserCancel = False
             Me.Close()
         End If
     End Sub
@@ -152,14 +153,14 @@ Partial Public Class frmTaskFolderMove
         oTask = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
         ' If no row matches, the text boxes stay empty and the user sees a blank form.
-        If Not oTask Is Nothing And oTask.EOF = False Then
+        If Not oTask Is Nothing AndAlso oTask.EOF = False Then
             txtName.Text = oTask.Fields("taskname").Value
             txtOld.Text = oTask.Fields("programpath").Value
             txtNew.Text = oTask.Fields("filelist").Value
         End If
 
         ' The recordset is closed before ShowDialog, so it is not held open while the user edits.
-        oTask.Close()
+        If Not oTask Is Nothing Then oTask.Close()
 
         Me.ShowDialog()
 
