@@ -75,7 +75,13 @@ Public Class frmTaskManager
 
         ' The file is moved before the Tag changes, so if Move throws, the Tag still points at the
         ' existing file.
-        System.IO.File.Move(lsvItem.Tag, sAppPath & "Tasks\" & e.Label & ".xml")
+        Try
+            System.IO.File.Move(lsvItem.Tag, sAppPath & "Tasks\" & e.Label & ".xml")
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            e.CancelEdit = True
+            Exit Sub
+        End Try
         lsvItem.Tag = sAppPath & "Tasks\" & e.Label & ".xml"
     End Sub
 
