@@ -51,12 +51,12 @@ Public Class frmTaskPause
         oRs = clsMarsData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
         ' If no row matches, the controls keep their defaults: an empty name and an interval of 1.
-        If oRs Is Nothing = False And oRs.EOF = False Then
+        If oRs Is Nothing = False AndAlso oRs.EOF = False Then
             txtName.Text = oRs("taskname").Value
             txtInterval.Value = oRs("pauseint").Value
         End If
 
-        oRs.Close()
+        If oRs Is Nothing = False Then oRs.Close()
 
         'show the form
         Me.ShowDialog()
