@@ -12,6 +12,11 @@ Partial Public Class frmTaskPrint
     Private UserCancel As Boolean
 
     ''' <summary>
+    ''' Printer read by EditTask, selected once Load has filled the printer list.
+    ''' </summary>
+    Private StoredPrinter As String
+
+    ''' <summary>
     ''' Fills the printer list with every printer installed on the machine, so the task can only
     ''' target a printer picked from that list.
     ''' </summary>
@@ -24,6 +29,8 @@ Partial Public Class frmTaskPrint
         For Each p As String In PrinterSettings.InstalledPrinters
             cmbPrinterName.Items.Add(p)
         Next
+
+        If StoredPrinter <> "" Then cmbPrinterName.Text = StoredPrinter
 
         FormatForWinXP(Me)
     End Sub
@@ -62,7 +69,7 @@ Partial Public Class frmTaskPrint
 
         With ofd
             .Multiselect = True
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Return
         End With
 
         oFiles = ofd.FileNames
@@ -148,9 +155,9 @@ Partial Public Class frmTaskPrint
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
         With oRs
-            If Not oRs Is Nothing And .EOF = False Then
+            If Not oRs Is Nothing AndAlso .EOF = False Then
                 Me.txtName.Text = .Fields("taskname").Value
-                Me.cmbPrinterName.Text = .Fields("printername").Value
+                StoredPrinter = .Fields("printername").Value
                 sFiles = .Fields("filelist").Value
 
                 ' The split yields an empty last piece after the trailing bar, which this skips.
@@ -159,7 +166,7 @@ Partial Public Class frmTaskPrint
                 Next
 
             End If
-            .Close()
+            If Not oRs Is Nothing Then .Close()
         End With
 
         Me.ShowDialog()
