@@ -105,7 +105,7 @@ Public Class frmTaskProgram
         Dim sVals As String
         Dim oRun As frmTaskRunWhen
 
-        If Not oRs Is Nothing And Not oRs.EOF Then
+        If Not oRs Is Nothing AndAlso Not oRs.EOF Then
             With oRs
                 Me.txtName.Text = .Fields("taskname").Value
                 Me.txtPath.Text = .Fields("programpath").Value
@@ -114,7 +114,7 @@ Public Class frmTaskProgram
             End With
         End If
 
-        oRs.Close()
+        If Not oRs Is Nothing Then oRs.Close()
 
         Me.ShowDialog()
 
