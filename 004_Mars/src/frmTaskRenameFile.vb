@@ -15,8 +15,8 @@ Public Class frmTaskRenameFile
     End Sub
 
     ''' <summary>
-    ''' Only the Cancel button sets this; AddTask and EditTask test it after ShowDialog returns to
-    ''' decide whether to write the task.
+    ''' Set True before the dialog is shown and cleared only by OK; AddTask and EditTask test it
+    ''' after ShowDialog returns to decide whether to write the task.
     ''' </summary>
     Private UserCancel As Boolean
 
@@ -76,7 +76,7 @@ Public Class frmTaskRenameFile
 
     ''' <summary>
     ''' Checks the fields in screen order and flags only the first empty one; closing on success
-    ''' leaves UserCancel False, which makes the caller save.
+    ''' sets UserCancel False, which makes the caller save.
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         If txtName.Text = "" Then
@@ -93,6 +93,7 @@ Public Class frmTaskRenameFile
             Exit Sub
         End If
 
+        UserCancel = False
         Me.Close()
     End Sub
 
@@ -105,6 +106,7 @@ Public Class frmTaskRenameFile
 
     Public Function AddTask(Optional ByVal ScheduleID As Integer = 99999, Optional ByVal ShowAfter As Boolean = True)
 
+        UserCancel = True
         Me.ShowDialog()
 
         If UserCancel = True Then Exit Function
@@ -168,6 +170,7 @@ Public Class frmTaskRenameFile
             End With
         End If
 
+        UserCancel = True
         Me.ShowDialog()
 
         If UserCancel = True Then Exit Sub
