@@ -63,7 +63,7 @@ Public Class frmTaskRunWhen
             SQL = "SELECT RunWhen, AfterType FROM Tasks WHERE TaskID = " & nTaskID
             oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-            If oRs Is Nothing = False And oRs.EOF = False Then
+            If oRs Is Nothing = False AndAlso oRs.EOF = False Then
                 ' Setting the text raises cmbRunWhen_SelectedIndexChanged, so a stored value goes
                 ' through the same edition check and enables or disables the options.
                 Me.cmbRunWhen.Text = oRs("runwhen").Value
@@ -80,16 +80,16 @@ Public Class frmTaskRunWhen
                 End With
             End If
 
-            oRs.Close()
+            If oRs IsNot Nothing Then oRs.Close()
         Else
             SQL = "SELECT MAX(TaskID) FROM Tasks"
             oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-            If oRs Is Nothing = False And oRs.EOF = False Then
+            If oRs Is Nothing = False AndAlso oRs.EOF = False Then
                 nTaskID = oRs(0).Value
             End If
 
-            oRs.Close()
+            If oRs IsNot Nothing Then oRs.Close()
         End If
 
         oData._DisposeRecordset(oRs)
@@ -125,6 +125,7 @@ Public Class frmTaskRunWhen
 
         oData._WriteData(SQL)
 
+        Return sValue
     End Function
 #End Region
 
