@@ -70,7 +70,7 @@ Public Class frmTaskSQLProc
         Dim SQL As String = "SELECT * FROM Tasks WHERE TaskID = " & nTaskID
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-        If Not oRs Is Nothing = True And oRs.EOF = False Then
+        If Not oRs Is Nothing = True AndAlso oRs.EOF = False Then
             txtName.Text = oRs("taskname").Value
             cmbProc.Text = oRs("printername").Value
             txtParameters.Text = oRs("programpath").Value
@@ -81,7 +81,7 @@ Public Class frmTaskSQLProc
             UcDSN.txtPassword.Text = GetDelimitedWord(sCon, 3, "|")
         End If
 
-        oRs.Close()
+        If Not oRs Is Nothing Then oRs.Close()
 
         Me.ShowDialog()
 
