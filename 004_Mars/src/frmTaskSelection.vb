@@ -45,7 +45,7 @@ Public Class frmTaskSelection
         ' GetNodeCount(False) counts only direct children, so only leaves dispatch. For example,
         ' "Internet" has 3 children and does nothing, and "FTP" has 5 and does nothing, while
         ' "Send Email" has 0 and goes on to the Select Case.
-        If Me.tvTaskTypes.SelectedNode.GetNodeCount(False) = 0 Then
+        If Not Me.tvTaskTypes.SelectedNode Is Nothing AndAlso Me.tvTaskTypes.SelectedNode.GetNodeCount(False) = 0 Then
             Dim entry As String
             ' Each variable below is used by at most one case, so a single call creates exactly
             ' one editor.
