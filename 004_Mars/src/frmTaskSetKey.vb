@@ -10,8 +10,8 @@
 Public Class frmTaskSetKey
     Inherits Mars.frmTaskMaster
     ''' <summary>
-    ''' Set only by cmdCancel_Click; AddTask and EditTask check it after ShowDialog returns to
-    ''' decide whether to write to the database.
+    ''' Set to True before ShowDialog and cleared by cmdOK_Click once validation passes; AddTask and
+    ''' EditTask check it after ShowDialog returns to decide whether to write to the database.
     ''' </summary>
     Dim UserCancel As Boolean
     Private Sub cmbKey_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbKey.SelectedIndexChanged
@@ -83,6 +83,8 @@ Public Class frmTaskSetKey
                 Next
         End Select
 
+        If Not objParentKey Is Nothing Then objParentKey.Close()
+
         Exit Sub
 L0:
         ' OpenSubKey gives Nothing for a key that does not exist, so the loop raises error 91 and
@@ -103,6 +105,7 @@ L0:
         Dim SQL As String
 
         ' Blocks until cmdOK_Click passes validation and closes the form, or Cancel is clicked.
+        UserCancel = True
         ShowDialog()
 
         If UserCancel = True Then Return Nothing
@@ -155,6 +158,7 @@ L0:
         ' Closed before the modal dialog, so the recordset is not held open while the user edits.
         If Not rsTemp Is Nothing Then rsTemp.Close()
 
+        UserCancel = True
         ShowDialog()
 
         If UserCancel = True Then Exit Sub
@@ -194,6 +198,7 @@ L0:
             Exit Sub
         End If
 
+        UserCancel = False
         Me.Close()
     End Sub
 
