@@ -68,10 +68,10 @@ Public Class frmTaskTableCreate
             Dim columnName As String
             Dim columnType As String
 
-            ' Compares the typed name, ignoring case, with each item's whole text, which holds the
-            ' column name followed by its type.
+            ' Compares the typed name, ignoring case, with the name part of each item's text, which
+            ' holds the column name followed by its type.
             For Each newItem In lsvColumns.Items
-                If txtColumnName.Text.ToLower = newItem.Text.ToLower Then
+                If newItem.Text.LastIndexOf(" ") > 0 AndAlso txtColumnName.Text.ToLower = newItem.Text.Substring(0, newItem.Text.LastIndexOf(" ")).Trim("["c, "]"c).ToLower Then
                     ep.SetError(txtColumnName, "The column name already exists in the table definition")
                     txtColumnName.Focus()
                     Exit Sub
@@ -122,6 +122,7 @@ Public Class frmTaskTableCreate
             Exit Sub
         End If
 
+        Me.DialogResult = DialogResult.OK
         Me.Close()
 
     End Sub
@@ -154,7 +155,7 @@ Public Class frmTaskTableCreate
         ' entries.
         ShowDialog()
 
-        If UserCancel = True Then Return
+        If UserCancel = True Or Me.DialogResult <> DialogResult.OK Then Return
 
         Dim oData As New clsMarsData
         Dim oTask As New clsMarsTask
@@ -207,7 +208,7 @@ Public Class frmTaskTableCreate
 
         oRs = oData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-        If Not oRs Is Nothing And oRs.EOF = False Then
+        If Not oRs Is Nothing AndAlso oRs.EOF = False Then
             txtName.Text = oRs("taskname").Value
             sVal = oRs("programparameters").Value
 
@@ -233,7 +234,7 @@ Public Class frmTaskTableCreate
             ' again. OK works at once, since the query is already filled in.
             Me.ShowDialog()
 
-            If UserCancel = True Then Return
+            If UserCancel = True Or Me.DialogResult <> DialogResult.OK Then Return
 
             ' Rebuilt from the list, since the user may have added or removed columns.
             strColumns = ""
@@ -265,6 +266,8 @@ Public Class frmTaskTableCreate
             If ShowAfter = True Then
                 oRunWhen.SetTaskRunWhen(nTaskID)
             End If
+        ElseIf Not oRs Is Nothing Then
+            oRs.Close()
         End If
     End Sub
     ''' <summary>
