@@ -26,6 +26,7 @@ Public Class frmTaskTableDelete
             Exit Sub
         End If
 
+        UserCancel = False
         Me.Close()
     End Sub
 
@@ -34,6 +35,7 @@ Public Class frmTaskTableDelete
     End Sub
 
     Public Sub AddTask(ByVal ScheduleID As Integer, Optional ByVal ShowAfter As Boolean = True)
+        UserCancel = True
         Me.ShowDialog()
 
         If UserCancel = True Then Exit Sub
@@ -92,7 +94,7 @@ Public Class frmTaskTableDelete
 
         oRs = clsMarsDataMDB._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-        If (oRs Is Nothing) = False And oRs.EOF = False Then
+        If (oRs Is Nothing) = False AndAlso oRs.EOF = False Then
             Me.txtName.Text = oRs("taskname").Value
 
             pp = oRs("programparameters").Value
@@ -105,6 +107,7 @@ Public Class frmTaskTableDelete
 
             oRs.Close()
 
+            UserCancel = True
             Me.ShowDialog()
 
             If UserCancel = True Then Exit Sub
@@ -131,6 +134,8 @@ Public Class frmTaskTableDelete
             If ShowAfter = True Then
                 frmTR.SetTaskRunWhen(nTaskID)
             End If
+        ElseIf (oRs Is Nothing) = False Then
+            oRs.Close()
         End If
     End Sub
 
