@@ -20,10 +20,10 @@ Public Class frmTaskTableModify
     ''' </summary>
     Dim nStep As Int32 = 1
     ''' <summary>
-    ''' Set only by the Cancel button; AddTask and EditTask return without writing anything when it
-    ''' is True.
+    ''' Starts True and is cleared by cmdOK_Click, so closing the window any other way writes
+    ''' nothing; AddTask and EditTask return without writing anything when it is True.
     ''' </summary>
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
 
     ''' <summary>
     ''' Only an added column needs a type, so switching to drop disables both the type list and the
@@ -78,6 +78,12 @@ Public Class frmTaskTableModify
 
                 ' Each failed check exits before nStep is incremented, so the wizard stays on page
                 ' two.
+                If cmbTables.Text = "" Then
+                    ep.SetError(cmbTables, "Please select the table to modify")
+                    cmbTables.Focus()
+                    Exit Sub
+                End If
+
                 Select Case cmbModifyType.Text
                     Case "ADD COLUMN"
                         If cmbColumnName.Text = "" Then
@@ -99,7 +105,9 @@ Public Class frmTaskTableModify
                             txtColumnSize.Focus()
                             Exit Sub
                         End If
-                    Case "DROP COLUMN"
+                    Case Else
+                        ' Anything but an add builds a DROP COLUMN statement below, so it needs a
+                        ' column name too.
                         If cmbColumnName.Text = "" Then
                             ep.SetError(cmbColumnName, "Please enter the column name")
                             cmbColumnName.Focus()
@@ -242,7 +250,7 @@ Public Class frmTaskTableModify
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
         ' When no row matches, the dialog is never shown and nothing is written.
-        If IsNothing(oRs) = False And oRs.EOF = False Then
+        If IsNothing(oRs) = False AndAlso oRs.EOF = False Then
             txtName.Text = oRs("taskname").Value
             strProgParam = oRs("programparameters").Value
             UcDSN.cmbDSN.Text = MarsCommon.GetDelimitedWord(strProgParam, 1, "|")
@@ -289,6 +297,8 @@ Public Class frmTaskTableModify
             If ShowAfter = True Then
                 oWizard.SetTaskRunWhen(nTaskID)
             End If
+        ElseIf IsNothing(oRs) = False Then
+            oRs.Close()
         End If
     End Sub
 
@@ -329,6 +339,7 @@ Public Class frmTaskTableModify
             Exit Sub
         End If
 
+        UserCancel = False
         Me.Close()
     End Sub
 
