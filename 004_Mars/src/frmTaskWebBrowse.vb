@@ -7,10 +7,10 @@ Public Class frmTaskWebBrowse
     ''' </summary>
     Dim WithEvents oIE As SHDocVw.InternetExplorer
     ''' <summary>
-    ''' Set to True only by the Cancel button. AddTask and EditTask read it after ShowDialog returns
-    ''' to decide whether to save.
+    ''' Starts as True, is set to False by the OK button and back to True by the Cancel button.
+    ''' AddTask and EditTask read it after ShowDialog returns to decide whether to save.
     ''' </summary>
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
 
     Private Sub cmdBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
         oIE = New SHDocVw.InternetExplorer
@@ -43,8 +43,9 @@ Public Class frmTaskWebBrowse
             Exit Sub
         End If
 
-        ' Closing without setting UserCancel tells AddTask or EditTask to go on and write the
+        ' Clearing UserCancel before closing tells AddTask or EditTask to go on and write the
         ' task.
+        UserCancel = False
         Me.Close()
     End Sub
 
@@ -108,12 +109,12 @@ Public Class frmTaskWebBrowse
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
         ' Fields are loaded only if the task row exists. Otherwise the dialog opens blank.
-        If oRs Is Nothing = False And oRs.EOF = False Then
+        If oRs Is Nothing = False AndAlso oRs.EOF = False Then
             Me.txtName.Text = oRs("taskname").Value
             Me.txtURL.Text = oRs("programpath").Value
         End If
 
-        oRs.Close()
+        If oRs IsNot Nothing Then oRs.Close()
 
         Me.ShowDialog()
 
