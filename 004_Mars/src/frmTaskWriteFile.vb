@@ -14,10 +14,10 @@ Partial Public Class frmTaskWriteFile
     End Sub
 
     ''' <summary>
-    ''' Set only by cmdCancel_Click; AddTask and EditTask read it after ShowDialog returns to decide
-    ''' whether to skip the database write.
+    ''' Starts True and is cleared by cmdOK_Click, so closing the window any other way skips the
+    ''' write; AddTask and EditTask read it after ShowDialog returns.
     ''' </summary>
-    Private UserCancel As Boolean
+    Private UserCancel As Boolean = True
 
     ''' <summary>
     ''' The dialog has OverwritePrompt off, so picking an existing file raises no warning; whether
@@ -55,6 +55,7 @@ Partial Public Class frmTaskWriteFile
             Return
         End If
 
+        UserCancel = False
         Me.Close()
     End Sub
 
@@ -138,7 +139,7 @@ Partial Public Class frmTaskWriteFile
 
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-        If Not oRs Is Nothing And oRs.EOF = False Then
+        If Not oRs Is Nothing AndAlso oRs.EOF = False Then
             txtName.Text = oRs("taskname").Value
             txtPath.Text = oRs("programpath").Value
             txtText.Text = oRs("msg").Value
@@ -152,7 +153,7 @@ Partial Public Class frmTaskWriteFile
 
         ' The recordset is closed before the modal dialog opens, so no cursor stays open while the
         ' user edits.
-        oRs.Close()
+        If Not oRs Is Nothing Then oRs.Close()
 
         Me.ShowDialog()
 
