@@ -210,10 +210,10 @@ Public Class frmUserSchedules
         Select Case node.Tag.split(":")(0).ToLower
             Case "report"
                 For Each x1 In Me.lsvSelected.Items
-                    ' A duplicate is judged by display text and kind, not by ID, so a second item
-                    ' with the same name and kind is refused. On a match the whole handler exits
-                    ' without adding anything.
-                    If x1.Text = node.Text And x1.Tag.split(":")(0) = "Report" Then
+                    ' A duplicate is judged by the whole tag, kind and ID, so the same item is
+                    ' refused while others sharing its name are not. On a match the whole handler
+                    ' exits without adding anything.
+                    If x1.Tag = node.Tag Then
                         Exit Sub
                     End If
                 Next
@@ -229,7 +229,7 @@ Public Class frmUserSchedules
                 Me.lsvSelected.Items.Add(lsv)
             Case "automation"
                 For Each x2 In Me.lsvSelected.Items
-                    If x2.Text = node.Text And x2.Tag.split(":")(0) = "Automation" Then
+                    If x2.Tag = node.Tag Then
                         Exit Sub
                     End If
                 Next
@@ -245,7 +245,7 @@ Public Class frmUserSchedules
                 Me.lsvSelected.Items.Add(lsv)
             Case "package"
                 For Each x3 In Me.lsvSelected.Items
-                    If x3.Text = node.Text And x3.Tag.split(":")(0) = "Package" Then
+                    If x3.Tag = node.Tag Then
                         Exit Sub
                     End If
                 Next
@@ -260,7 +260,7 @@ Public Class frmUserSchedules
                 Me.lsvSelected.Items.Add(lsv)
             Case "folder"
                 For Each x4 In Me.lsvSelected.Items
-                    If x4.Text = node.Text And x4.Tag.split(":")(0) = "Folder" Then
+                    If x4.Tag = node.Tag Then
                         Exit Sub
                     End If
                 Next
@@ -276,7 +276,7 @@ Public Class frmUserSchedules
                 Me.lsvSelected.Items.Add(lsv)
             Case "smartfolder"
                 For Each x5 In Me.lsvSelected.Items
-                    If x5.Text = node.Text And x5.Tag.split(":")(0) = "SmartFolder" Then
+                    If x5.Tag = node.Tag Then
                         Exit Sub
                     End If
                 Next
