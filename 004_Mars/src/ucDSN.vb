@@ -34,6 +34,7 @@ Public Class ucDSN
             ' A connection is tried with the DSN and the optional user ID and password; on an
             ' exception its message is shown on the combo and False is returned.
             oCon.Open(Me.cmbDSN.Text, Me.txtUserID.Text, Me.txtPassword.Text)
+            oCon.Close()
             Return True
         Catch ex As Exception
             ep.SetError(cmbDSN, ex.Message)
