@@ -211,12 +211,18 @@ Public Class ucFTPBrowser
             ' The server folder changes first, and only then is the name plus a slash appended to
             ' sPath.
             If lsvItem.Tag = "Folder" Then
-                oFTP.ChangeCurrentFolder(lsvItem.Text)
-                sPath &= lsvItem.Text & "/"
-                Me.lblPath.Text = sPath
-                GetDirContent()
+                Try
+                    oFTP.ChangeCurrentFolder(lsvItem.Text)
+                    sPath &= lsvItem.Text & "/"
+                    Me.lblPath.Text = sPath
+                    GetDirContent()
+                Catch ex As Exception
+                    _ErrorHandle(ex.Message, Err.Number, "ucFTPBrowser.lsvFTP_DoubleClick", 0, "")
+                End Try
             ElseIf lsvItem.Tag = "Up" Then
                 Try
+                    ' An empty or unset sPath is the login folder, so the server folder is not moved.
+                    If String.IsNullOrEmpty(sPath) Then Exit Sub
                     oFTP.ChangeToParentFolder()
                     ' Drops the last segment. For example, "a/b/" splits to {"a","b",""} with
                     ' upper bound 2, so only index 0 is kept and sPath becomes "a/". An empty
