@@ -9,9 +9,9 @@ Public Class ucRegistryBrowser
     ''' which hive and which key to read, and one child node is added per subkey name.
     ''' </summary>
     Private Sub tvRegistry_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvRegistry.AfterSelect
-        ' A failing statement is skipped and execution carries on with the next one, so the method
-        ' still reaches the expand and the Ready report unless it exits early.
-        On Error Resume Next
+        ' A failing statement stops the load; the handler at the end resets the progress report
+        ' and tells the user why the key could not be read.
+        On Error GoTo ErrHandler
         Dim oItem As TreeNode
         Dim oSubs As Object
         Dim oSubsurf As RegistryKey
@@ -134,6 +134,10 @@ Public Class ucRegistryBrowser
         MainKey.Expand()
         ' Resets the progress report once loading is finished.
         ui._BusyProgress(0, "Ready", True)
+        Exit Sub
+ErrHandler:
+        ui._BusyProgress(0, "Ready", True)
+        System.Windows.Forms.MessageBox.Show(Err.Description, "Registry", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
     End Sub
 
 End Class
