@@ -174,6 +174,7 @@ Public Class ucScheduleSet
             Dim oCal As New frmAddCalendar
 
             oCal.ShowDialog()
+            oCal.Dispose()
         Else
             Dim oSchedule As New clsMarsScheduler
 
