@@ -452,6 +452,9 @@ Partial Public Class ucTasks
             ' _ErrorHandle with the exception text, and the export stops.
             _ErrorHandle("Failed to export the task list (" & ex.Message & ")", Err.Number, "ucTasks.cmdSave_click", _
             0, "")
+        Finally
+            ' _CreateXML already closes the recordset after a successful save.
+            If Not oRs Is Nothing AndAlso oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
         End Try
     End Sub
 
@@ -551,7 +554,10 @@ Partial Public Class ucTasks
 
             ' A failed insert stops the import at once. Rows already inserted stay in the table,
             ' and the list is not reloaded.
-            If oData._WriteData(SQL) = False Then Exit Sub
+            If oData._WriteData(SQL) = False Then
+                oRs.Close()
+                Exit Sub
+            End If
 
             oRs.MoveNext()
             iTask += 1
