@@ -196,7 +196,7 @@ namespace vbSendMail
             {
                 // The count is read before any removal. The loop breaks right after RemoveAt, so
                 // the count that no longer matches the list is never used to index it.
-                int count = m_aEventSinkHelpers.Count;
+                int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
                 for (int i = 0; i < count; i++)
                 {
                     global::vbSendMail.__clsSendMail_SinkHelper sinkHelper = (global::vbSendMail.__clsSendMail_SinkHelper)m_aEventSinkHelpers[i];
@@ -268,7 +268,7 @@ namespace vbSendMail
             global::System.Threading.Monitor.Enter(this);
             try
             {
-                int count = m_aEventSinkHelpers.Count;
+                int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
                 for (int i = 0; i < count; i++)
                 {
                     global::vbSendMail.__clsSendMail_SinkHelper sinkHelper = (global::vbSendMail.__clsSendMail_SinkHelper)m_aEventSinkHelpers[i];
@@ -331,7 +331,7 @@ namespace vbSendMail
             global::System.Threading.Monitor.Enter(this);
             try
             {
-                int count = m_aEventSinkHelpers.Count;
+                int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
                 for (int i = 0; i < count; i++)
                 {
                     global::vbSendMail.__clsSendMail_SinkHelper sinkHelper = (global::vbSendMail.__clsSendMail_SinkHelper)m_aEventSinkHelpers[i];
@@ -394,7 +394,7 @@ namespace vbSendMail
             global::System.Threading.Monitor.Enter(this);
             try
             {
-                int count = m_aEventSinkHelpers.Count;
+                int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
                 for (int i = 0; i < count; i++)
                 {
                     global::vbSendMail.__clsSendMail_SinkHelper sinkHelper = (global::vbSendMail.__clsSendMail_SinkHelper)m_aEventSinkHelpers[i];
