@@ -142,7 +142,7 @@ namespace CalmeZa
 					// so the stale count never indexes past the end. Only the first sink whose
 					// delegate equals the handler is removed, so a handler added twice needs two
 					// removals. When nothing matches, nothing changes.
-					int count = m_aEventSinkHelpers.Count;
+					int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 					for (int i = 0; i < count; i++)
 					{
 						_ITunerEvents_SinkHelper _ITunerEvents_SinkHelper = (_ITunerEvents_SinkHelper)m_aEventSinkHelpers[i];
@@ -204,7 +204,7 @@ namespace CalmeZa
 				System.Threading.Monitor.Enter(this);
 				try
 				{
-					int count = m_aEventSinkHelpers.Count;
+					int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 					for (int i = 0; i < count; i++)
 					{
 						_ITunerEvents_SinkHelper _ITunerEvents_SinkHelper = (_ITunerEvents_SinkHelper)m_aEventSinkHelpers[i];
@@ -261,7 +261,7 @@ namespace CalmeZa
 				System.Threading.Monitor.Enter(this);
 				try
 				{
-					int count = m_aEventSinkHelpers.Count;
+					int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
 					for (int i = 0; i < count; i++)
 					{
 						_ITunerEvents_SinkHelper _ITunerEvents_SinkHelper = (_ITunerEvents_SinkHelper)m_aEventSinkHelpers[i];
