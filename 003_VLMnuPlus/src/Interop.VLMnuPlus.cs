@@ -157,7 +157,7 @@ namespace VLMnuPlus {
             lock(this) {
                 // The count is read once. The loop stops right after the single RemoveAt, so the
                 // shifted list is never indexed again.
-                int count = m_aEventSinkHelpers.Count;
+                int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; index < count; index++) {
                     __VLMenuPlus_SinkHelper helper = (__VLMenuPlus_SinkHelper)m_aEventSinkHelpers[index];
                     if (helper.m_ClearMenuHelpDelegate != null && 
@@ -202,7 +202,7 @@ namespace VLMnuPlus {
         /// </summary>
         public void remove_ShowMenuHelp(__VLMenuPlus_ShowMenuHelpEventHandler handler) {
             lock(this) {
-                int count = m_aEventSinkHelpers.Count;
+                int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; index < count; index++) {
                     __VLMenuPlus_SinkHelper helper = (__VLMenuPlus_SinkHelper)m_aEventSinkHelpers[index];
                     if (helper.m_ShowMenuHelpDelegate != null && 
@@ -243,7 +243,7 @@ namespace VLMnuPlus {
         /// </summary>
         public void remove_DrawMenuItemEx(__VLMenuPlus_DrawMenuItemExEventHandler handler) {
             lock(this) {
-                int count = m_aEventSinkHelpers.Count;
+                int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; index < count; index++) {
                     __VLMenuPlus_SinkHelper helper = (__VLMenuPlus_SinkHelper)m_aEventSinkHelpers[index];
                     if (helper.m_DrawMenuItemExDelegate != null && 
@@ -279,7 +279,7 @@ namespace VLMnuPlus {
         
         public void remove_DrawMenuItem(__VLMenuPlus_DrawMenuItemEventHandler handler) {
             lock(this) {
-                int count = m_aEventSinkHelpers.Count;
+                int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; index < count; index++) {
                     __VLMenuPlus_SinkHelper helper = (__VLMenuPlus_SinkHelper)m_aEventSinkHelpers[index];
                     if (helper.m_DrawMenuItemDelegate != null && 
@@ -318,7 +318,7 @@ namespace VLMnuPlus {
         
         public void remove_SetMenuItemSize(__VLMenuPlus_SetMenuItemSizeEventHandler handler) {
             lock(this) {
-                int count = m_aEventSinkHelpers.Count;
+                int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; index < count; index++) {
                     __VLMenuPlus_SinkHelper helper = (__VLMenuPlus_SinkHelper)m_aEventSinkHelpers[index];
                     if (helper.m_SetMenuItemSizeDelegate != null && 
@@ -354,7 +354,7 @@ namespace VLMnuPlus {
         
         public void remove_SetMenuItemAttributes(__VLMenuPlus_SetMenuItemAttributesEventHandler handler) {
             lock(this) {
-                int count = m_aEventSinkHelpers.Count;
+                int count = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; index < count; index++) {
                     __VLMenuPlus_SinkHelper helper = (__VLMenuPlus_SinkHelper)m_aEventSinkHelpers[index];
                     if (helper.m_SetMenuItemAttributesDelegate != null && 
