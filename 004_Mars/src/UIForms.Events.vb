@@ -77,9 +77,9 @@ Public Class ucEvents
 
     Private Sub cmdBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
         sfg.Title = "Please enter the name of the file"
-        sfg.ShowDialog()
+        If sfg.ShowDialog() <> Windows.Forms.DialogResult.OK Then Return
 
-        ' The dialog result is not read, so only an empty FileName leaves txtPath unchanged.
+        ' A cancelled dialog or an empty FileName leaves txtPath unchanged.
         If sfg.FileName.Length = 0 Then Return
 
         Me.txtPath.Text = sfg.FileName

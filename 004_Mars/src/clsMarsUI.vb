@@ -89,7 +89,7 @@ L0:
 
         data = oData._GetData(sSQL)
 
-        If data Is Nothing = False And data.EOF = False Then
+        If data Is Nothing = False AndAlso data.EOF = False Then
 
             Do While data.EOF = False
                 root = New TreeNode
@@ -105,7 +105,7 @@ L0:
             Loop
         End If
 
-        data.Close()
+        If data IsNot Nothing Then data.Close()
     End Sub
 
     Sub _AddChildren(ByVal oParent As TreeNode, Optional ByVal AllDetail As Boolean = False)

@@ -257,7 +257,7 @@ Public Class frmAddCalendar
         Dim MyUI As New clsMarsUI
 
         ofd.Title = "Select the calendar file to import..."
-        ofd.ShowDialog()
+        If ofd.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         If ofd.FileName.Length = 0 Then Exit Sub
 
@@ -367,7 +367,7 @@ Public Class frmAddCalendar
 
         sfd.OverwritePrompt = True
         sfd.Title = "Save calendar as..."
-        sfd.ShowDialog()
+        If sfd.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         If sfd.FileName.Length = 0 Then Exit Sub
 

@@ -200,9 +200,9 @@ Public Class frmAutoScheduleWizard
             ' NextRun is given the start date, and the run and repeat-until times are saved as
             ' short time strings. The two check boxes are stored as 0 or 1.
             sVals = nScheduleId & ",'" & ucSet.sFrequency & "','" & _
-            .StartDate.Value & "','" & _
-            .EndDate.Value & "','" & _
-            .StartDate.Value & "','" & _
+            ConDate(.StartDate.Value) & " " & ConTime(.StartDate.Value) & "','" & _
+            ConDate(.EndDate.Value) & " " & ConTime(.EndDate.Value) & "','" & _
+            ConDate(.StartDate.Value) & " " & ConTime(.StartDate.Value) & "','" & _
             .RunAt.Value.ToShortTimeString & "'," & _
             Convert.ToInt32(.chkRepeat.Checked) & ",'" & CDec(.cmbRpt.Value) & "','" & _
             .RepeatUntil.Value.ToShortTimeString & "'," & Convert.ToInt32(.chkStatus.Checked) & "," & nAutoID & ",'" & SQLPrepare(Me.txtDesc.Text) & "','" & _
@@ -214,7 +214,7 @@ Public Class frmAutoScheduleWizard
 
         oRes = oData._WriteData(SQL)
 
-        oData._WriteData("UPDATE ScheduleOptions SET ScheduleID = " & _
+        If oRes = True Then oData._WriteData("UPDATE ScheduleOptions SET ScheduleID = " & _
         nScheduleId & " WHERE ScheduleID = 99999")
 
         If oRes = False Then

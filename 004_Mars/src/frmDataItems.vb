@@ -1,10 +1,10 @@
 Public Class frmDataItems
     Dim oData As New clsMarsData
     ''' <summary>
-    ''' Set only by the Cancel button; _GetDataItem reads it after the modal dialog returns to
-    ''' choose between an empty result and the text box contents.
+    ''' Starts True and is cleared only by a validated OK; _GetDataItem reads it after the modal
+    ''' dialog returns to choose between an empty result and the text box contents.
     ''' </summary>
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
     ''' <summary>
     ''' Shows the validation message next to txtValue when OK is pressed with no text.
     ''' </summary>
@@ -274,6 +274,7 @@ Public Class frmDataItems
             Exit Sub
         End If
 
+        UserCancel = False
         Me.Close()
     End Sub
 

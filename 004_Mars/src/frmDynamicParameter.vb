@@ -17,10 +17,10 @@ Public Class frmDynamicParameter
     ''' </summary>
     Dim sOp As String
     ''' <summary>
-    ''' Set only by the Cancel button. Both public functions read it after ShowDialog returns to
-    ''' decide whether to return a result.
+    ''' Starts True and is cleared only by OK. Both public functions read it after ShowDialog
+    ''' returns to decide whether to return a result.
     ''' </summary>
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
     ''' <summary>
     ''' Tracks which panel is on top, "simple" or "advanced". Only in "simple" does cmdParse rebuild
     ''' txtQuery from the table, column and condition list before running it.
@@ -278,6 +278,7 @@ Public Class frmDynamicParameter
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
+        UserCancel = False
         Me.Close()
     End Sub
 

@@ -169,6 +169,7 @@ Partial Public Class frmDynamicSchedule
 
         Me.lsvParameters.Items.Clear()
         Me.cmbKey.Items.Clear()
+        Me.txtFormula.Text = String.Empty
 
         oErr._ResetError(sender, ep)
 
@@ -501,8 +502,8 @@ Partial Public Class frmDynamicSchedule
 
     ''' <summary>
     ''' Hands the key parameter and the ID 99999 to frmDynamicParameter, which builds the query that
-    ''' supplies the key values. An empty result means nothing was set. Otherwise the returned text
-    ''' is shown as the key parameter's value.
+    ''' supplies the key values. An empty result means nothing was set, and the option is cleared.
+    ''' Otherwise the returned text is shown as the key parameter's value.
     ''' </summary>
     Private Sub optDynamic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optDynamic.Click
         Dim oDynamic As New frmDynamicParameter
@@ -517,7 +518,10 @@ Partial Public Class frmDynamicSchedule
 
         sVal = oDynamic._AddParameterDynamicQuery(Me.cmbKey.Text, 99999)
 
-        If sVal.Length = 0 Then Exit Sub
+        If sVal.Length = 0 Then
+            Me.optDynamic.Checked = False
+            Exit Sub
+        End If
 
         For Each iPar In lsvParameters.Items
             If iPar.Text = Me.cmbKey.Text Then
@@ -681,8 +685,8 @@ Partial Public Class frmDynamicSchedule
                 With Me.ucSet
                     ' NextRun starts as the start date. Times are saved as short time strings, and
                     ' Repeat is saved as 0 or 1 from the check box.
-                    sVals = scheduleID & ",'" & .sFrequency & "','" & .StartDate.Value & "','" & .EndDate.Value & "','" & _
-                        .StartDate.Value & "','" & .RunAt.Value.ToShortTimeString & "'," & Convert.ToInt32(.chkRepeat.Checked) & "," & _
+                    sVals = scheduleID & ",'" & .sFrequency & "','" & ConDate(.StartDate.Value) & " " & ConTime(.StartDate.Value) & "','" & ConDate(.EndDate.Value) & " " & ConTime(.EndDate.Value) & "','" & _
+                        ConDate(.StartDate.Value) & " " & ConTime(.StartDate.Value) & "','" & .RunAt.Value.ToShortTimeString & "'," & Convert.ToInt32(.chkRepeat.Checked) & "," & _
                         "'" & .cmbRpt.Value & "','" & .RepeatUntil.Value.ToShortTimeString & "'," & .nStatus & "," & reportID & ",'" & SQLPrepare(Me.txtDesc.Text) & "','" & SQLPrepare(Me.txtKeyWord.Text) & "','" & SQLPrepare(.cmbCustom.Text) & "'"
 
 

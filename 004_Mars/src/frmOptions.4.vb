@@ -486,8 +486,7 @@ Partial Public Class frmOptions
     End Function
 
     ''' <summary>
-    ''' The dialog's result is not checked. An empty selected path is treated as cancel and leaves
-    ''' the text box unchanged.
+    ''' Closing the dialog without OK, or an empty selected path, leaves the text box unchanged.
     ''' </summary>
     Private Sub cmdTempFolder_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdTempFolder.Click
         On Error Resume Next
@@ -497,7 +496,7 @@ Partial Public Class frmOptions
         ofd.Description = "Please select the temporary output folder..."
         ofd.ShowNewFolderButton = True
 
-        ofd.ShowDialog()
+        If ofd.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         If ofd.SelectedPath = "" Then
             Exit Sub

@@ -338,7 +338,7 @@ Public Class frmPackWizard
                     "StartTime,Repeat,RepeatInterval,RepeatUntil,Status,PackID," & _
                     "Description,KeyWord,CalendarName)" & _
             " VALUES(" & nScheduleID & ",'" & .sFrequency & _
-            "','" & .StartDate.Value & "','" & .EndDate.Value & "','" & _
+            "','" & ConDate(.StartDate.Value) & " " & ConTime(.StartDate.Value) & "','" & ConDate(.EndDate.Value) & " " & ConTime(.EndDate.Value) & "','" & _
             ConDate(.StartDate.Value) & " " & ConTime(.RunAt.Value) & "','" & _
             .RunAt.Value.ToShortTimeString & "'," & _
             Convert.ToInt32(.chkRepeat.Checked) & ",'" & .cmbRpt.Text & _

@@ -1,17 +1,16 @@
 ''' <summary>
 ''' Lets the user build To, Cc and Bcc recipient strings from contact groups and contacts read from
 ''' the ContactAttr and ContactDetail tables. PickContact fills the list, shows the form modally
-''' and, once it closes, reads the three text boxes back. The UserCancel flag, set only by Cancel,
+''' and, once it closes, reads the three text boxes back. The UserCancel flag, cleared only by OK,
 ''' decides whether anything is returned. Typing in txtName selects the first matching name. The To,
 ''' Cc and Bcc buttons append the selected entries as &lt;[a]name&gt;; tokens. The New button's menu
 ''' creates entries and reloads the list.
 ''' </summary>
 Public Class frmPickContact
     ''' <summary>
-    ''' OK closes the form without touching this flag, so PickContact treats that close as
-    ''' acceptance.
+    ''' Starts True and only OK clears it, so PickContact treats only that close as acceptance.
     ''' </summary>
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
 
     Public Sub New()
         MyBase.New()
@@ -30,7 +29,7 @@ Public Class frmPickContact
     ''' <summary>
     ''' The list is loaded before ShowDialog because ShowDialog blocks until the form closes. The
     ''' result holds the box texts as they stand, including hand-typed text, in the order To, Cc,
-    ''' Bcc; Nothing means Cancel was pressed.
+    ''' Bcc; Nothing means the form was closed without OK.
     ''' </summary>
     Public Function PickContact() As String()
         LoadContacts()
@@ -197,6 +196,7 @@ Public Class frmPickContact
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
+        UserCancel = False
         Me.Close()
     End Sub
 

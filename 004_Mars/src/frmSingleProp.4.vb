@@ -141,13 +141,13 @@ Partial Public Class frmSingleProp
             ' another. Description, keyword and calendar name go through SQLPrepare.
             sCols = "UPDATE ScheduleAttr SET " & _
             "Frequency = '" & .sFrequency & "', " & _
-            "EndDate = '" & .EndDate.Value & "', " & _
+            "EndDate = '" & ConDate(.EndDate.Value) & " " & ConTime(.EndDate.Value) & "', " & _
             "NextRun = '" & ConDate(.NextRun.Value) & " " & ConTime(.RunAt.Value) & "', " & _
             "StartTime = '" & ConTime(.RunAt.Value) & "', " & _
             "Repeat = " & (Convert.ToInt32(.chkRepeat.Checked)) & "," & _
             "RepeatInterval = '" & nRepeat & "'," & _
             "Status = " & Convert.ToInt32(.chkStatus.Checked) & "," & _
-            "RepeatUntil = '" & .RepeatUntil.Value & "', " & _
+            "RepeatUntil = '" & ConDate(.RepeatUntil.Value) & " " & ConTime(.RepeatUntil.Value) & "', " & _
             "Description = '" & SQLPrepare(txtDesc.Text) & "'," & _
             "KeyWord = '" & SQLPrepare(txtKeyWord.Text) & "', " & _
             "CalendarName = '" & SQLPrepare(.cmbCustom.Text) & "' "
@@ -212,9 +212,10 @@ L0:
         ' the report and quitting Access.
         On Error Resume Next
 
-        ' The list is cleared first so that parameters from a previously selected report are not
-        ' left behind.
+        ' The list and the formula are cleared first so that the parameters and formula of a
+        ' previously selected report are not left behind.
         Me.lsvParameters.Items.Clear()
+        Me.txtFormula.Text = String.Empty
 
         oUI._BusyProgress(20, "Loading MS Access...", False)
 

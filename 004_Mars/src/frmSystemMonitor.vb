@@ -215,7 +215,7 @@ Public Class frmSystemMonitor
             Loop
         End If
 
-        oRs.Close()
+        If oRs IsNot Nothing Then oRs.Close()
         oData._DisposeRecordset(oRs)
 
         Exit Sub
@@ -303,7 +303,7 @@ ErrHandler:
 
         tvSingle.Nodes.Clear()
 
-        If Not oRs Is Nothing And oRs.EOF = False Then
+        If Not oRs Is Nothing AndAlso oRs.EOF = False Then
             Do While oRs.EOF = False
                 oNode = tvSingle.Nodes.Add(oRs("frequency").Value)
                 oNode.ImageIndex = 2
@@ -403,7 +403,7 @@ ErrHandler:
 
         tvPackage.Nodes.Clear()
 
-        If Not oRs Is Nothing And oRs.EOF = False Then
+        If Not oRs Is Nothing AndAlso oRs.EOF = False Then
             Do While oRs.EOF = False
                 oNode = tvPackage.Nodes.Add(oRs("frequency").Value)
                 oNode.ImageIndex = 2

@@ -65,7 +65,7 @@ Public Class DataTests
     <Fact>
     Public Sub DueSchedulesAreFoundByTheDatesTheWizardsWrite()
         NewRepository()
-        ' Written as frmAutoScheduleWizard writes them: dates and times as local text.
+        ' Dates and times as local text, as repositories written before hold them.
         oData._WriteData("INSERT INTO ScheduleAttr (ScheduleID,Frequency,StartDate,EndDate,NextRun,StartTime,Repeat,RepeatInterval,RepeatUntil,Status,AutoID,ReportID,PackID) VALUES (" & _
             "7,'Daily','" & Now.AddDays(-3).Date & "','" & Now.AddYears(1) & "','" & Now.AddMinutes(-5) & "','" & Now.AddMinutes(-5).ToShortTimeString & "',0,'0','" & Now.ToShortTimeString & "',1,8,0,0)")
         oData._WriteData("INSERT INTO ScheduleAttr (ScheduleID,Frequency,StartDate,EndDate,NextRun,StartTime,Repeat,RepeatInterval,RepeatUntil,Status,AutoID,ReportID,PackID) VALUES (" & _
