@@ -1,10 +1,10 @@
 Public Class frmTaskCopyFile
 
     ''' <summary>
-    ''' Set only by cmdCancel_Click; AddTask and EditTask read it after ShowDialog returns to decide
-    ''' whether to save anything.
+    ''' Starts True and is cleared only by a validated OK; AddTask and EditTask read it after
+    ''' ShowDialog returns to decide whether to save anything.
     ''' </summary>
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
 
     Public Sub New()
         MyBase.New()
@@ -49,7 +49,7 @@ Public Class frmTaskCopyFile
         With fbd
             .ShowNewFolderButton = True
             .Description = "Please select the destination folder"
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Return
         End With
 
         Dim Path As String = ""
@@ -79,8 +79,8 @@ Public Class frmTaskCopyFile
 
     ''' <summary>
     ''' Checks the name, then the files, then the folder, and stops at the first gap, marking that
-    ''' control and keeping the dialog open; only when all three are filled does it close with
-    ''' UserCancel still False, which callers treat as confirmation.
+    ''' control and keeping the dialog open; only when all three are filled does it clear
+    ''' UserCancel and close, which callers treat as confirmation.
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         If txtName.Text = "" Then
@@ -93,6 +93,7 @@ Public Class frmTaskCopyFile
             ep.SetError(txtPath, "Please select the destination directory")
             txtPath.Focus()
         Else
+            UserCancel = False
             Me.Close()
         End If
     End Sub

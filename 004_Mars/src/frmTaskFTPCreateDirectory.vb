@@ -169,7 +169,7 @@ Public Class frmTaskFTPCreateDirectory
             "FTPPort = " & Val(.txtPort.Text) & "," & _
             "FTPuser = '" & SQLPrepare(.txtUserName.Text) & "'," & _
             "FTPPassword = '" & SQLPrepare(.txtPassword.Text) & "'," & _
-            "FTPDirectory = '" & SQLPrepare(.lblPath.Text) & "'," & _
+            "FTPDirectory = '" & SQLPrepare("/" & .lblPath.Text.TrimStart("/"c)) & "'," & _
             "ProgramPath = '" & SQLPrepare(txtDirectory.Text) & "'"
         End With
 

@@ -146,7 +146,7 @@ Public Class frmTaskFTPDeleteDirectory
             "FTPPort = " & PortValue().ToString(Globalization.CultureInfo.InvariantCulture) & "," & _
             "FTPuser = '" & SQLPrepare(.txtUserName.Text) & "'," & _
             "FTPPassword = '" & SQLPrepare(.txtPassword.Text) & "'," & _
-            "FTPDirectory = '" & SQLPrepare(.lblPath.Text) & "'," & _
+            "FTPDirectory = '" & SQLPrepare("/" & .lblPath.Text.TrimStart("/"c)) & "'," & _
             "FileList = '" & SQLPrepare(sFile) & "'"
         End With
 

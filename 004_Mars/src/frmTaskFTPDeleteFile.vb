@@ -188,7 +188,7 @@ Public Class frmTaskFTPDeleteFile
             "FTPPort = " & Val(.txtPort.Text) & "," & _
             "FTPuser = '" & SQLPrepare(.txtUserName.Text) & "'," & _
             "FTPPassword = '" & SQLPrepare(.txtPassword.Text) & "'," & _
-            "FTPDirectory = '" & SQLPrepare(.lblPath.Text) & "'," & _
+            "FTPDirectory = '" & SQLPrepare("/" & .lblPath.Text.TrimStart("/"c)) & "'," & _
             "FileList = '" & SQLPrepare(sFile) & "'"
 
         End With

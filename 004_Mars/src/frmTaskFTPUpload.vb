@@ -255,14 +255,14 @@ Partial Public Class frmTaskFTPUpload
             sFiles = sFiles & oItem.Text & "|"
         Next
 
-        ' The directory is saved as lblPath holds it, with no slash added.
+        ' The directory gets the same leading slash as in AddTask, without doubling a stored one.
         With oFtp
             SQL = "TaskName = '" & SQLPrepare(txtName.Text) & "'," & _
             "FTPServer = '" & SQLPrepare(.txtServerAddress.Text) & "'," & _
             "FTPPort = " & SQLPrepare(.txtPort.Text) & "," & _
             "FTPuser = '" & SQLPrepare(.txtUserName.Text) & "'," & _
             "FTPPassword = '" & SQLPrepare(.txtPassword.Text) & "'," & _
-            "FTPDirectory = '" & SQLPrepare(.lblPath.Text) & "'," & _
+            "FTPDirectory = '" & SQLPrepare("/" & .lblPath.Text.TrimStart("/"c)) & "'," & _
             "FileList = '" & SQLPrepare(sFiles) & "'"
         End With
 

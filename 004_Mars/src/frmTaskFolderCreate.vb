@@ -4,20 +4,21 @@ Imports System.Data.OleDb
 ''' CreateFolder row in the Tasks table. AddTask and EditTask each show the form with ShowDialog,
 ''' which blocks until cmdOK_Click or cmdCancel_Click closes it, and then read the text boxes and
 ''' write SQL through clsMarsData. The stored ProgramPath is the parent folder joined directly to
-''' the folder name, so the parent path is kept with a trailing backslash. UserCancel is set only by
-''' the Cancel button and tells the calling method to skip the database write.
+''' the folder name, so the parent path is kept with a trailing backslash. UserCancel starts True and
+''' only a validated OK clears it; while it is True the calling method skips the database write.
 ''' </summary>
 Public Class frmTaskFolderCreate
     Inherits frmTaskMaster
     ''' <summary>
-    ''' Read after ShowDialog returns; stays False unless cmdCancel_Click ran on this form instance.
+    ''' Read after ShowDialog returns; stays True unless cmdOK_Click passed its checks on this form
+    ''' instance.
     ''' </summary>
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
 
     Private Sub cmdBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
         Dim sPath As String
 
-        fbd.ShowDialog()
+        If fbd.ShowDialog() <> DialogResult.OK Then Return
 
         sPath = fbd.SelectedPath
 
@@ -89,6 +90,7 @@ Public Class frmTaskFolderCreate
             Exit Sub
         End If
 
+        Me.UserCancel = False
         Me.Close()
     End Sub
 
@@ -153,7 +155,7 @@ Public Class frmTaskFolderCreate
 
         oRs = oData._GetData(SQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-        If oRs Is Nothing = False And oRs.EOF = False Then
+        If oRs Is Nothing = False AndAlso oRs.EOF = False Then
             Me.txtName.Text = oRs("taskname").Value
             sPath = oRs("programpath").Value
 
@@ -163,7 +165,7 @@ Public Class frmTaskFolderCreate
             Me.txtPath.Text = sPath.Replace(txtFolderName.Text, "")
         End If
 
-        oRs.Close()
+        If oRs Is Nothing = False Then oRs.Close()
 
         Me.ShowDialog()
 

@@ -7,9 +7,9 @@
 ''' </summary>
 Public Class frmTaskManager
     ''' <summary>
-    ''' Only the Cancel button sets this; _GetTaskListPath reads it after the dialog closes.
+    ''' Starts True and only Select clears it; _GetTaskListPath reads it after the dialog closes.
     ''' </summary>
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
 
     Private Sub frmTaskManager_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If IO.Directory.Exists(sAppPath & "Tasks") = False Then IO.Directory.CreateDirectory(sAppPath & "Tasks")
@@ -122,8 +122,9 @@ Public Class frmTaskManager
             Exit Sub
         End If
 
-        ' The dialog closes without setting UserCancel, so _GetTaskListPath returns this item's
+        ' Clearing UserCancel before closing makes _GetTaskListPath return this item's
         ' Tag.
+        UserCancel = False
         Me.Close()
     End Sub
 

@@ -1,9 +1,9 @@
 Public Class frmTaskPause
     ''' <summary>
-    ''' Set only by cmdCancel_Click, so a close through OK leaves it False and the caller goes on to
-    ''' save.
+    ''' Starts True and is cleared only by a validated OK, so any other close leaves it True and the
+    ''' caller saves nothing.
     ''' </summary>
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
 
 	Public Sub New()
 		MyBase.New()
@@ -32,6 +32,7 @@ Public Class frmTaskPause
             Exit Sub
         End If
 
+        Me.UserCancel = False
         Me.Close()
     End Sub
 

@@ -6,10 +6,10 @@ Imports System.Drawing.Printing
 Partial Public Class frmTaskPrint
 
     ''' <summary>
-    ''' Only the Cancel button sets this. AddTask and EditTask read it after ShowDialog returns to
-    ''' decide whether to write anything, because OK just closes the form and leaves it False.
+    ''' Starts True and only a validated OK clears it. AddTask and EditTask read it after ShowDialog
+    ''' returns to decide whether to write anything.
     ''' </summary>
-    Private UserCancel As Boolean
+    Private UserCancel As Boolean = True
 
     ''' <summary>
     ''' Printer read by EditTask, selected once Load has filled the printer list.
@@ -54,6 +54,7 @@ Partial Public Class frmTaskPrint
             cmdAddFiles.Focus()
             Return
         Else
+            UserCancel = False
             Me.Close()
         End If
     End Sub

@@ -5,11 +5,10 @@ Imports System.Data.OleDb
 Public Class frmTaskProgram
     Inherits System.Windows.Forms.Form
     ''' <summary>
-    ''' Set only by the Cancel button (or Escape, since it is the form's CancelButton); AddTask and
-    ''' EditTask read it after ShowDialog returns to decide whether to save, and closing through OK
-    ''' leaves it False.
+    ''' Starts True and is cleared only by a validated OK; AddTask and EditTask read it after
+    ''' ShowDialog returns to decide whether to save, so any other way of closing saves nothing.
     ''' </summary>
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
 
     Private Sub cmdBrowse_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles cmdBrowse.Click
         Dim sPath As String = ""
@@ -49,7 +48,8 @@ Public Class frmTaskProgram
             Exit Sub
         End If
 
-        ' Closing here with UserCancel still False tells the caller to save.
+        ' Clearing UserCancel before closing tells the caller to save.
+        UserCancel = False
         Me.Close()
 
     End Sub

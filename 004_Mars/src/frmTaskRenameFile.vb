@@ -24,7 +24,7 @@ Public Class frmTaskRenameFile
         Dim sFile As String = ""
 
         ofd.Multiselect = False
-        ofd.ShowDialog()
+        If ofd.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         sFile = ofd.FileName
 
@@ -47,7 +47,7 @@ Public Class frmTaskRenameFile
         fbd.Description = "Select the new file name and path"
         sFile = txtOld.Text.Split("\"c, "/"c)
 
-        fbd.ShowDialog()
+        If fbd.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         sPath = fbd.SelectedPath
 

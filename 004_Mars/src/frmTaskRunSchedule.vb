@@ -3,7 +3,7 @@ Imports ADODB
 
 ''' <summary>
 ''' Lets the user pick a schedule from a folder tree and name a task that runs it, then saves that
-''' task. AddTask and EditTask show the form modally; unless Cancel was pressed, they then read the
+''' task. AddTask and EditTask show the form modally; only if OK closed it, they then read the
 ''' selected node's colon-delimited Tag and its Text. They either insert or update a Tasks row, and
 ''' if ShowAfter is set they open frmTaskRunWhen. cmdOK_Click only closes the form once a schedule
 ''' node and a name are present, so both methods can rely on a selected node after ShowDialog
@@ -12,9 +12,9 @@ Imports ADODB
 Public Class frmTaskRunSchedule
     Inherits frmTaskMaster
     ''' <summary>
-    ''' Set only by the Cancel button; AddTask and EditTask skip saving when it is True.
+    ''' Starts True and is cleared only by OK; AddTask and EditTask skip saving when it is True.
     ''' </summary>
-    Dim UserCancel As Boolean
+    Dim UserCancel As Boolean = True
     ''' <summary>
     ''' The schedule node selected when OK closed the dialog. AddTask and EditTask read it after
     ''' ShowDialog returns, when the closed tree (under Mono) no longer reports a selection.
@@ -101,7 +101,7 @@ Public Class frmTaskRunSchedule
         oUI._BuildTree(tvMars, True, True)
 
         ' If no row matches, the name and selection stay empty for the user to fill in.
-        If oRs Is Nothing = False And oRs.EOF = False Then
+        If oRs Is Nothing = False AndAlso oRs.EOF = False Then
             txtName.Text = oRs("taskname").Value
             ' The stored ProgramPath holds the node text, so the node is looked up by that text,
             ' starting from the first root node.
@@ -109,7 +109,7 @@ Public Class frmTaskRunSchedule
             txtPath.Text = tvMars.SelectedNode.FullPath
         End If
 
-        oRs.Close()
+        If oRs Is Nothing = False Then oRs.Close()
 
         Me.ShowDialog()
 
@@ -162,6 +162,7 @@ Public Class frmTaskRunSchedule
         End If
 
         oNode = tvMars.SelectedNode
+        UserCancel = False
         Me.Close()
     End Sub
 

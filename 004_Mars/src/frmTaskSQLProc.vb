@@ -1,6 +1,6 @@
 Public Class frmTaskSQLProc
     Inherits Mars.frmTaskMaster
-	Private UserCancel As Boolean
+	Private UserCancel As Boolean = True
 
     Public Sub New()
         MyBase.New()
@@ -120,6 +120,7 @@ Public Class frmTaskSQLProc
             Exit Sub
         End If
 
+        UserCancel = False
         Me.Close()
     End Sub
 

@@ -5,7 +5,7 @@
 ''' </summary>
 Public Class frmTaskSQLScript
     Inherits Mars.frmTaskMaster
-    Private UserCancel As Boolean
+    Private UserCancel As Boolean = True
     Friend WithEvents txtName As New TextBox
     Friend WithEvents txtPath As New TextBox
     Friend WithEvents cmdBrowse As New Button
@@ -111,6 +111,7 @@ Public Class frmTaskSQLScript
             Exit Sub
         End If
 
+        UserCancel = False
         Me.Close()
     End Sub
 End Class

@@ -26,7 +26,7 @@ Partial Public Class frmTaskWriteFile
     Private Sub cmdBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
         Dim sPath As String
 
-        ofd.ShowDialog()
+        If ofd.ShowDialog() <> DialogResult.OK Then Return
 
         sPath = ofd.FileName
 

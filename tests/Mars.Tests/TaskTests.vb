@@ -71,7 +71,7 @@ Public Class TaskTests
         Dim oRename As New frmTaskRenameFile
         oRename.Show()
         oRename.ofd.FileName = Path.Combine(sDir, "out", "c.txt")
-        Answering(Sub() oRename.cmdBrowse.PerformClick())
+        Answering(Sub() oRename.cmdBrowse.PerformClick(), Sub(f As Form) Answer(f, "Open"))
         oRename.fbd.SelectedPath = Path.Combine(sDir, "out", "made")
         Answering(Sub() oRename.cmdNew.PerformClick())
         Assert.Equal(Path.Combine(sDir, "out", "made") & "\c.txt", oRename.txtNew.Text)
