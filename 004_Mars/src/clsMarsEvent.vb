@@ -247,21 +247,21 @@ Public Class clsMarsEvent
 
                 If fire = True Then
                     'run the schedule
-                    Dim blah As Boolean
+                    Dim bSuccess As Boolean
 
-                    blah = ExecuteSchedule(eventID)
+                    bSuccess = ExecuteSchedule(eventID)
 
                     ' On success, after-delivery tasks run and a success row is logged. On
                     ' failure, the error globals set by ExecuteSchedule are stored as "message
                     ' [number]".
-                    If blah = True Then
+                    If bSuccess = True Then
                         Dim oTask As New clsMarsTask
 
                         oTask.ProcessTasks(eventID, "AFTER", clsMarsTask.enAfterType.DELIVERY)
 
-                        SaveEventHistory(eventID, blah)
+                        SaveEventHistory(eventID, bSuccess)
                     Else
-                        SaveEventHistory(eventID, blah, gErrorDesc & " [" & _
+                        SaveEventHistory(eventID, bSuccess, gErrorDesc & " [" & _
                         gErrorNumber & "]")
                     End If
                 End If

@@ -608,7 +608,7 @@ ErrHandler:
                     Dim sMsgX As String
                     Dim sMailFormat As String
                     Dim bEmbed, bIncludeGraphs As Boolean
-                    Dim oDynamc As New clsMarsDynamic
+                    Dim oDynamic As New clsMarsDynamic
 
                     Dim sReportType As String = "Single"
                     Dim sKeys() As String
@@ -924,7 +924,7 @@ ErrHandler:
         Dim sValue As String
         Dim nType As DAO.DataTypeEnum
         Dim sEntries As String = String.Empty
-        Dim oDynamc As New clsMarsDynamic
+        Dim oDynamic As New clsMarsDynamic
 
         SQL = "SELECT * FROM ReportParameter WHERE ReportID = " & nReportID
 
@@ -961,7 +961,7 @@ ErrHandler:
 
                 sValue = oParse._ParseString(sValue)
 
-                If sValue.IndexOf("<[x]") > -1 Then sValue = oDynamc._CreateDynamicString(sValue, nReportID, sKeyParameter, sKeyValue)
+                If sValue.IndexOf("<[x]") > -1 Then sValue = oDynamic._CreateDynamicString(sValue, nReportID, sKeyParameter, sKeyValue)
 
                 ' Text, memo and char parameters are wrapped in single quotes with embedded quotes
                 ' doubled, so it's becomes 'it''s'. Other types, such as numbers, go in bare, so

@@ -239,13 +239,13 @@ L0:
         On Error GoTo L0
         Dim i As Integer
         Dim o As ListViewItem
-        Dim ooDB As New clsMarsUI
+        Dim oUI As New clsMarsUI
         Dim Value As String
-        Dim sWierdSQL() As String
+        Dim sQueries() As String
         Dim s As String
         Dim oRs As ADODB.Recordset
 
-        Value = ooDB._ReadRegistry(Registry.LocalMachine, sKey, "WindowViewStyle", "LargeIcon")
+        Value = oUI._ReadRegistry(Registry.LocalMachine, sKey, "WindowViewStyle", "LargeIcon")
 
         '''''this opens up a smartfolder and populates the list
         oRs = oData._GetData("SELECT * FROM SmartFolders WHERE SmartID =" & nID)
@@ -256,11 +256,11 @@ L0:
         End If
 
         _BusyProgress(10, "Generating queries for action...")
-        sWierdSQL = _SmartQueryBuilder(nID)
+        sQueries = _SmartQueryBuilder(nID)
 
         oList.Items.Clear()
 
-        For Each s In sWierdSQL
+        For Each s In sQueries
             If s.Length > 0 Then
                 _BusyProgress(65, "Retrieving query data...")
                 oRs = oData._GetData(s)

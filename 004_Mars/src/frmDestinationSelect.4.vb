@@ -6,7 +6,7 @@ Partial Public Class frmDestinationSelect
     ''' unless the user cancels, writes the edits back. Printers are kept as separate PrinterAttr
     ''' rows, which are deleted and inserted again in full.
     ''' </summary>
-    Public Sub EditDestinaton(ByVal nID As Integer, Optional ByVal IsDynamic As Boolean = False, Optional ByVal IsPackage As Boolean = False)
+    Public Sub EditDestination(ByVal nID As Integer, Optional ByVal IsDynamic As Boolean = False, Optional ByVal IsPackage As Boolean = False)
         Dim SQL As String
         Dim Dr As ADODB.Recordset
         Dim nReportID As Integer
@@ -405,7 +405,7 @@ Partial Public Class frmDestinationSelect
 
     ''' <summary>
     ''' Runs when ShowDialog is called, so it sees the printers and the Package flag already set by
-    ''' EditDestinaton or AddDestination.
+    ''' EditDestination or AddDestination.
     ''' </summary>
     Private Sub frmDestinationSelect_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim prt As New System.Drawing.Printing.PrinterSettings

@@ -463,9 +463,9 @@ Partial Class frmMain
 
                         oPkg.EditPackage(nCount)
                     Case "report"
-                        Dim oSch_S As New frmSingleProp
+                        Dim oSingle As New frmSingleProp
 
-                        oSch_S.EditSchedule(nCount)
+                        oSingle.EditSchedule(nCount)
                     Case "automation"
                         Dim oAuto As New frmAutoProp
 

@@ -292,7 +292,7 @@ Public Class frmPackWizard
         Dim sFolders() As String
         Dim nFolderID As Integer
         Dim oData As New clsMarsData
-        Dim nTooked As Integer
+        Dim nPackID As Integer
         Dim oTree As TreeView
         Dim nStep As Integer = 1
         Dim sAlert As String = ""
@@ -315,12 +315,12 @@ Public Class frmPackWizard
 
         oErr._BusyProgress(10, "Saving package data...", False)
 
-        ' nTooked is the new package ID. Every later table links to the package through PackID =
-        ' nTooked.
-        nTooked = oData._CreateDataID
+        ' nPackID is the new package ID. Every later table links to the package through PackID =
+        ' nPackID.
+        nPackID = oData._CreateDataID
 
         SQL = "INSERT INTO PackageAttr(PackID,PackageName,Parent,Retry,AssumeFail,CheckBlank,Owner,FailOnOne) VALUES(" & _
-        nTooked & ",'" & SQLPrepare(txtName.Text) & "'," & txtFolder.Tag & "," & _
+        nPackID & ",'" & SQLPrepare(txtName.Text) & "'," & txtFolder.Tag & "," & _
         cmbRetry.Value & "," & cmbAssumeFail.Value & "," & _
         Convert.ToInt32(chkBlankReport.Checked) & ",'" & SQLPrepare(gUser) & "'," & Convert.ToInt32(chkFailPackage.Checked) & ")"
 
@@ -343,7 +343,7 @@ Public Class frmPackWizard
             .RunAt.Value.ToShortTimeString & "'," & _
             Convert.ToInt32(.chkRepeat.Checked) & ",'" & .cmbRpt.Text & _
             "','" & .RepeatUntil.Value.ToShortTimeString & "'," & _
-            Convert.ToInt32(.chkStatus.Checked) & "," & nTooked & _
+            Convert.ToInt32(.chkStatus.Checked) & "," & nPackID & _
             ",'" & SQLPrepare(txtDesc.Text) & "','" & SQLPrepare(txtKeyWord.Text) & "','" & _
             SQLPrepare(.cmbCustom.Text) & "')"
         End With
@@ -356,7 +356,7 @@ Public Class frmPackWizard
 
         ' Only the package row exists at this point, so that is the only row deleted.
         If bWritten = False Then
-            oData._WriteData("DELETE FROM PackageAttr WHERE PackID = " & nTooked)
+            oData._WriteData("DELETE FROM PackageAttr WHERE PackID = " & nPackID)
             Exit Sub
         End If
 
@@ -364,14 +364,14 @@ Public Class frmPackWizard
 
         ' Destination rows under 99999 are given the new PackID and a ReportID of 0.
         SQL = "UPDATE DestinationAttr SET ReportID =0, PackID = " & _
-        nTooked & " WHERE PackID = 99999"
+        nPackID & " WHERE PackID = 99999"
 
         bWritten = oData._WriteData(SQL)
 
         ' The two rows written so far, package and schedule, are deleted.
         If bWritten = False Then
-            oData._WriteData("DELETE FROM PackageAttr WHERE PackID = " & nTooked)
-            oData._WriteData("DELETE FROM ScheduleAttr WHERE PackID = " & nTooked)
+            oData._WriteData("DELETE FROM PackageAttr WHERE PackID = " & nPackID)
+            oData._WriteData("DELETE FROM ScheduleAttr WHERE PackID = " & nPackID)
             MarsCommon.Execute("UPDATE ScheduleOptions SET ScheduleID = 99999 WHERE ScheduleID = ?", nScheduleID)
             Exit Sub
         End If
@@ -379,7 +379,7 @@ Public Class frmPackWizard
         oErr._BusyProgress(50, "Saving printers...", False)
 
         SQL = "UPDATE PrinterAttr SET ReportID = 0, PackID = " & _
-        nTooked & " WHERE PackID = 99999"
+        nPackID & " WHERE PackID = 99999"
 
         ' The results of the printer and task updates are not checked. Tasks are linked by
         ' ScheduleID, not by PackID.
@@ -405,20 +405,20 @@ Public Class frmPackWizard
 
             SQL = "INSERT INTO BlankReportAlert(BlankID,Type,[To],Msg,PackID) VALUES (" & _
             oData._CreateDataID & ",'" & sType & "','" & SQLPrepare(txtAlertTo.Text) & "','" & _
-            SQLPrepare(txtBlankMsg.Text) & "'," & nTooked & ")"
+            SQLPrepare(txtBlankMsg.Text) & "'," & nPackID & ")"
             oData._WriteData(SQL)
         End If
 
         oErr._BusyProgress(90, "Saving reports data...", False)
 
-        SQL = "UPDATE ReportAttr SET PackID = " & nTooked & " WHERE PackID = 99999"
+        SQL = "UPDATE ReportAttr SET PackID = " & nPackID & " WHERE PackID = 99999"
 
         ' The result of the report update decides between finishing and rolling back; the
         ' PackagedReportAttr update that follows is not checked.
         If oData._WriteData(SQL) = True Then
 
             SQL = "UPDATE PackagedReportAttr SET PackID = " & _
-            nTooked & " WHERE PackID = 99999"
+            nPackID & " WHERE PackID = 99999"
 
             oData._WriteData(SQL)
 
@@ -427,7 +427,7 @@ Public Class frmPackWizard
             If gRole.ToLower <> "administrator" Then
                 Dim oAuthUI As clsMarsUsers = New clsMarsUsers
 
-                oAuthUI._AssignView(nTooked, gUser, clsMarsUsers.enViewType.ViewPackage)
+                oAuthUI._AssignView(nPackID, gUser, clsMarsUsers.enViewType.ViewPackage)
             End If
 
             oErr._BusyProgress(0, "Ready", True)
@@ -455,11 +455,11 @@ Public Class frmPackWizard
             ' moved back to 99999. The form stays open.
             oErr._BusyProgress(0, "Ready", True)
             'roll back any db queries
-            oData._WriteData("DELETE FROM PackageAttr WHERE PackID = " & nTooked)
-            oData._WriteData("DELETE FROM ScheduleAttr WHERE PackID = " & nTooked)
-            oData._WriteData("DELETE FROM DestinationAttr WHERE PackID = " & nTooked)
-            oData._WriteData("DELETE FROM BlankReportAlert WHERE PackID =" & nTooked)
-            MarsCommon.Execute("UPDATE PrinterAttr SET PackID = 99999 WHERE PackID = ?", nTooked)
+            oData._WriteData("DELETE FROM PackageAttr WHERE PackID = " & nPackID)
+            oData._WriteData("DELETE FROM ScheduleAttr WHERE PackID = " & nPackID)
+            oData._WriteData("DELETE FROM DestinationAttr WHERE PackID = " & nPackID)
+            oData._WriteData("DELETE FROM BlankReportAlert WHERE PackID =" & nPackID)
+            MarsCommon.Execute("UPDATE PrinterAttr SET PackID = 99999 WHERE PackID = ?", nPackID)
             MarsCommon.Execute("UPDATE Tasks SET ScheduleID = 99999 WHERE ScheduleID = ?", nScheduleID)
             MarsCommon.Execute("UPDATE ScheduleOptions SET ScheduleID = 99999 WHERE ScheduleID = ?", nScheduleID)
         End If
@@ -494,16 +494,16 @@ Public Class frmPackWizard
     ''' </summary>
     Private Sub cmdRemoveReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRemoveReport.Click
         If lsvReports.SelectedItems.Count = 0 Then Exit Sub
-        Dim ozData As New clsMarsData
+        Dim oData As New clsMarsData
         Dim oItem As ListViewItem = lsvReports.SelectedItems(0)
         Dim nReportID As Integer = CInt(oItem.Tag)
         Dim SQL As String
 
         SQL = "DELETE FROM ReportAttr WHERE PackID = 99999 AND ReportID =" & nReportID
-        ozData._WriteData(SQL)
+        oData._WriteData(SQL)
 
         SQL = "DELETE FROM ReportParameter WHERE ReportID=" & nReportID
-        ozData._WriteData(SQL)
+        oData._WriteData(SQL)
         oItem.Remove()
     End Sub
 

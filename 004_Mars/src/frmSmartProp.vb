@@ -39,7 +39,7 @@ Public Class frmSmartProp
         Dim SQL(3) As String
         Dim ch As String
         Dim oRs As ADODB.Recordset
-        Dim pPGold As String
+        Dim sPrinter As String
 
         cmbValue.Items.Clear()
         cmbOperator.Items.Clear()
@@ -116,8 +116,8 @@ Public Class frmSmartProp
             Dim PS As Printing.PrinterSettings = New Printing.PrinterSettings
 
             'get availble printers
-            For Each pPGold In Printing.PrinterSettings.InstalledPrinters
-                cmbValue.Items.Add(pPGold)
+            For Each sPrinter In Printing.PrinterSettings.InstalledPrinters
+                cmbValue.Items.Add(sPrinter)
             Next
 
         ElseIf ch = "outputformat" Then

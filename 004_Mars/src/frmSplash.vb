@@ -160,9 +160,9 @@ Public Class frmSplash
     ''' Stores the user ID so the next load can prefill txtUserID.
     ''' </summary>
     Private Sub SavePrevUser()
-        Dim ouUI As New clsMarsUI
+        Dim oUI As New clsMarsUI
 
-        ouUI._SaveRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "LastUserID", Me.txtUserID.Text)
+        oUI._SaveRegistry(Microsoft.Win32.Registry.LocalMachine, sKey, "LastUserID", Me.txtUserID.Text)
     End Sub
 
     Private Sub lblEval_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblEval.LinkClicked

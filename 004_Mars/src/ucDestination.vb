@@ -121,7 +121,7 @@ Public Class ucDestination
         ' relies on that.
         nDestinationID = oItem.Tag
 
-        oForm.EditDestinaton(nDestinationID, Me.isDynamic, Me.isPackage)
+        oForm.EditDestination(nDestinationID, Me.isDynamic, Me.isPackage)
 
         LoadAll()
 

@@ -14,14 +14,14 @@ Public Class ucRegistryBrowser
         On Error GoTo ErrHandler
         Dim oItem As TreeNode
         Dim oSubs As Object
-        Dim oSubsurf As RegistryKey
+        Dim oHive As RegistryKey
         Dim MainKey As TreeNode
         Dim g As Integer
         Dim ui As New clsMarsUI
         Dim sFullPath As String
         Dim smainKey As String
         Dim sKey As String
-        Dim savetoSubs As RegistryKey
+        Dim oParentKey As RegistryKey
 
         g = 0
 
@@ -33,13 +33,13 @@ Public Class ucRegistryBrowser
 
         Select Case MainKey.Text.ToLower
             Case "hkey_local_machine"
-                oSubsurf = Registry.LocalMachine
+                oHive = Registry.LocalMachine
 
                 ' A node that already has children was loaded before, so reselecting it adds no
                 ' duplicates and leaves its expanded state alone.
                 If MainKey.Nodes.Count > 0 Then Exit Sub
 
-                For Each oSubs In oSubsurf.GetSubKeyNames
+                For Each oSubs In oHive.GetSubKeyNames
                     oItem = New TreeNode
                     oItem.ImageIndex = 1
                     oItem.SelectedImageIndex = 1
@@ -50,17 +50,17 @@ Public Class ucRegistryBrowser
 
                     ' The percentage is the share of names added so far, e.g. 3 of 12 subkeys
                     ' gives 25.
-                    Dim iProgress As Integer = CInt((g / oSubsurf.GetSubKeyNames.Length) * 100)
+                    Dim iProgress As Integer = CInt((g / oHive.GetSubKeyNames.Length) * 100)
                     ui._BusyProgress(iProgress, "Opening key...", False)
                 Next
 
-                oSubsurf.Close()
+                oHive.Close()
             Case "hkey_current_user"
-                oSubsurf = Registry.CurrentUser
+                oHive = Registry.CurrentUser
 
                 If MainKey.Nodes.Count > 0 Then Exit Sub
 
-                For Each oSubs In oSubsurf.GetSubKeyNames
+                For Each oSubs In oHive.GetSubKeyNames
                     oItem = New TreeNode
                     oItem.ImageIndex = 1
                     oItem.SelectedImageIndex = 1
@@ -69,11 +69,11 @@ Public Class ucRegistryBrowser
 
                     g += 1
 
-                    Dim iProgress As Integer = CInt((g / oSubsurf.GetSubKeyNames.Length) * 100)
+                    Dim iProgress As Integer = CInt((g / oHive.GetSubKeyNames.Length) * 100)
                     ui._BusyProgress(iProgress, "Opening key...", False)
                 Next
 
-                oSubsurf.Close()
+                oHive.Close()
             ' The root node has no registry key to read, so control falls through to the expand.
             Case "my computer"
 
@@ -93,9 +93,9 @@ Public Class ucRegistryBrowser
                     ' OpenSubKey expects.
                     sKey = sFullPath.Replace("my computer\hkey_local_machine\", "")
 
-                    savetoSubs = Registry.LocalMachine.OpenSubKey(sKey)
+                    oParentKey = Registry.LocalMachine.OpenSubKey(sKey)
 
-                    For Each oSubs In savetoSubs.GetSubKeyNames
+                    For Each oSubs In oParentKey.GetSubKeyNames
                         oItem = New TreeNode
                         oItem.ImageIndex = 1
                         oItem.SelectedImageIndex = 1
@@ -104,17 +104,17 @@ Public Class ucRegistryBrowser
 
                         g += 1
 
-                        Dim iProgress As Integer = CInt((g / savetoSubs.GetSubKeyNames.Length) * 100)
+                        Dim iProgress As Integer = CInt((g / oParentKey.GetSubKeyNames.Length) * 100)
                         ui._BusyProgress(iProgress, "Opening key...", False)
                     Next
 
-                    savetoSubs.Close()
+                    oParentKey.Close()
                 ElseIf smainKey = "hkey_current_user" Then
                     sKey = sFullPath.Replace("my computer\hkey_current_user\", "")
 
-                    savetoSubs = Registry.CurrentUser.OpenSubKey(sKey)
+                    oParentKey = Registry.CurrentUser.OpenSubKey(sKey)
 
-                    For Each oSubs In savetoSubs.GetSubKeyNames
+                    For Each oSubs In oParentKey.GetSubKeyNames
                         oItem = New TreeNode
                         oItem.ImageIndex = 1
                         oItem.SelectedImageIndex = 1
@@ -123,11 +123,11 @@ Public Class ucRegistryBrowser
 
                         g += 1
 
-                        Dim iProgress As Integer = CInt((g / savetoSubs.GetSubKeyNames.Length) * 100)
+                        Dim iProgress As Integer = CInt((g / oParentKey.GetSubKeyNames.Length) * 100)
                         ui._BusyProgress(iProgress, "Opening key...", False)
                     Next
 
-                    savetoSubs.Close()
+                    oParentKey.Close()
                 End If
         End Select
 
