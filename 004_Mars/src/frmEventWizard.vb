@@ -180,12 +180,12 @@ Public Class frmEventWizard
         If tvFolders.SelectedNode Is Nothing Then Return
 
         Dim oNode As TreeNode = tvFolders.SelectedNode
-        Dim sKey As String = CStr(oNode.Tag).Split(":")(0).ToLower
+        Dim sKind As String = CStr(oNode.Tag).Split(":")(0).ToLower
 
-        If sKey = "folder" Or sKey = "desktop" Or sKey = "smartfolder" Then Return
+        If sKind = "folder" Or sKind = "desktop" Or sKind = "smartfolder" Then Return
 
-        For Each oList As ListViewItem In lsvSchedules.Items
-            If oList.Tag.ToLower = CStr(oNode.Tag).ToLower Then Return
+        For Each oItem As ListViewItem In lsvSchedules.Items
+            If oItem.Tag.ToLower = CStr(oNode.Tag).ToLower Then Return
         Next
 
         lsvSchedules.Items.Add(New ListViewItem(oNode.Text, oNode.ImageIndex) With {.Tag = oNode.Tag})
