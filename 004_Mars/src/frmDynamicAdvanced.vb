@@ -193,8 +193,8 @@ Public Class frmDynamicAdvanced
                 Dim ocmbitem As clsMyList = cmbWhere.Items(cmbWhere.SelectedIndex)
                 Dim nType As Integer = ocmbitem.ItemData
 
-                If nType = 8 Or nType = 129 Or nType = 201 Or nType = 203 Or _
-                nType = 200 Or nType = 202 Or nType = 130 Then
+                If nType = ADODB.DataTypeEnum.adBSTR Or nType = ADODB.DataTypeEnum.adChar Or nType = ADODB.DataTypeEnum.adLongVarChar Or nType = ADODB.DataTypeEnum.adLongVarWChar Or _
+                nType = ADODB.DataTypeEnum.adVarChar Or nType = ADODB.DataTypeEnum.adVarWChar Or nType = ADODB.DataTypeEnum.adWChar Then
                     lsvWhere.Items.Add(sOp & cmbSelTable.Text & "." & cmbWhere.Text & cmbOperator.Text & "'" & SQLPrepare(cmbValue.Text) & "'")
                 Else
                     lsvWhere.Items.Add(sOp & cmbSelTable.Text & "." & cmbWhere.Text & cmbOperator.Text & cmbValue.Text)

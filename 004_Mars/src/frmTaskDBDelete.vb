@@ -113,7 +113,7 @@ Public Class frmTaskDBDelete
                 Case Else
                     oData = CType(Me.cmbColumns.Items(Me.cmbColumns.SelectedIndex), clsMyList)
                     ColType = oData.ItemData
-                    If ColType = 8 Or ColType = 129 Or ColType = 201 Or ColType = 203 Or ColType = 200 Or ColType = 202 Or ColType = 130 _
+                    If ColType = ADODB.DataTypeEnum.adBSTR Or ColType = ADODB.DataTypeEnum.adChar Or ColType = ADODB.DataTypeEnum.adLongVarChar Or ColType = ADODB.DataTypeEnum.adLongVarWChar Or ColType = ADODB.DataTypeEnum.adVarChar Or ColType = ADODB.DataTypeEnum.adVarWChar Or ColType = ADODB.DataTypeEnum.adWChar _
                     Or ColType = ADODB.DataTypeEnum.adDate Or ColType = ADODB.DataTypeEnum.adDBDate Or ColType = ADODB.DataTypeEnum.adDBTime Or ColType = ADODB.DataTypeEnum.adDBTimeStamp Then
                         Me.lsvWhere.Items.Add(sLogic & Me.cmbColumns.Text & Me.cmbOperator.Text & "'" & SQLPrepare(Me.cmbWhereValue.Text) & "'")
                     Else

@@ -53,7 +53,7 @@ Public Class frmTaskDBInsert
         Dim oMylist As clsMyList = cmbColumn.Items(cmbColumn.SelectedIndex)
         Dim nItemData As Integer = oMylist.ItemData
 
-        If nItemData = 8 Or nItemData = 129 Or nItemData = 201 Or nItemData = 203 Or nItemData = 200 Or nItemData = 202 Or nItemData = 130 _
+        If nItemData = ADODB.DataTypeEnum.adBSTR Or nItemData = ADODB.DataTypeEnum.adChar Or nItemData = ADODB.DataTypeEnum.adLongVarChar Or nItemData = ADODB.DataTypeEnum.adLongVarWChar Or nItemData = ADODB.DataTypeEnum.adVarChar Or nItemData = ADODB.DataTypeEnum.adVarWChar Or nItemData = ADODB.DataTypeEnum.adWChar _
         Or nItemData = ADODB.DataTypeEnum.adDate Or nItemData = ADODB.DataTypeEnum.adDBDate Or nItemData = ADODB.DataTypeEnum.adDBTime Or nItemData = ADODB.DataTypeEnum.adDBTimeStamp Then
 
             lsvItem = New ListViewItem

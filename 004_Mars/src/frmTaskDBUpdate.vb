@@ -101,8 +101,8 @@ Public Class frmTaskDBUpdate
 
         nType = oList.ItemData
 
-        If nType = 8 Or nType = 129 Or nType = 201 Or nType = 203 Or _
-        nType = 200 Or nType = 202 Or nType = 130 Or nType = ADODB.DataTypeEnum.adDate Or _
+        If nType = ADODB.DataTypeEnum.adBSTR Or nType = ADODB.DataTypeEnum.adChar Or nType = ADODB.DataTypeEnum.adLongVarChar Or nType = ADODB.DataTypeEnum.adLongVarWChar Or _
+        nType = ADODB.DataTypeEnum.adVarChar Or nType = ADODB.DataTypeEnum.adVarWChar Or nType = ADODB.DataTypeEnum.adWChar Or nType = ADODB.DataTypeEnum.adDate Or _
         nType = ADODB.DataTypeEnum.adDBDate Or nType = ADODB.DataTypeEnum.adDBTime Or _
         nType = ADODB.DataTypeEnum.adDBTimeStamp Then
             lsvUpdate.Items.Add(cmbUpdateColumn.Text & " = '" & SQLPrepare(cmbUpdateValue.Text) & "'")
@@ -160,8 +160,8 @@ Public Class frmTaskDBUpdate
                 oList = CType(cmbWhere.Items.Item(cmbWhere.SelectedIndex), clsMyList)
                 nType = oList.ItemData
 
-                If nType = 8 Or nType = 129 Or nType = 201 Or nType = 203 Or _
-                nType = 200 Or nType = 202 Or nType = 130 Or nType = ADODB.DataTypeEnum.adDate Or _
+                If nType = ADODB.DataTypeEnum.adBSTR Or nType = ADODB.DataTypeEnum.adChar Or nType = ADODB.DataTypeEnum.adLongVarChar Or nType = ADODB.DataTypeEnum.adLongVarWChar Or _
+                nType = ADODB.DataTypeEnum.adVarChar Or nType = ADODB.DataTypeEnum.adVarWChar Or nType = ADODB.DataTypeEnum.adWChar Or nType = ADODB.DataTypeEnum.adDate Or _
                 nType = ADODB.DataTypeEnum.adDBDate Or nType = ADODB.DataTypeEnum.adDBTime Or _
                 nType = ADODB.DataTypeEnum.adDBTimeStamp Then
                     lsvWhere.Items.Add(sOperator & cmbWhere.Text & _
