@@ -622,12 +622,7 @@ L14:
 
         For Each sFile In sFiles
             If sFile.Length > 0 Then
-                Dim oProc As New Process
-
-                oProc.StartInfo.FileName = sFile
-                oProc.StartInfo.Verb = "Print"
-                oProc.StartInfo.CreateNoWindow = True
-                Printers.Spooler.PrintFile(oProc.StartInfo.FileName)
+                Printers.Spooler.PrintFile(sFile)
             End If
         Next
 

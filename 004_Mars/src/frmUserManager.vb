@@ -49,7 +49,7 @@ Public Class frmUserManager
                         Me.txtUserID.Text = oRs("userid").Value
                         Me.txtPassword.Text = Decrypt(RemoveNull(oRs("password").Value), "<ENCRYPTION_KEY>")
                         Me.cmbRole.Text = oRs("userrole").Value
-                        Me.lblLastMod.Text = CType(oRs("lastmodby").Value & " " & Convert.ToString(oRs("lastmoddate").Value), String)
+                        Me.lblLastMod.Text = oRs("lastmodby").Value & " " & Convert.ToString(oRs("lastmoddate").Value)
                     End If
                     oRs.Close()
                 End If
