@@ -40,14 +40,14 @@ Public Class frmTaskSQLScript
         If UserCancel = True Then Exit Function
 
         Dim oData As New clsMarsData
-        Dim oRecord As New clsMarsTask
+        Dim oTasks As New clsMarsTask
 
         Execute("INSERT INTO Tasks (TaskID,ScheduleID,TaskType,TaskName,ProgramPath,ProgramParameters,OrderID) VALUES (?,?,'SQLScript',?,?,?,?)", _
-        oData._CreateDataID, ScheduleID, txtName.Text, txtPath.Text, ConString, oRecord.GetOrderID(ScheduleID))
+        oData._CreateDataID, ScheduleID, txtName.Text, txtPath.Text, ConString, oTasks.GetOrderID(ScheduleID))
 
         If ShowAfter = True Then
-            Dim oTask As New frmTaskRunWhen
-            oTask.SetTaskRunWhen(0)
+            Dim oRunWhen As New frmTaskRunWhen
+            oRunWhen.SetTaskRunWhen(0)
         End If
     End Function
 
@@ -75,8 +75,8 @@ Public Class frmTaskSQLScript
         txtName.Text, txtPath.Text, ConString, nTaskID)
 
         If ShowAfter = True Then
-            Dim oTask As New frmTaskRunWhen
-            oTask.SetTaskRunWhen(nTaskID)
+            Dim oRunWhen As New frmTaskRunWhen
+            oRunWhen.SetTaskRunWhen(nTaskID)
         End If
     End Sub
 
