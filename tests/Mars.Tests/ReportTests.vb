@@ -44,12 +44,12 @@ Public Class ReportTests
     <Fact>
     Public Sub AnFtpDestinationUploadsTheReport()
         Dim sDir As String = NewReportRepository()
-        Dim sServerFile As String = "/srv/mars-ftp/issue7/Sales.rtf"
+        Dim sServerFile As String = "/srv/mars-ftp/reports/Sales.rtf"
 
-        Directory.CreateDirectory("/srv/mars-ftp/issue7")
+        Directory.CreateDirectory("/srv/mars-ftp/reports")
         File.Delete(sServerFile)
         AddReport(2, SampleDatabase(sDir), "Sales", "Sales")
-        AddDestination(2, 0, "FTP", "Rich Text Format (*.rtf)", "/issue7")
+        AddDestination(2, 0, "FTP", "Rich Text Format (*.rtf)", "/reports")
 
         Call New clsMarsScheduler()._Schedule()
 

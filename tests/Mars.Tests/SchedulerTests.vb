@@ -228,7 +228,7 @@ Public Class SchedulerTests
         Dim sDir As String = NewReportRepository()
 
         AddReport(900, SampleDatabase(sDir), "Sales", "Sales")
-        AddDestination(900, 0, "FTP", "Rich Text Format (*.rtf)", "/issue7")
+        AddDestination(900, 0, "FTP", "Rich Text Format (*.rtf)", "/reports")
         oData._WriteData("UPDATE DestinationAttr SET FTPPassword = 'wrong' WHERE ReportID = 900")
 
         Call New clsMarsScheduler()._Schedule()

@@ -199,23 +199,23 @@ Public Class TaskTests
     <Fact>
     Public Sub FTPTasksWorkOnTheServer()
         Dim sRun As String = "run" & Guid.NewGuid.ToString("N").Substring(0, 8)
-        Dim sFolder As String = "/issue9/" & sRun
+        Dim sFolder As String = "/tasks/" & sRun
         Dim ftp As New Xceed.Ftp.FtpClient
         Dim ftpCols As Object() = {"FTPServer", "127.0.0.1", "FTPPort", 21, "FTPUser", "mars", "FTPPassword", "mars"}
 
-        ' The branch's own folder on the test server.
+        ' This test's own folder on the test server.
         ftp.Connect("127.0.0.1", 21)
         ftp.Login("mars", "mars")
-        If Not ftp.GetFolderContents().Any(Function(i) i.Name = "issue9") Then ftp.CreateFolder("issue9")
+        If Not ftp.GetFolderContents().Any(Function(i) i.Name = "tasks") Then ftp.CreateFolder("tasks")
 
         Directory.CreateDirectory(Local("down"))
         File.WriteAllText(Local("a.txt"), "alpha")
         File.WriteAllText(Local("b.txt"), "beta")
-        AddTask(3, "FTPCreateDirectory", "AFTER", "Delivery", ftpCols.Concat({"FTPDirectory", "/issue9", "ProgramPath", sRun}).ToArray())
+        AddTask(3, "FTPCreateDirectory", "AFTER", "Delivery", ftpCols.Concat({"FTPDirectory", "/tasks", "ProgramPath", sRun}).ToArray())
         AddTask(3, "FTPUpload", "AFTER", "Delivery", ftpCols.Concat({"FTPDirectory", sFolder, "FileList", Local("a.txt") & "|" & Local("b.txt") & "|"}).ToArray())
         AddTask(3, "FTPDownload", "AFTER", "Delivery", ftpCols.Concat({"FTPDirectory", sFolder, "FileList", "a.txt", "ProgramPath", Local("down\"), "ReplaceFiles", 0}).ToArray())
         AddTask(3, "FTPDeleteFile", "AFTER", "Delivery", ftpCols.Concat({"FTPDirectory", sFolder, "FileList", "a.txt"}).ToArray())
-        AddTask(3, "FTPDeleteDirectory", "AFTER", "Production", ftpCols.Concat({"FTPDirectory", "/issue9", "FileList", sRun}).ToArray())
+        AddTask(3, "FTPDeleteDirectory", "AFTER", "Production", ftpCols.Concat({"FTPDirectory", "/tasks", "FileList", sRun}).ToArray())
 
         oTask.TaskPreProcessor(3, clsMarsTask.enRunTime.AFTERDEL)
         Assert.Equal("alpha", File.ReadAllText(Local("down\a.txt")))
@@ -223,7 +223,7 @@ Public Class TaskTests
         Assert.Equal({"b.txt"}, ftp.GetFolderContents().Select(Function(i) i.Name))
 
         oTask.TaskPreProcessor(3, clsMarsTask.enRunTime.AFTERPROD)
-        ftp.ChangeCurrentFolder("/issue9")
+        ftp.ChangeCurrentFolder("/tasks")
         Assert.DoesNotContain(sRun, ftp.GetFolderContents().Select(Function(i) i.Name))
         ftp.Disconnect()
     End Sub
