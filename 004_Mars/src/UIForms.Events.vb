@@ -277,7 +277,7 @@ Public Class ucEvents
 
     ''' <summary>
     ''' Connects, logs in with automatic authentication and disconnects at once, without reading
-    ''' mail; only authentication failures are caught and shown in a message box.
+    ''' mail; a failure to connect or to log in is caught and shown in a message box.
     ''' </summary>
     Private Sub cmdTest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdTest.Click
         MarsCommon.AppStatus(True)
@@ -295,6 +295,8 @@ Public Class ucEvents
 
         Catch ex As Quiksoft.EasyMail.POP3.POP3AuthenticationException
             MessageBox.Show("Authentication Exception: " & ex.Message)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
         MarsCommon.AppStatus(False)

@@ -100,11 +100,12 @@ Public Class clsMarsDynamic
                         End If
 
                         ' The bare column name is tried first. If the recordset has no such
-                        ' field, the full table.column name is tried instead.
+                        ' field, the full table.column name of a dotted name is tried instead;
+                        ' a bare name the recordset lacks fails with the field's own error.
                         Try
 
                             sIn = sIn.Replace(v, oRs.Fields(vCol).Value)
-                        Catch
+                        Catch When vIndex.IndexOf(".") > -1
                             If vTable.Length > 0 Then
                                 sIn = sIn.Replace(v, oRs.Fields(vTable & "." & vCol).Value)
                             End If

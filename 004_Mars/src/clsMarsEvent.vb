@@ -56,7 +56,9 @@ Public Class clsMarsEvent
             'copy over the schedules if any
             sCols = "ID,EventID,ScheduleID,ScheduleType"
 
-            sVals = oData._CreateDataID & "," & NewID & _
+            ' Each copied link gets its own ID: the new ID plus the number of the source's links
+            ' before it.
+            sVals = oData._CreateDataID & "+(SELECT COUNT(*) FROM EventSchedule s WHERE s.EventID = EventSchedule.EventID AND s.ID < EventSchedule.ID)," & NewID & _
             ",ScheduleID,ScheduleType"
 
             SQL = "INSERT INTO EventSchedule (" & sCols & ") " & _
@@ -77,7 +79,8 @@ Public Class clsMarsEvent
     ''' <summary>
     ''' Tests each EventAttr row with Status 1 by its EventType. For each event that fires, it
     ''' runs the linked schedules, runs after-delivery tasks on success, and writes a history
-    ''' row. Any exception ends the whole pass silently, so the remaining events are skipped.
+    ''' row. An exception while checking or running one event skips that event silently, and the
+    ''' pass goes on with the next.
     ''' </summary>
     Public Function RunEvents()
         Dim sSQL As String
@@ -102,6 +105,7 @@ Public Class clsMarsEvent
 
                 fire = False
 
+                Try
                 eventType = oRs.Fields("eventtype").Value
                 eventID = CInt(oRs.Fields("eventid").Value)
                 ' The global gScheduleName holds the name of the event being checked for the
@@ -174,6 +178,7 @@ Public Class clsMarsEvent
                         End If
 
                         oRs1.Close()
+                        oCon.Close()
                     ' The case-insensitive title match stops at the first window holding
                     ' Search1. With FireWhen False the event fires when no window holds it.
                     Case "window is present"
@@ -265,6 +270,8 @@ Public Class clsMarsEvent
                         gErrorNumber & "]")
                     End If
                 End If
+                Catch ex As Exception
+                End Try
 
                 oRs.MoveNext()
             End While

@@ -187,6 +187,11 @@ Partial Public Class clsMarsMessaging
         SendMAPI = True
 
         EmailLog(Addresses, Subject, sName)
+
+        ' The session is logged off once the message is sent; a failed logoff does not change the
+        ' result.
+        On Error Resume Next
+        oSession.Logoff()
         Exit Function
 ' Both branches set the same error text and number. They differ only in whether the message is
 ' queued for ProcessEmailQueue, with Err.Description kept as its LastResult.
@@ -203,6 +208,9 @@ error1:
             "produced successfully but email failed with the following error: " & Err.Description
             gErrorNumber = Err.Number
         End If
+
+        ' The message is made only once the logon has succeeded.
+        If Not Send Is Nothing Then oSession.Logoff()
     End Function
 
     ''' <summary>
@@ -387,6 +395,7 @@ error1:
         Next
 
         'clean up
+        oSession.Logoff()
         oSession = Nothing
         oMail = Nothing
         oAdd = Nothing
@@ -546,6 +555,8 @@ ErrHandler:
 
                         nCount += 1
                     Next
+                Else
+                    rptFileNames = New String() {}
                 End If
 
                 nID = Rs.Fields("queuenumber").Value

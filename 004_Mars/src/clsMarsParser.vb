@@ -4,8 +4,9 @@ Public Class clsMarsParser
     ''' <summary>
     ''' Rewrites the text in three passes, always in this order: date tokens "&lt;[m]name&gt;", then
     ''' formula tokens "&lt;[u]name&gt;", then data-item tokens "&lt;[d]...&gt;". Each token runs
-    ''' from its marker to the first "&gt;" after it. Replace swaps every copy of a token at once,
-    ''' so a token used several times is worked out only once.
+    ''' from its marker to the first "&gt;" after it; a marker with no "&gt;" after it ends that
+    ''' pass. Replace swaps every copy of a token at once, so a token used several times is worked
+    ''' out only once.
     ''' </summary>
     Public Function _ParseString(ByVal sIn As String) As String
         Dim st As Integer
@@ -18,6 +19,7 @@ Public Class clsMarsParser
         Do Until sIn.IndexOf("<[m]") = -1
             st = sIn.IndexOf("<[m]")
             et = sIn.IndexOf(">", st) + 1
+            If et = 0 Then Exit Do
 
             oT = sIn.Substring(st, et - st)
 
@@ -36,6 +38,7 @@ Public Class clsMarsParser
         Do While sIn.IndexOf("<[u]") > -1
             st = sIn.IndexOf("<[u]")
             et = sIn.IndexOf(">", st) + 1
+            If et = 0 Then Exit Do
 
             oT = sIn.Substring(st, et - st)
 
@@ -49,16 +52,18 @@ Public Class clsMarsParser
 
             oRs = oData._GetData(sSQL, ADODB.CursorTypeEnum.adOpenForwardOnly)
 
-            ' Any error while reading the field is caught and ignored, and the recordset is still
-            ' closed afterwards.
+            ' A name with no formula, or a definition that cannot be read, removes the token, and
+            ' the recordset is still closed afterwards.
             Try
                 If oRs.EOF = False Then
                     ' The whole token, markers included, is swapped for the stored
                     ' FormulaDef text of the first matching row.
                     sIn = sIn.Replace(oT, oRs("FormulaDef").Value)
+                Else
+                    sIn = sIn.Replace(oT, String.Empty)
                 End If
             Catch ex As Exception
-
+                sIn = sIn.Replace(oT, String.Empty)
             End Try
 
             oRs.Close()
@@ -68,6 +73,7 @@ Public Class clsMarsParser
         Do While sIn.IndexOf("<[d]") > -1
             st = sIn.IndexOf("<[d]")
             et = sIn.IndexOf(">", st) + 1
+            If et = 0 Then Exit Do
 
             oT = sIn.Substring(st, et - st)
 

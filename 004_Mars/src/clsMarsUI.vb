@@ -189,7 +189,9 @@ L0:
             'add report children to the tree
             sSQL = "SELECT ReportID, ReportTitle FROM ReportAttr WHERE Parent = " & nParentID
 
-            MyData = oData._GetData(sSQL)
+            If gRole.ToLower <> "administrator" Then sSQL &= " AND ReportID IN (SELECT ReportID FROM UserView WHERE UserID = ?)"
+
+            MyData = Execute(sSQL, gUser)
 
             If MyData Is Nothing = False Then
                 Do While MyData.EOF = False
@@ -211,7 +213,9 @@ L0:
             'add automation children to the tree
             sSQL = "SELECT AutoID, AutoName FROM AutomationAttr WHERE Parent = " & nParentID
 
-            MyData = oData._GetData(sSQL)
+            If gRole.ToLower <> "administrator" Then sSQL &= " AND AutoID IN (SELECT AutoID FROM UserView WHERE UserID = ?)"
+
+            MyData = Execute(sSQL, gUser)
 
             If MyData Is Nothing = False Then
                 Do While MyData.EOF = False
@@ -852,8 +856,10 @@ L0:
         'get folders
         sSQL = "SELECT FolderID, FolderName FROM Folders WHERE Parent = " & nFolderID
 
+        If gRole.ToLower <> "administrator" Then sSQL &= " AND FolderID IN (SELECT FolderID FROM UserView WHERE UserID = ?)"
+
         oData = New clsMarsData
-        oRs = oData._GetData(sSQL)
+        oRs = Execute(sSQL, gUser)
 
         If oRs Is Nothing = False Then
 
@@ -872,7 +878,9 @@ L0:
         'get all reports in this folder
         sSQL = "SELECT ReportID, ReportTitle FROM ReportAttr WHERE Parent = " & nFolderID
 
-        oRs = oData._GetData(sSQL)
+        If gRole.ToLower <> "administrator" Then sSQL &= " AND ReportID IN (SELECT ReportID FROM UserView WHERE UserID = ?)"
+
+        oRs = Execute(sSQL, gUser)
 
         If oRs Is Nothing = False Then
             Do While oRs.EOF = False
@@ -1034,11 +1042,11 @@ L0:
 
         oRs = oData._GetData("SELECT ScheduleID FROM ScheduleAttr " & sCrit)
 
-        If oRs Is Nothing = False Then
+        If oRs Is Nothing = False AndAlso oRs.EOF = False Then
             nScheduleID = oRs(0).Value
         End If
 
-        oRs.Close()
+        If oRs Is Nothing = False Then oRs.Close()
 
         sSQL = "DELETE FROM Tasks WHERE ScheduleID = " & nScheduleID
 

@@ -274,7 +274,7 @@ Public Class frmAddCalendar
 
         oFileRs = oData._GetXML(nXML)
 
-        If oFileRs Is Nothing Then Exit Sub
+        If oFileRs Is Nothing OrElse oFileRs.EOF = True Then Exit Sub
 
         If oFileRs.EOF = False Then
 
@@ -416,7 +416,10 @@ Public Class frmAddCalendar
         ' culture.
         Dim sDate As Date = CDate(Me.lsvDates.SelectedItems(0).Text)
 
+        ' Showing the date is not a click on it, so it must not toggle the date off.
+        RemoveHandler oCal.DateChanged, AddressOf oCal_DateChanged
         oCal.SetSelectionRange(sDate, sDate)
+        AddHandler oCal.DateChanged, AddressOf oCal_DateChanged
         Me.oCal.Update()
 
     End Sub

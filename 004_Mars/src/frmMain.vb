@@ -236,7 +236,7 @@ Partial Class frmMain
         With ofd
             .Description = "Please select the folder to backup to"
             .ShowNewFolderButton = True
-            .ShowDialog()
+            If .ShowDialog() <> Windows.Forms.DialogResult.OK Then Return
         End With
 
         sPath = ofd.SelectedPath

@@ -582,6 +582,7 @@ Partial Public Class frmOptions
                 Dim oSession As New MAPI.Session
 
                 oSession.Logon(cmbMAPIProfile.Text, txtMAPIPassword.Text, False, True)
+                oSession.Logoff()
             End If
         Catch ex As Exception
             sSMTPErr = ex.Message

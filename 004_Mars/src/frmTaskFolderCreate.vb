@@ -162,7 +162,7 @@ Public Class frmTaskFolderCreate
             ' The last backslash-separated segment becomes the folder name and the remaining text
             ' the parent, e.g. C:\Reports\Archive gives Archive and C:\Reports\.
             Me.txtFolderName.Text = sPath.Split("\")(sPath.Split("\").Length - 1)
-            Me.txtPath.Text = sPath.Replace(txtFolderName.Text, "")
+            Me.txtPath.Text = sPath.Substring(0, sPath.Length - txtFolderName.Text.Length)
         End If
 
         If oRs Is Nothing = False Then oRs.Close()

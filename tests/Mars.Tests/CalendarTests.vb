@@ -67,8 +67,10 @@ Public Class CalendarTests
         SeedHolidays()
         Dim d3 = d2.AddDays(1)
 
+        ' Selecting a date's row shows it and keeps it.
         OnCalendar(Sub(c)
                        Pick(c, "Holidays")
+                       c.lsvDates.Items(1).Selected = True
                        c.oCal.SetDate(d1)
                        c.oCal.SetDate(d3)
                        c.cmdOK.PerformClick()
@@ -109,6 +111,15 @@ Public Class CalendarTests
         Assert.Equal(ConDate(d1) & ";" & ConDate(d2), Dates("Copy"))
         Assert.Equal(4, CInt(Scalar("SELECT COUNT(*) FROM CalendarAttr")))
         Assert.False(File.Exists(Path.Combine(sFolder, "holidays.xml")))
+
+        ' A file that holds no dates imports nothing.
+        Execute("SELECT * FROM CalendarAttr WHERE CalendarID = -1").Save(Path.Combine(sFolder, "empty.cal"), ADODB.PersistFormatEnum.adPersistXML)
+        OnCalendar(Sub(c)
+                       c.ofd.FileName = Path.Combine(sFolder, "empty.cal")
+                       c.cmbImport.PerformClick()
+                       Assert.DoesNotContain("empty", c.cmbName.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+                   End Sub)
+        Assert.Equal(4, CInt(Scalar("SELECT COUNT(*) FROM CalendarAttr")))
     End Sub
 
     <Fact>

@@ -107,6 +107,19 @@ Public Class EventTests
     End Sub
 
     <Fact>
+    Public Sub AnEventThatCannotBeCheckedDoesNotStopTheOthers()
+        Dim sFile As String = Path.Combine(sDir, "arrived.csv")
+        File.WriteAllText(sFile, "x")
+
+        NewEvent("Database record exists", True, "Search1,Search2", "NoSuchSource|mars|mars|", "SELECT 1")
+        Dim nThere As Integer = NewEvent("File exists", True, "FilePath", sFile)
+
+        RunEvents()
+
+        Assert.Equal({1}, Fired(nThere))
+    End Sub
+
+    <Fact>
     Public Sub FileModifiedFiresOnceForAChangeAndWhileUnchangedWhenFalse()
         Dim sFile As String = Path.Combine(sDir, "watched.txt")
         File.WriteAllText(sFile, "x")
@@ -278,6 +291,7 @@ Public Class EventTests
     <Fact>
     Public Sub PastingCopiesTheEventAndItsLinksUnderANewName()
         Dim nEvent As Integer = NewEvent("File exists", True, "FilePath", "/srv/in/orders.csv")
+        Exec("INSERT INTO EventSchedule (ID,EventID,ScheduleID,ScheduleType) VALUES (?,?,?,'Automation')", nEvent + 2000, nEvent, AutoID + 1)
         gClipboard(1) = nEvent
         gUser = "clerk"
         Answering(Sub() Call New clsMarsEvent().PasteSchedule(), _
@@ -292,7 +306,8 @@ Public Class EventTests
 
         Dim nCopy As Integer = CInt(Scalar("SELECT EventID FROM EventAttr WHERE EventName = 'Orders copy' AND Owner = 'clerk' AND FilePath = '/srv/in/orders.csv'"))
         Assert.NotEqual(nEvent, nCopy)
-        Assert.Equal(AutoID, CInt(Scalar("SELECT ScheduleID FROM EventSchedule WHERE EventID = ?", nCopy)))
+        Assert.Equal(AutoID & ";" & AutoID + 1, Column("SELECT ScheduleID FROM EventSchedule WHERE EventID = ? ORDER BY ScheduleID", nCopy))
+        Assert.Equal(2, CInt(Scalar("SELECT COUNT(DISTINCT ID) FROM EventSchedule WHERE EventID = ?", nCopy)))
     End Sub
 
     <Fact>

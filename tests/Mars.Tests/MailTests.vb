@@ -158,12 +158,20 @@ Public Class MailTests
         Assert.NotEqual("", Scalar("SELECT LastResult FROM SendWait"))
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM EmailLog"))
 
+        ' A package queued with its report, then one queued with none: each is retried with its own.
+        rptFileNames = {sReport}
+        Call New clsMarsMessaging().AddToMailQueue("carl@example.com;", "Package", "Body", "Package")
+        rptFileNames = Nothing
+        Call New clsMarsMessaging().AddToMailQueue("dora@example.com;", "Empty package", "Body", "Package")
+
         Setting("EmailRetry", "1")
         GetType(frmBgApp).GetMethod("RunSchedule", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(New frmBgApp, Nothing)
 
         Dim sMails As String() = oServers.Received()
         Assert.Contains(sMails, Function(m) m.Contains("Subject: Queued"))
         Assert.Contains(sMails, Function(m) m.Contains("Subject: Embedded") AndAlso m.Contains("Body" & vbCrLf & "Beta Pears 20") AndAlso Not m.Contains("Beta Pears 20" & vbCrLf & "Beta Pears 20"))
+        Assert.Contains(sMails, Function(m) m.Contains("Subject: Package") AndAlso m.Contains("Sales.txt"))
+        Assert.Contains(sMails, Function(m) m.Contains("Subject: Empty package") AndAlso Not m.Contains("Sales.txt"))
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM SendWait"))
     End Sub
 
@@ -525,6 +533,11 @@ Public Class MailTests
 
         Answering(Sub() oEvents.cmdTest.PerformClick())
         Assert.Empty(oServers.Logins)
+
+        ' A server that does not answer is reported too.
+        oEvents.txtServer.Text = "127.0.0.2"
+        Answering(Sub() oEvents.cmdTest.PerformClick())
+        oEvents.txtServer.Text = "127.0.0.1"
 
         oEvents.txtPassword.Text = "mars"
         Answering(Sub() oEvents.cmdTest.PerformClick())

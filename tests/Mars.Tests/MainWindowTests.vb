@@ -179,10 +179,14 @@ Public Class MainWindowTests
         Assert.Null(Scalar("SELECT ScheduleID FROM ScheduleAttr"))
         Assert.Null(Scalar("SELECT EventID FROM EventAttr"))
 
+        ' A report whose schedule was never saved goes with its folder.
+        oData._WriteData("INSERT INTO ReportAttr (ReportID, ReportTitle, Parent, PackID) VALUES (19, 'Draft', 10, 0)")
+        oData._WriteData("INSERT INTO DestinationAttr (DestinationID, ReportID, PackID) VALUES (20, 19, 0)")
         Answering(Sub() ContextCommand(oWin, Node(oWin.tvSmartFolders, "Everything"), "ctxDeleteSmart"), DialogResult.Yes)
         Answering(Sub() ContextCommand(oWin, Node(oWin.tvFolders, "Sales"), "ctxDeleteFolder"), DialogResult.Yes)
         Assert.Null(Scalar("SELECT SmartID FROM SmartFolders"))
         Assert.Null(Scalar("SELECT FolderID FROM Folders"))
+        Assert.Null(Scalar("SELECT DestinationID FROM DestinationAttr"))
     End Sub
 
     <Fact>

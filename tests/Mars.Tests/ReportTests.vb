@@ -94,6 +94,14 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub ADynamicPlaceholderTheLinkedRowLacksIsNamedInTheError()
+        NewReportRepository()
+        oData._WriteData("INSERT INTO DynamicLink (LinkID, ReportID, LinkSQL, ConString, KeyColumn, KeyParameter, ValueColumn) VALUES (34, 30, 'SELECT custname FROM customers', 'MarsTest|mars|mars|', 'custname', '[Which Region]', 'customers.custname')")
+
+        Assert.Contains("region", Assert.ThrowsAny(Of Exception)(Function() New clsMarsDynamic()._CreateDynamicString("Dear <[x]region>", 30, "[Which Region]", "Beta")).Message)
+    End Sub
+
+    <Fact>
     Public Sub PreviewShowsTheReportRows()
         Dim sDir As String = NewReportRepository()
 

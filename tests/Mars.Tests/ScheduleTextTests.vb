@@ -31,6 +31,10 @@ Public Class ScheduleTextTests
 
         Assert.Equal("<[u]Region>", sToken)
         Assert.Equal("Sales North " & Now.Year, oParse._ParseString("Sales " & sToken & " <[m]CurrentYear>"))
+
+        ' A constant that is not defined is dropped, and a token left open is kept as typed.
+        Assert.Equal("Sales  " & Now.Year, oParse._ParseString("Sales <[u]Area> <[m]CurrentYear>"))
+        Assert.Equal("Sales <[m]CurrentYear", oParse._ParseString("Sales <[m]CurrentYear"))
     End Sub
 
     <Fact>

@@ -75,6 +75,11 @@ Public Class TaskTests
         oRename.fbd.SelectedPath = Path.Combine(sDir, "out", "made")
         Answering(Sub() oRename.cmdNew.PerformClick())
         Assert.Equal(Path.Combine(sDir, "out", "made") & "\c.txt", oRename.txtNew.Text)
+
+        ' Editing a folder task whose parent holds the folder's name keeps its path.
+        AddTask(2, "CreateFolder", "AFTER", "Delivery", "ProgramPath", Local("made\made"))
+        Answering(Sub() Call New frmTaskFolderCreate().EditTask(nNextID - 1, False), Sub(f As Form) CType(f, frmTaskFolderCreate).cmdOK.PerformClick())
+        Assert.Equal(Local("made\made"), Scalar("SELECT ProgramPath FROM Tasks WHERE TaskID = ?", nNextID - 1))
     End Sub
     <Fact>
     Public Sub TasksRunAtTheirHooksInOrder()

@@ -224,6 +224,17 @@ Public Class UserTests
         Dim tv As New TreeView
         oUI._BuildTree(tv)
         Assert.Equal({"Sales"}, tv.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+
+        ' Nor the reports and automations of a granted folder that were not granted to him.
+        oData._WriteData("INSERT INTO ReportAttr (ReportID, ReportTitle, Parent, PackID) VALUES (15, 'Payslips', 11, 0)")
+        oData._WriteData("INSERT INTO AutomationAttr (AutoID, AutoName, Parent) VALUES (16, 'Purge', 11)")
+        oUI._BuildTree(tv, True)
+        Assert.Empty(tv.Nodes(0).Nodes(0).Nodes)
+        Dim lv As New ListView
+        oUI._OpenWindow(0, lv)
+        Assert.Equal({"Sales"}, lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        oUI._OpenWindow(11, lv)
+        Assert.Empty(lv.Items)
         oMgr.Dispose()
     End Sub
 End Class
