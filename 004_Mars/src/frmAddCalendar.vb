@@ -274,7 +274,7 @@ Public Class frmAddCalendar
 
         oFileRs = oData._GetXML(nXML)
 
-        If oFileRs Is Nothing OrElse oFileRs.EOF = True Then Exit Sub
+        If oFileRs Is Nothing Then Exit Sub
 
         If oFileRs.EOF = False Then
 
@@ -333,6 +333,8 @@ Public Class frmAddCalendar
             End While
 
             oFileRs.Close()
+        Else
+            Exit Sub
         End If
 
         ' A merged name is already in the list, so it is only set as text; a new name is added to
