@@ -117,6 +117,9 @@ Partial Public Class clsMarsMessaging
         ' values for CC and BCC; entries added without a type default to To.
         If SendCC <> "" Then
             I = FindOccurence(SendCC, ";")
+
+            If I = 0 Then I = 1
+
             ReDim sName2(I)
 
             For x = 1 To I
@@ -129,6 +132,9 @@ Partial Public Class clsMarsMessaging
 
         If SendBCC <> "" Then
             I = FindOccurence(SendBCC, ";")
+
+            If I = 0 Then I = 1
+
             ReDim sName2(I)
 
             For x = 1 To I
@@ -602,7 +608,7 @@ ErrHandler:
 
         For Each s As String In sIn.Split(";")
             If s.Length > 0 Then
-                sType = s.Substring(0, 4).ToLower
+                sType = s.Substring(0, Math.Min(4, s.Length)).ToLower
             Else
                 Continue For
             End If

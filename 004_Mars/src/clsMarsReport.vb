@@ -145,6 +145,7 @@ Public Class clsMarsReport
         Dim sTo, sCC, sBCC, sSubject, sExtras, sPrinterName, sPriorty, sMailFormat As String
         Dim bOK As Boolean
         Dim bPrinterReport As Boolean = False
+        Dim bFailed As Boolean
         Dim bOk2 As Boolean = True
         Dim bOK3 As Boolean
 
@@ -172,6 +173,7 @@ Public Class clsMarsReport
 
         Do While oRs.EOF = False
             I = 0
+            bFailed = False
 
             sName = oRs("packagename").Value
             nRetry = oRs("retry").Value
@@ -190,9 +192,9 @@ Public Class clsMarsReport
 
                     oUI._BusyProgress(35, "Processing report " & I + 1 & "...")
 
-                    ' Once a destination of type Printer is seen, the flag stays True for later
-                    ' reports and rows. That makes _RunSingle print instead of export.
-                    If oRs.Fields("destinationtype").Value = "Printer" Then bPrinterReport = True
+                    ' The flag is True while the destination row is of type Printer. That makes
+                    ' _RunSingle print instead of export.
+                    bPrinterReport = (oRs.Fields("destinationtype").Value = "Printer")
 
                     ' _RunSingle returns a file path, the word Printer, or an empty string on
                     ' failure.
@@ -203,6 +205,8 @@ Public Class clsMarsReport
                     If bFailOnOne = True And sFile.Length = 0 Then
                         Return False
                     End If
+
+                    If sFile.Length = 0 Then bFailed = True
 
                     ' Printed and failed reports are skipped, so the array grows only by real
                     ' files, and ReDim Preserve keeps the earlier paths. For example, three
@@ -232,9 +236,13 @@ Public Class clsMarsReport
 
             oTask.TaskPreProcessor(nScheduleID, clsMarsTask.enRunTime.AFTERPROD)
 
-            ' When no file was produced, as with a printer destination, the run ends here as
-            ' successful. No delivery happens and the AFTERDEL tasks do not run.
-            If I = 0 Then Return True
+            ' When no file was produced, as with a printer destination, this row has nothing to
+            ' deliver and the next row follows. It counts as done unless a report failed.
+            If I = 0 Then
+                bOK = Not bFailed
+                oRs.MoveNext()
+                Continue Do
+            End If
 
 
             Dim oParse As New clsMarsParser
@@ -528,7 +536,7 @@ ErrHandler:
             Do While oRs.EOF = False
                 sDatabase = oRs("DatabasePath").Value
                 sReportName = oRs("ReportName").Value
-                sPass = oRs("DatabasePassword").Value
+                sPass = MARS.RemoveNull(oRs("DatabasePassword").Value)
                 sSelect = oParse._ParseString(oRs("selectionformula").Value)
                 sExt = oParse._ParseString(MARS.RemoveNull(oRs("customext").Value))
 
@@ -905,6 +913,9 @@ ErrHandler:
         gErrorNumber = Err.Number
         gErrorSource = "clsMarsReport._PrintReport"
         gErrorLine = Erl()
+
+        ' The saved default printer is put back as after a finished print.
+        If sDefault IsNot Nothing Then oPrint.SetDefaultPrinter(sDefault.Split(",")(0))
 
         _PrintReport = False
     End Function
@@ -1392,7 +1403,7 @@ ErrHandler:
             If oRs Is Nothing = False Then
                 If oRs.EOF = False Then
                     sDatabase = oRs("databasepath").Value
-                    sPass = oRs("databasepassword").Value
+                    sPass = MARS.RemoveNull(oRs("databasepassword").Value)
                     sReport = oRs("reportname").Value
 
                     oAcc = New Access.Application

@@ -215,8 +215,9 @@ Public Class clsMarsScheduler
         ' Repeat handling: if one more interval from now still fits before sUntil, the time is
         ' stepped from the start time by the interval until it is later than now. Example:
         ' start 09:00, Repeat 0.5, now 10:10, until 17:00. The test value is 10:40 and fits,
-        ' so 09:00, 09:30 and 10:00 are passed over, and 10:30 is kept.
-        If IsRepeat = True Then
+        ' so 09:00, 09:30 and 10:00 are passed over, and 10:30 is kept. An interval of 0 would
+        ' never move the time, so it counts as no repeat.
+        If IsRepeat = True And Repeat > 0 Then
             Dim repeatDateTimeTest As Date
 
             repeatDateTimeTest = Now.AddMinutes(Convert.ToDouble(Repeat) * 60)
@@ -590,8 +591,8 @@ Err_Handler:
     End Function
 
     ''' <summary>
-    ''' Gives the latest date in the named calendar, or today formatted by ConDate when no row
-    ''' comes back.
+    ''' Gives the latest date in the named calendar, or today formatted by ConDate when the
+    ''' calendar has no dates.
     ''' </summary>
     Function _GetCustomEndDate(ByVal CalendarName As String) As String
         Dim sSQL As String
@@ -604,7 +605,7 @@ Err_Handler:
 
         If IsNothing(oRs) = False Then
             With oRs
-                If .EOF = False Then
+                If .EOF = False AndAlso IsDBNull(oRs(0).Value) = False Then
                     Return oRs(0).Value
                 Else
                     Return ConDate(Now.Date)

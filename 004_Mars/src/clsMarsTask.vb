@@ -730,8 +730,8 @@ L14:
 
     ''' <summary>
     ''' Connects, logs in and, if a folder is given, makes it the current folder. Any exception
-    ''' along the way is swallowed and Nothing is returned, which callers treat as a signal to skip
-    ''' the action.
+    ''' along the way is logged, the client is disconnected and Nothing is returned, which
+    ''' callers treat as a signal to skip the action.
     ''' </summary>
     Private Function ConnectFTPServer(ByVal sServer As String, ByVal nPort As Integer, _
     ByVal sUser As String, ByVal sPassword As String, Optional ByVal sDirectory As String = Nothing) As Xceed.Ftp.FtpClient
@@ -746,6 +746,8 @@ L14:
 
             Return ftp
         Catch ex As Exception
+            _ErrorHandle(ex.Message, Err.Number, "clsMarsTask.ConnectFTPServer", 0, "")
+            If ftp.Connected Then ftp.Disconnect()
             Return Nothing
         End Try
     End Function

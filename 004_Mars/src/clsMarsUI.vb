@@ -453,7 +453,7 @@ L0:
 
             Select Case colname
 
-                Case "frequency", "startdate", "enddate", "nextrun", "starttime", "status", "destinationtype", _
+                Case "frequency", "startdate", "enddate", "nextrun", "starttime", "destinationtype", _
                     "sendto", "cc", "bcc", "subject", "message", "printername", "ftpserver", "ftpusername", _
                     "description", "keyword"
 
@@ -461,6 +461,12 @@ L0:
 
                     sPackageNormalOrControls(nArray) = sColumnNames(X) & " " & sCriteria(X)
 
+                    nArray += 1
+
+                Case "status"
+                    ReDim Preserve sPackageNormalOrControls(nArray)
+
+                    sPackageNormalOrControls(nArray) = sColumnNames(X) & " " & sCriteria(X).Replace("'", String.Empty)
                     nArray += 1
 
                 Case "schedulename"
@@ -1367,6 +1373,24 @@ L0:
 
         Do While oRs.EOF = False
             _DeleteReport(oRs("reportid").Value)
+            oRs.MoveNext()
+        Loop
+
+        oRs.Close()
+
+        oRs = Execute("SELECT AutoID FROM AutomationAttr WHERE Parent = ?", nFolderID)
+
+        Do While oRs.EOF = False
+            _DeleteAutoSchedule(oRs("autoid").Value)
+            oRs.MoveNext()
+        Loop
+
+        oRs.Close()
+
+        oRs = Execute("SELECT EventID FROM EventAttr WHERE Parent = ?", nFolderID)
+
+        Do While oRs.EOF = False
+            _DeleteEvent(oRs("eventid").Value)
             oRs.MoveNext()
         Loop
 

@@ -263,7 +263,7 @@ Public Class frmAddCalendar
 
         sPath = ofd.FileName
 
-        nXML = sPath.Replace(".cal", ".xml")
+        nXML = IO.Path.ChangeExtension(sPath, ".xml")
 
         ' With no overwrite flag, an existing file of the .xml name raises an exception before
         ' anything is read.
@@ -274,7 +274,13 @@ Public Class frmAddCalendar
 
         oFileRs = oData._GetXML(nXML)
 
-        If oFileRs Is Nothing Then Exit Sub
+        ' Each early exit removes the temporary copy and resets the progress, so the file can be
+        ' imported again.
+        If oFileRs Is Nothing Then
+            IO.File.Delete(nXML)
+            MyUI._BusyProgress(0, "Ready", True)
+            Exit Sub
+        End If
 
         If oFileRs.EOF = False Then
 
@@ -313,6 +319,8 @@ Public Class frmAddCalendar
             End If
 
             If sName.Length = 0 Then
+                oFileRs.Close()
+                IO.File.Delete(nXML)
                 MyUI._BusyProgress(0, "Ready", True)
                 Return
             End If
@@ -334,6 +342,9 @@ Public Class frmAddCalendar
 
             oFileRs.Close()
         Else
+            oFileRs.Close()
+            IO.File.Delete(nXML)
+            MyUI._BusyProgress(0, "Ready", True)
             Exit Sub
         End If
 
@@ -391,10 +402,14 @@ Public Class frmAddCalendar
 
         If Not oRs Is Nothing Then
             MyUI._BusyProgress(60, "Configurating calendar for export...", False)
-            ' A calendar with no rows writes no .xml, so the copy below then fails because the
-            ' source is missing.
+            ' A calendar with no stored rows has nothing to export, so no file is written and
+            ' the user is asked for dates.
             If oRs.EOF = False Then
                 oData._CreateXML(oRs, nXML)
+            Else
+                MyUI._BusyProgress(0, "Ready", True)
+                ep.SetError(lsvDates, "Please add dates to your calendar")
+                Exit Sub
             End If
         End If
 
@@ -466,9 +481,14 @@ Public Class frmAddCalendar
 
         MyUI._BusyProgress(60, "Configurating calendar for sharing...", False)
 
+        ' As in export, a calendar with no stored rows is not shared.
         If Not oRs Is Nothing Then
             If oRs.EOF = False Then
                 oData._CreateXML(oRs, nXML)
+            Else
+                MyUI._BusyProgress(0, "Ready", True)
+                ep.SetError(lsvDates, "Please add dates to your calendar")
+                Exit Sub
             End If
         End If
 
@@ -478,7 +498,7 @@ Public Class frmAddCalendar
 
         cal = nXML.Replace(".xml", ".cal")
 
-        System.IO.File.Copy(nXML, cal)
+        System.IO.File.Copy(nXML, cal, True)
 
         MyUI._BusyProgress(85, "Sending calendar...", False)
 
@@ -508,7 +528,7 @@ Public Class frmAddCalendar
     ''' Recomputes NextRun for every schedule whose CalendarName matches, passing each row's
     ''' frequency, start, repeat settings and the calendar name to _GetNextRun and writing the
     ''' result back. Any exception, including a missing recordset, ends the loop early and leaves
-    ''' later schedules unchanged, but the success message still shows.
+    ''' later schedules unchanged; it is reported in place of the success message.
     ''' </summary>
     Private Sub cmdUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUpdate.Click
         Dim SQL As String
@@ -516,7 +536,7 @@ Public Class frmAddCalendar
         Dim nextRun As Date
         Dim scheduleID As Integer
         Dim oTask As New clsMarsScheduler
-        Dim srepeatInt As Integer
+        Dim srepeatInt As Double
         Dim sFreq As String
         Dim startDate As String
         Dim startTime As String
@@ -556,7 +576,8 @@ Public Class frmAddCalendar
 
 
         Catch ex As Exception
-
+            _ErrorHandle(ex.Message, Err.Number, "frmAddCalendar.cmdUpdate_Click", 0, "")
+            Exit Sub
         End Try
 
         MessageBox.Show("All schedules updated successfully!", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)

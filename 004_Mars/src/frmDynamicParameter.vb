@@ -88,17 +88,17 @@ Public Class frmDynamicParameter
         ' Cust.Name LIKE 'Sm%'" when rows already exist.
         Select Case cmbOperator.Text.ToLower
             Case "begins with"
-                lsvWhere.Items.Add(sBefore & cmbTable.Text & "." & cmbWhere.Text & " LIKE '" & cmbValue.Text & "%'")
+                lsvWhere.Items.Add(sBefore & cmbTable.Text & "." & cmbWhere.Text & " LIKE '" & SQLPrepare(cmbValue.Text) & "%'")
             Case "ends with"
-                lsvWhere.Items.Add(sBefore & cmbTable.Text & "." & cmbWhere.Text & " LIKE '%" & cmbValue.Text & "'")
+                lsvWhere.Items.Add(sBefore & cmbTable.Text & "." & cmbWhere.Text & " LIKE '%" & SQLPrepare(cmbValue.Text) & "'")
             Case "contains"
-                lsvWhere.Items.Add(sBefore & cmbTable.Text & "." & cmbWhere.Text & " LIKE '%" & cmbValue.Text & "%'")
+                lsvWhere.Items.Add(sBefore & cmbTable.Text & "." & cmbWhere.Text & " LIKE '%" & SQLPrepare(cmbValue.Text) & "%'")
             Case "does not contain"
-                lsvWhere.Items.Add(sBefore & cmbTable.Text & "." & cmbWhere.Text & " NOT LIKE '%" & cmbValue.Text & "%'")
+                lsvWhere.Items.Add(sBefore & cmbTable.Text & "." & cmbWhere.Text & " NOT LIKE '%" & SQLPrepare(cmbValue.Text) & "%'")
             Case "does not begin with"
-                lsvWhere.Items.Add(sBefore & cmbTable.Text & "." & cmbWhere.Text & " NOT LIKE '" & cmbValue.Text & "%'")
+                lsvWhere.Items.Add(sBefore & cmbTable.Text & "." & cmbWhere.Text & " NOT LIKE '" & SQLPrepare(cmbValue.Text) & "%'")
             Case "does not end with"
-                lsvWhere.Items.Add(sBefore & cmbTable.Text & "." & cmbWhere.Text & " NOT LIKE '%" & cmbValue.Text & "'")
+                lsvWhere.Items.Add(sBefore & cmbTable.Text & "." & cmbWhere.Text & " NOT LIKE '%" & SQLPrepare(cmbValue.Text) & "'")
             Case "is empty"
                 lsvWhere.Items.Add(sBefore & "(" & cmbTable.Text & "." & cmbWhere.Text & " IS NULL OR " & cmbTable.Text & "." & cmbWhere.Text & " ='')")
             Case "is not empty"
@@ -106,8 +106,8 @@ Public Class frmDynamicParameter
                 lsvWhere.Items.Add(sBefore & "(" & cmbTable.Text & "." & cmbWhere.Text & " IS NOT NULL AND " & cmbTable.Text & "." & cmbWhere.Text & " <> '')")
             ' The comparison operators build the condition from the bare column name with no table
             ' prefix. The column's ItemData holds an ADO DataTypeEnum value, and only the listed
-            ' character types get their value quoted. For example, Age, >= and 30 give "Age>=30",
-            ' while City, = and Paris give "City='Paris'".
+            ' character types get their value quoted, with its apostrophes doubled. For example,
+            ' Age, >= and 30 give "Age>=30", while City, = and Paris give "City='Paris'".
             Case Else
                 Dim oType As clsMyList
                 Dim oValue As Integer
@@ -119,7 +119,7 @@ Public Class frmDynamicParameter
                 Select Case oValue
                     Case DataTypeEnum.adBSTR, DataTypeEnum.adChar, DataTypeEnum.adLongVarChar, DataTypeEnum.adLongVarWChar, _
                     DataTypeEnum.adVarChar, DataTypeEnum.adVarWChar, DataTypeEnum.adWChar 'For strings
-                        lsvWhere.Items.Add(sBefore & cmbWhere.Text & cmbOperator.Text & "'" & cmbValue.Text & "'")
+                        lsvWhere.Items.Add(sBefore & cmbWhere.Text & cmbOperator.Text & "'" & SQLPrepare(cmbValue.Text) & "'")
                     Case Else
                         lsvWhere.Items.Add(sBefore & cmbWhere.Text & cmbOperator.Text & cmbValue.Text)
                 End Select
@@ -241,6 +241,12 @@ Public Class frmDynamicParameter
                 grpAdvanced.BringToFront()
                 cmdAdvanced.Text = "Simple"
                 sMode = "advanced"
+
+                ' The stored key column, "table.column", is shown again so it is kept on OK.
+                Dim sKeyColumn As String = oRs.Fields("keycolumn").Value
+
+                cmbTable.Text = sKeyColumn.Substring(0, sKeyColumn.LastIndexOf("."))
+                cmbColumn.Text = sKeyColumn.Substring(sKeyColumn.LastIndexOf(".") + 1)
             End If
         Catch : End Try
 

@@ -165,6 +165,19 @@ Partial Class frmPackageProp
             ' Ticking this raises chkBlankReport_CheckedChanged, which shows grpBlank.
             Me.chkBlankReport.Checked = oRs.Fields("checkblank").Value
 
+            ' The alert row written by the wizard or by Apply sets the type, recipients and message.
+            oRes = Execute("SELECT * FROM BlankReportAlert WHERE PackID = ?", nPackID)
+
+            If oRes.EOF = False Then
+                Me.optAlert.Checked = (oRes("type").Value = "Alert")
+                Me.optAlertandReport.Checked = (oRes("type").Value = "AlertandReport")
+                Me.optIgnore.Checked = (oRes("type").Value = "Ignore")
+                Me.txtAlertTo.Text = oRes("to").Value
+                Me.txtBlankMsg.Text = oRes("msg").Value
+            End If
+
+            oRes.Close()
+
         End If
 
         If Not oRs Is Nothing Then oRs.Close()
@@ -367,6 +380,23 @@ Partial Class frmPackageProp
         sSQL = sSQL & SQL
 
         oData._WriteData(sSQL)
+
+        ' The alert row is replaced as the wizard writes it: only while blank checks are on, with
+        ' the type of the checked option.
+        Execute("DELETE FROM BlankReportAlert WHERE PackID = ?", CInt(txtID.Text))
+
+        If chkBlankReport.Checked = True Then
+            If optAlert.Checked = True Then
+                strFailOnBlank = "Alert"
+            ElseIf optAlertandReport.Checked = True Then
+                strFailOnBlank = "AlertandReport"
+            ElseIf optIgnore.Checked = True Then
+                strFailOnBlank = "Ignore"
+            End If
+
+            Execute("INSERT INTO BlankReportAlert(BlankID,Type,[To],Msg,PackID) VALUES (?,?,?,?,?)", _
+            oData._CreateDataID, strFailOnBlank, txtAlertTo.Text, txtBlankMsg.Text, CInt(txtID.Text))
+        End If
 
         With Me.ucUpdate
             ' The interval is read only when repeat is ticked; otherwise 0 is stored. For example,

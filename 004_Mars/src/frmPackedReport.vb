@@ -69,7 +69,7 @@ Partial Public Class frmPackedReport
                 ' and shows only "Sales" in the name box.
                 txtReportName.Text = GetDelimitedWord(oRs("reporttitle").Value, 2, ":")
                 txtDBLocation.Text = oRs("databasepath").Value
-                txtDBPassword.Text = oRs("databasepassword").Value
+                txtDBPassword.Text = RemoveNull(oRs("databasepassword").Value)
                 cmbReport.Text = oRs("reportname").Value
                 txtFormula.Text = RemoveNull(oRs("selectionformula").Value)
             End If

@@ -80,7 +80,7 @@ Partial Public Class frmSingleProp
             Catch : End Try
 
             txtDBLoc.Text = oRs("databasepath").Value
-            txtDBPassword.Text = oRs("databasepassword").Value
+            txtDBPassword.Text = RemoveNull(oRs("databasepassword").Value)
 
             cmbReport.Text = oRs("reportname").Value
 

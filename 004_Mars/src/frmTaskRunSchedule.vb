@@ -100,13 +100,14 @@ Public Class frmTaskRunSchedule
 
         oUI._BuildTree(tvMars, True, True)
 
-        ' If no row matches, the name and selection stay empty for the user to fill in.
+        ' If no row matches, the name and selection stay empty for the user to fill in, and so
+        ' does the selection when the stored schedule is no longer in the tree.
         If oRs Is Nothing = False AndAlso oRs.EOF = False Then
             txtName.Text = oRs("taskname").Value
             ' The stored ProgramPath holds the node text, so the node is looked up by that text,
             ' starting from the first root node.
             oUI._FindNode(oRs("programpath").Value, tvMars, tvMars.Nodes(0))
-            txtPath.Text = tvMars.SelectedNode.FullPath
+            If Not tvMars.SelectedNode Is Nothing Then txtPath.Text = tvMars.SelectedNode.FullPath
         End If
 
         If oRs Is Nothing = False Then oRs.Close()

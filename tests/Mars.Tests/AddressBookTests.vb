@@ -220,5 +220,7 @@ Public Class AddressBookTests
         Assert.Equal("alice@example.org;dave@example.org;bob@example.org;file@example.org;eve@example.org;",
                      oMsg.ResolveEmailAddress("<[a]All>;<[f]" & Path.Combine(sDir, "to.txt") & ">;eve@example.org"))
         Assert.Equal("", oMsg.ResolveEmailAddress(""))
+        ' A space typed after the last separator is an entry shorter than a tag.
+        Assert.StartsWith("eve@example.org;", oMsg.ResolveEmailAddress("eve@example.org; "))
     End Sub
 End Class

@@ -120,6 +120,28 @@ Public Class CalendarTests
                        Assert.DoesNotContain("empty", c.cmbName.Items.Cast(Of Object).Select(Function(o) CStr(o)))
                    End Sub)
         Assert.Equal(4, CInt(Scalar("SELECT COUNT(*) FROM CalendarAttr")))
+
+        ' A name with no stored dates writes no file; an upper-case extension imports; a file that
+        ' is no calendar leaves no copy behind.
+        Dim sErr = ""
+        File.Copy(Path.Combine(sFolder, "holidays.cal"), Path.Combine(sFolder, "Trips.CAL"))
+        File.WriteAllText(Path.Combine(sFolder, "notes.cal"), "not a calendar")
+        OnCalendar(Sub(c)
+                       c.cmbName.Text = "Unsaved"
+                       c.sfd.FileName = Path.Combine(sFolder, "unsaved.cal")
+                       c.cmdExport.PerformClick()
+                       sErr = c.ep.GetError(c.lsvDates)
+                       c.ofd.FileName = Path.Combine(sFolder, "Trips.CAL")
+                       c.cmbImport.PerformClick()
+                   End Sub)
+        OnCalendar(Sub(c)
+                       c.ofd.FileName = Path.Combine(sFolder, "notes.cal")
+                       c.cmbImport.PerformClick()
+                   End Sub)
+        Assert.Equal("Please add dates to your calendar", sErr)
+        Assert.False(File.Exists(Path.Combine(sFolder, "unsaved.cal")))
+        Assert.Equal(ConDate(d1) & ";" & ConDate(d2), Dates("Trips"))
+        Assert.False(File.Exists(Path.Combine(sFolder, "notes.xml")))
     End Sub
 
     <Fact>

@@ -496,6 +496,18 @@ Public Class MailTests
         Assert.Contains("Subject: 2001234", sMail)
         Assert.Contains("Sharing: Holidays", sMail)
         Assert.Contains("filename=Holidays.cal", sMail)
+
+        ' A name with no stored dates is not shared.
+        Driving(Sub() MainCommand(New frmMain, "Custom Calendar"),
+                Function(f)
+                    Dim oCal As frmAddCalendar = TryCast(f, frmAddCalendar)
+                    If oCal Is Nothing Then Return False
+                    oCal.cmbName.Text = "Unsaved"
+                    oCal.cmdShare.PerformClick()
+                    oCal.Close()
+                    Return True
+                End Function)
+        Assert.Empty(oServers.Received())
     End Sub
 
     <Fact>

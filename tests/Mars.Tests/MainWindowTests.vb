@@ -182,11 +182,16 @@ Public Class MainWindowTests
         ' A report whose schedule was never saved goes with its folder.
         oData._WriteData("INSERT INTO ReportAttr (ReportID, ReportTitle, Parent, PackID) VALUES (19, 'Draft', 10, 0)")
         oData._WriteData("INSERT INTO DestinationAttr (DestinationID, ReportID, PackID) VALUES (20, 19, 0)")
+        ' So do an automation and an event in it.
+        oData._WriteData("INSERT INTO AutomationAttr (AutoID, AutoName, Parent) VALUES (21, 'Tidy', 10)")
+        oData._WriteData("INSERT INTO EventAttr (EventID, EventName, Parent, EventType, Status) VALUES (22, 'Watch', 10, 'File Exists', 1)")
         Answering(Sub() ContextCommand(oWin, Node(oWin.tvSmartFolders, "Everything"), "ctxDeleteSmart"), DialogResult.Yes)
         Answering(Sub() ContextCommand(oWin, Node(oWin.tvFolders, "Sales"), "ctxDeleteFolder"), DialogResult.Yes)
         Assert.Null(Scalar("SELECT SmartID FROM SmartFolders"))
         Assert.Null(Scalar("SELECT FolderID FROM Folders"))
         Assert.Null(Scalar("SELECT DestinationID FROM DestinationAttr"))
+        Assert.Null(Scalar("SELECT AutoID FROM AutomationAttr"))
+        Assert.Null(Scalar("SELECT EventID FROM EventAttr"))
     End Sub
 
     <Fact>

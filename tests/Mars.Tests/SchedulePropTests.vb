@@ -78,6 +78,36 @@ Public Class SchedulePropTests
     End Sub
 
     <Fact>
+    Public Sub DynamicScheduleKeyQueryEditedAsTextKeepsItsKeyColumn()
+        Dim sDir As String = NewRepository()
+
+        SavedSingleSchedule(NewAccessDatabase(sDir))
+        oData._WriteData("UPDATE ReportAttr SET Dynamic = 1")
+        oData._WriteData("INSERT INTO DynamicAttr (DynamicID, KeyParameter, KeyColumn, ConString, Query, ReportID) " &
+                         "VALUES (500, '[Which Region]', 'customers.custname', 'MarsTest|mars|mars|', 'SELECT DISTINCT customers.custname FROM customers', 100)")
+        NewDesktop()
+        Dim oExtra As List(Of String) = Dialogs(Sub() Call New frmSingleProp().EditSchedule(100),
+            Sub(f)
+                Dim p As frmSingleProp = DirectCast(f, frmSingleProp)
+
+                Link(p, "Linking")
+                p.optDynamic.PerformClick()
+                p.cmdCancel.PerformClick()
+            End Sub,
+            Sub(f)
+                Dim q As frmDynamicParameter = DirectCast(f, frmDynamicParameter)
+
+                q.txtQuery.Text &= " ORDER BY 1"
+                q.cmdParse.PerformClick()
+                q.cmdOK.PerformClick()
+            End Sub,
+            Reply(DialogResult.No))
+
+        Assert.Empty(oExtra)
+        Assert.Equal("customers.custname", Scalar("SELECT KeyColumn FROM DynamicAttr WHERE Query LIKE '%ORDER BY 1' AND ReportID = 100"))
+    End Sub
+
+    <Fact>
     Public Sub PackageOKSavesThePackageAndAReportAddedToItAndRemoveTakesOneOut()
         Dim sDir As String = NewRepository()
         Dim sMdb As String = NewAccessDatabase(sDir)
@@ -96,6 +126,10 @@ Public Class SchedulePropTests
                 p.cmdAddReport.PerformClick()
                 p.lsvReports.Items.Cast(Of ListViewItem).First(Function(i) CStr(i.Tag) = "120").Selected = True
                 p.cmdRemoveReport.PerformClick()
+                p.chkBlankReport.Checked = True
+                p.optAlert.Checked = True
+                p.txtAlertTo.Text = "ops@example.com"
+                p.txtBlankMsg.Text = "Nothing to send"
                 p.cmdOK.PerformClick()
             End Sub,
             PackedReport("South", sMdb, "HTML (*.htm)"), ParameterValues("South"), Reply(DialogResult.Yes))
@@ -108,6 +142,17 @@ Public Class SchedulePropTests
         Dim nReportID As Integer = Scalar("SELECT ReportID FROM ReportAttr WHERE ReportTitle = '2:South' AND PackID = 110")
         Assert.Equal("HTML (*.htm)", Scalar("SELECT OutputFormat FROM PackagedReportAttr WHERE PackID = 110 AND ReportID = ?", nReportID))
         Assert.Equal("South", Scalar("SELECT ParValue FROM ReportParameter WHERE ReportID = ?", nReportID))
+
+        ' The blank-report alert comes back when the package is opened again.
+        Dim sAlert As String = Nothing
+        Dialogs(Sub() Call New frmPackageProp().EditPackage(110),
+            Sub(f)
+                Dim p As frmPackageProp = DirectCast(f, frmPackageProp)
+
+                sAlert = p.optAlert.Checked & ":" & p.txtAlertTo.Text & ":" & p.txtBlankMsg.Text
+                p.Close()
+            End Sub)
+        Assert.Equal("True:ops@example.com:Nothing to send", sAlert)
     End Sub
 
     <Fact>

@@ -68,6 +68,10 @@ Public Class ScheduleTextTests
                 q.cmbOperator.Text = "="
                 q.cmbValue.Text = "2"
                 q.cmdAddWhere.PerformClick()
+                q.cmbWhere.Text = "custname"
+                q.cmbOperator.Text = "does not begin with"
+                q.cmbValue.Text = "O'"
+                q.cmdAddWhere.PerformClick()
                 q.cmdParse.PerformClick()
                 q.cmdOK.PerformClick()
             End Sub,

@@ -19,6 +19,8 @@ Public Class SchedulerTests
         AddReport(90, sDatabase, "Sales", "Pages")
         AddDestination(90, 0, "Disk", "HTML (*.htm)", OutFolder(sDir, "html"), bSplit:=True)
         AddReport(100, sDatabase, "Sales", "Sales Report")
+        ' A database with no password stored.
+        oData._WriteData("UPDATE ReportAttr SET DatabasePassword = NULL WHERE ReportID = 100")
         ' A folder that does not exist yet, ending in a backslash as the destination dialog leaves it.
         AddDestination(100, 0, "Disk", "MS-DOS Text (*.txt)", sDir & "/out\")
 
@@ -62,6 +64,8 @@ Public Class SchedulerTests
         If dNext.AddMinutes(15) <= Now.Date.AddMinutes(23 * 60 + 59) Then
             Assert.Equal(dNext, oSchedule._GetNextRun(13, "Daily", dStart, Now.Date, True, 0.25, "23:59"))
         End If
+        ' A repeat with no interval is no repeat.
+        Assert.Equal(Now.Date.AddDays(1), oSchedule._GetNextRun(13, "Daily", dStart, Now.Date, True, 0, "23:59"))
 
         ' In a pass: week days, weekends, no frequency, and weekly on Sundays move to the first such day after today.
         Dim dDays As IEnumerable(Of Date) = Enumerable.Range(1, 7).Select(Function(n) Now.Date.AddDays(n))
@@ -92,6 +96,8 @@ Public Class SchedulerTests
         Call New clsMarsScheduler()._Schedule()
 
         Assert.Equal(Now.Date.AddDays(5), CDate(Scalar("SELECT NextRun FROM ScheduleAttr WHERE ScheduleID = 301")).Date)
+        ' A calendar with no dates ends today.
+        Assert.Equal(ConDate(Now.Date), New clsMarsScheduler()._GetCustomEndDate("Unknown"))
     End Sub
 
     <Fact>
@@ -107,9 +113,16 @@ Public Class SchedulerTests
             Exec("INSERT INTO PackagedReportAttr (AttrID, PackID, ReportID, OutputFormat, CustomExt, AppendDateTime, DateTimeFormat, CustomName) VALUES (" &
                 "?, 200, ?, ?, '', 0, '', '')", oData._CreateDataID, CInt(oReport(0)), oReport(3))
         Next
+        ' The package prints first, then goes to disk.
+        Dim sBack As String = NewPrinter("Back Office")
+        NewDefaultPrinter("Front Desk")
+        AddDestination(0, 200, "Printer", "")
+        AddPrinter(0, 200, "Back Office", 1)
         AddDestination(0, 200, "Disk", "Package", OutFolder(sDir, "out"), bZip:=True)
 
         Call New clsMarsScheduler()._Schedule()
+
+        Assert.Equal(2, Directory.GetFiles(sBack).Length)
 
         Using oZip As ZipArchive = ZipFile.OpenRead(Path.Combine(sDir, "out", "Month End.zip"))
             Assert.Equal(New String() {"Sales Sheet.xls", "Sales.rtf"}, oZip.Entries.Select(Function(e) e.Name).OrderBy(Function(s) s).ToArray())
@@ -196,6 +209,10 @@ Public Class SchedulerTests
             End Sub)
         ' A second printer of the destination, as the dialog's printer list saves it.
         AddPrinter(700, 0, "Back Office", 1)
+        ' A report the database no longer holds fails on its printer.
+        AddReport(710, Path.Combine(sDir, "sales.mdb"), "Missing", "Missing")
+        AddDestination(710, 0, "Printer", "")
+        AddPrinter(710, 0, "Back Office", 1)
         ' As an earlier failed delivery of the same background process leaves it.
         gErrorDesc = "Put Failed: 550"
 

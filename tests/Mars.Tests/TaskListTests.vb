@@ -167,6 +167,23 @@ Public Class TaskListTests
     End Sub
 
     <Fact>
+    Public Sub ARunScheduleTaskWhoseScheduleIsGoneOpensWithNoneChosen()
+        Dim sPath As String = Nothing
+
+        gCon.Execute("INSERT INTO Tasks (TaskID, ScheduleID, TaskType, TaskName, Subject, PauseInt, ProgramPath, OrderID, RunWhen, AfterType) VALUES (1, 5, 'RunSchedule', 'Run it', 'Automation', 7, 'Gone', 1, 'AFTER', 'Delivery')")
+        oTasks.LoadTasks()
+        oTasks.lsvTasks.Items(0).Selected = True
+        Driving(Sub() oTasks.cmdEdit.PerformClick(),
+                [On](Of frmTaskRunSchedule)(Sub(f)
+                                                sPath = f.txtPath.Text
+                                                f.Close()
+                                            End Sub))
+
+        Assert.Equal("", sPath)
+        Assert.Equal("RunSchedule:Run it:AFTER:Delivery;", Rows())
+    End Sub
+
+    <Fact>
     Public Sub APrintTaskPrintsItsFilesOnAPrinterOfTheMachine()
         Dim sFile As String = Path.Combine(sDir, "notice.txt")
         Dim sSpool As String = MachinePrinterFolder()

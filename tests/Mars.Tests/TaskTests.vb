@@ -221,8 +221,11 @@ Public Class TaskTests
         AddTask(3, "FTPDownload", "AFTER", "Delivery", ftpCols.Concat({"FTPDirectory", sFolder, "FileList", "a.txt", "ProgramPath", Local("down\"), "ReplaceFiles", 0}).ToArray())
         AddTask(3, "FTPDeleteFile", "AFTER", "Delivery", ftpCols.Concat({"FTPDirectory", sFolder, "FileList", "a.txt"}).ToArray())
         AddTask(3, "FTPDeleteDirectory", "AFTER", "Production", ftpCols.Concat({"FTPDirectory", "/tasks", "FileList", sRun}).ToArray())
+        ' A folder the server lacks: that upload is logged and skipped.
+        AddTask(3, "FTPUpload", "AFTER", "Delivery", ftpCols.Concat({"FTPDirectory", sFolder & "/none", "FileList", Local("a.txt")}).ToArray())
 
         oTask.TaskPreProcessor(3, clsMarsTask.enRunTime.AFTERDEL)
+        Assert.Contains("clsMarsTask.ConnectFTPServer", File.ReadAllText(Local("marserror.log")))
         Assert.Equal("alpha", File.ReadAllText(Local("down\a.txt")))
         ftp.ChangeCurrentFolder(sFolder)
         Assert.Equal({"b.txt"}, ftp.GetFolderContents().Select(Function(i) i.Name))
