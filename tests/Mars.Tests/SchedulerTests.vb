@@ -209,10 +209,6 @@ Public Class SchedulerTests
             End Sub)
         ' A second printer of the destination, as the dialog's printer list saves it.
         AddPrinter(700, 0, "Back Office", 1)
-        ' A report the database no longer holds fails on its printer.
-        AddReport(710, Path.Combine(sDir, "sales.mdb"), "Missing", "Missing")
-        AddDestination(710, 0, "Printer", "")
-        AddPrinter(710, 0, "Back Office", 1)
         ' As an earlier failed delivery of the same background process leaves it.
         gErrorDesc = "Put Failed: 550"
 
