@@ -109,8 +109,8 @@ Partial Public Class frmSingleProp
         ' Quotes in text fields are doubled so they stay inside the SQL literals; for example,
         ' Month's Sales becomes Month''s Sales. txtFolder.Tag, cmbRetry.Value and
         ' cmbAssumeFail.Value go in without quotes and must be numeric. CheckBlank is 1 when the
-        ' box is checked and 0 when it is not. The alert options, recipients and message are not
-        ' part of this statement.
+        ' box is checked and 0 when it is not. The alert options, recipients and message are
+        ' saved in their own row below.
         sCols = "UPDATE ReportAttr SET DatabasePath = '" & txtDBLoc.Text.Replace("'", "''") & "', " & _
         "ReportName = '" & cmbReport.Text.Replace("'", "''") & "', " & _
         "Parent = " & txtFolder.Tag & ", " & _
@@ -125,6 +125,25 @@ Partial Public Class frmSingleProp
         SQLVal = sCols & sWhere
 
         oData._WriteData(SQLVal)
+
+        ' The alert row is replaced as the wizard writes it: only while blank checks are on, with
+        ' the type of the checked option.
+        Execute("DELETE FROM BlankReportAlert WHERE ReportID = ?", CInt(txtID.Text))
+
+        If chkBlankReport.Checked = True Then
+            Dim sBlankType As String = ""
+
+            If optAlert.Checked = True Then
+                sBlankType = "Alert"
+            ElseIf optAlertandReport.Checked = True Then
+                sBlankType = "AlertandReport"
+            ElseIf optIgnore.Checked = True Then
+                sBlankType = "Ignore"
+            End If
+
+            Execute("INSERT INTO BlankReportAlert(BlankID,Type,[To],Msg,ReportID) VALUES (?,?,?,?,?)", _
+            oData._CreateDataID, sBlankType, txtAlertTo.Text, txtBlankMsg.Text, CInt(txtID.Text))
+        End If
 
         ' RepeatInterval is 0 when repeating is off. Otherwise the interval text is converted to
         ' Double. A non-numeric text throws and sends control to L0, after the ReportAttr update

@@ -110,6 +110,19 @@ Partial Public Class frmSingleProp
             ' Setting this fires chkBlankReport_CheckedChanged, which shows grpBlank and enables
             ' cmdApply.
             chkBlankReport.Checked = Convert.ToBoolean(oRs("checkblank").Value)
+
+            ' The alert row written by the wizard or by Apply sets the type, recipients and message.
+            oSet = Execute("SELECT * FROM BlankReportAlert WHERE ReportID = ?", nReportID)
+
+            If oSet.EOF = False Then
+                optAlert.Checked = (oSet("type").Value = "Alert")
+                optAlertandReport.Checked = (oSet("type").Value = "AlertandReport")
+                optIgnore.Checked = (oSet("type").Value = "Ignore")
+                txtAlertTo.Text = oSet("to").Value
+                txtBlankMsg.Text = oSet("msg").Value
+            End If
+
+            oSet.Close()
         End If
 
         oRs.Close()

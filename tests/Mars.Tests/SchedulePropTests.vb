@@ -23,6 +23,9 @@ Public Class SchedulePropTests
                 p.cmdAdvanced.PerformClick()
                 Link(p, "Output")
                 p.UcDest.cmdAdd.PerformClick()
+                p.chkBlankReport.Checked = True
+                p.optAlertandReport.Checked = True
+                p.txtAlertTo.Text = "ops@example.com"
                 p.cmdOK.PerformClick()
             End Sub,
             ParameterValues("South"),
@@ -49,6 +52,17 @@ Public Class SchedulePropTests
         Assert.Equal("SELECT * FROM Sales WHERE Amount > 5", Scalar("SELECT SelectionFormula FROM ReportAttr WHERE ReportID = 100"))
         Assert.Equal("boss@example.com", Scalar("SELECT SendTo FROM DestinationAttr WHERE DestinationType = 'Email' AND PackID = 0 AND ReportID = 100"))
         Assert.Equal(2, Scalar("SELECT COUNT(*) FROM DestinationAttr WHERE ReportID = 100"))
+
+        ' The blank-report alert comes back when the schedule is opened again.
+        Dim sAlert As String = Nothing
+        Dialogs(Sub() Call New frmSingleProp().EditSchedule(100),
+            Sub(f)
+                Dim p As frmSingleProp = DirectCast(f, frmSingleProp)
+
+                sAlert = p.optAlertandReport.Checked & ":" & p.txtAlertTo.Text
+                p.cmdCancel.PerformClick()
+            End Sub)
+        Assert.Equal("True:ops@example.com", sAlert)
     End Sub
 
     <Fact>
